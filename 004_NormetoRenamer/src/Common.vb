@@ -1,0 +1,14 @@
+Imports Normeto.Debugging
+
+Module Common
+
+    Public goOptions As New Options
+    Public goLog As New LogFile(LogVerbosity.Normal, False, False, True, "", False, "", "", "", "", "")
+
+    ''' <summary>
+    ''' Stop statements in error handlers run only under a debugger.
+    ''' </summary>
+    Public gbIsIDE As Boolean = Diagnostics.Debugger.IsAttached
+    Public gbIsDeveloper As Boolean = gbIsIDE
+
+End Module

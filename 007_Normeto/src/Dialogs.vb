@@ -1,0 +1,6 @@
+''' <summary>
+''' Declares no members, so an instance carries no state or behaviour.
+''' </summary>
+Public Class Dialogs
+
+End Class
