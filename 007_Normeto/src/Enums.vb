@@ -1,4 +1,4 @@
-Imports Microsoft.VisualBasic.CompilerServices
+﻿Imports Microsoft.VisualBasic.CompilerServices
 
 ''' <summary>
 ''' Identifies the registry key to be used for retrieving settings.
@@ -38,6 +38,28 @@ Public Enum BaseKeys As Byte
 	''' Reserved for future use.
 	''' </summary>
 	Other
+
+	' Names the parts use for the same stores: system-wide options, main-window options, application-owned keys.
+	eAppKeys = System
+	ConfigFile = System
+	Company = System
+	CurrentUser = System
+	Info = System
+	UserSettings = System
+	Options = System
+	Tree = System
+	VolatileMachine = System
+	SharedMachine = System
+	eRegKeys = ApplicationForms
+	Forms = ApplicationForms
+	Searches = ApplicationForms
+	Local = ApplicationForms
+	SharedUser = ApplicationForms
+	eUserKeys = Application
+	Config = Application
+	Solutions = Application
+	tcuser = Application
+	SharedProduct = Application
 End Enum
 
 Namespace BaseClasses
@@ -116,6 +138,11 @@ Namespace Database
 		''' A transaction is open when the connection is opened and will remain open ubtil the connection is explicitly committed.
 		''' </summary>
 		Transacted
+
+		Commit = Transacted
+		Automatic = Transacted
+		None = Normal
+		Manual = Normal
 	End Enum
 
 	''' <summary>
@@ -174,6 +201,15 @@ Namespace Debugging
 		''' HTML file.
 		''' </summary>
 		HTML
+
+		Minimum = Flat
+		Low = Flat
+		Normal = Compact
+		Medium = Compact
+		Tracking = Compact
+		Extreme = Compact
+		Verbose = HTML
+		High = HTML
 	End Enum
 
 	''' <summary>
@@ -210,6 +246,13 @@ Namespace Debugging
 		''' Creates a backup of the old log and opens a new log file, beginning with the current date.
 		''' </summary>
 		NewVersion
+
+		VersionChange = NewVersion
+
+		''' <summary>
+		''' Archives on request, whatever the size or version.
+		''' </summary>
+		Request
 	End Enum
 
 	''' <summary>
@@ -226,5 +269,12 @@ Namespace Debugging
 		Medium
 		High
 		Critical
+
+		None = Notification
+		[END] = Notification
+		[Error] = High
+		Failed = High
+		Fatal = Critical
+		InitException = Critical
 	End Enum
 End Namespace

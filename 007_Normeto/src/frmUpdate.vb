@@ -5,7 +5,7 @@ Public Class frmUpdate
     Private psVersion As String = ""
     Private psRelease As String = ""
     Private psMSIURL As String = ""
-    Private peAction As Update.Actions = Update.Actions.None
+    Private peAction As Normeto.Update.Actions = Normeto.Update.Actions.None
 
     Public ReadOnly Property Action() As Normeto.Update.Actions
         Get
@@ -65,7 +65,7 @@ Public Class frmUpdate
         Try
             goLog.StartProc("frmUpdate.cmdDLInstall_Click()")
 
-            peAction = Update.Actions.Install
+            peAction = Normeto.Update.Actions.Install
             Me.Close()
 
             goLog.StopProc("", Nothing, Debugging.ErrorState.Notification, True)
@@ -99,7 +99,7 @@ Public Class frmUpdate
                 cmdDownload.Text = "Open Location"
                 ' After a download, Action reports Skip even if the form is then closed from the
                 ' title bar.
-                peAction = Update.Actions.Skip
+                peAction = Normeto.Update.Actions.Skip
             End If
 
             goLog.StopProc("", Nothing, Debugging.ErrorState.Notification, True)
@@ -116,7 +116,7 @@ Public Class frmUpdate
         Try
             goLog.StartProc("frmUpdate.cmdSkip_Click()")
 
-            peAction = Update.Actions.Skip
+            peAction = Normeto.Update.Actions.Skip
             Me.Close()
 
             goLog.StopProc("", Nothing, Debugging.ErrorState.Notification, True)

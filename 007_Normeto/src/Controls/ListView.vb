@@ -230,14 +230,14 @@ Public Class ListView
 
 			' Painting runs after the base paint so the fill is not overwritten.
 			If m.Msg = WM_PAINT Then
-				Using g = Graphics.FromHwnd(Handle)
+				Using g = System.Drawing.Graphics.FromHwnd(Handle)
 					DrawColumnHeaderBackground(g)
 				End Using
 			End If
 		End Sub
 
 		<DebuggerStepThrough()>
-		Private Sub DrawColumnHeaderBackground(g As Graphics)
+		Private Sub DrawColumnHeaderBackground(g As System.Drawing.Graphics)
 			Dim iTotWidth As Integer
 			Dim iViewWidth As Integer
 

@@ -174,7 +174,7 @@ Namespace Debugging
 					Case Normeto.Debugging.LogVerbosity.HTML
 						LogFileName = psLogName & ".log.html"
 					Case Normeto.Debugging.LogVerbosity.Flat, Normeto.Debugging.LogVerbosity.Compact
-						LogFileName = psLogName & ".Log"
+						LogFileName = psLogName & ".log"
 					Case Normeto.Debugging.LogVerbosity.None
 						If LogToFile AndAlso State = LogState.Started Then
 							StopLog()
@@ -811,7 +811,7 @@ Namespace Debugging
 #Region " Start / Stop / Error Catch "
 
 		<DebuggerStepThrough()>
-		Public Sub StartProc(ByVal sProcName As String)
+		Public Sub StartProc(Optional ByVal sProcName As String = "")
 
 			If peLogState = LogState.Stopped Then
 				Exit Sub

@@ -36,7 +36,7 @@ Public Class LogFile : Implements IDisposable
          If (sLogPath.Length > 0) Then Common.goLog.LogPath = sLogPath
          Common.goLog.LogVerbosity = eVerbosity
          Common.goLog.IsConsoleApp = bIsConsoleApp
-         Common.goLog.StartLog(NameOf(ApplicationEvents) & ".Main()")
+         Common.goLog.StartLog("ApplicationEvents.Main()")
          Common.goLog.StopProc("", Nothing, ErrorState.Notification)
       Else
          ' The log was handed over by a parent, so StopLog and Dispose leave it open. The flag is

@@ -288,8 +288,8 @@ Public Class frmOptionsBase
 
 				'Main Window: Pin Location (X,Y,W,H)
 				If chkPinToLocation.Enabled Then
-					Registry.SetKeyB("PinToLocation", pbPinToLocation, "Main", BaseKeys.ApplicationForms)
-					Registry.SetKey("PinLocation", poPinLocation.ToString, "Main", BaseKeys.ApplicationForms)
+					Registry.SetKeyB("PinToLocation", chkPinToLocation.Checked, "Main", BaseKeys.ApplicationForms)
+					Registry.SetKey("PinLocation", txtPinToLocation.Text, "Main", BaseKeys.ApplicationForms)
 				End If
 			End If
 
@@ -380,7 +380,7 @@ Public Class frmOptionsBase
 				chkIdleShutdown.Enabled = True
 				chkIdleShutdown.Checked = Registry.GetKeyB("IdleShutdown", False, , BaseKeys.System)
 
-				txtIdleTime.Text = Registry.GetKey("IdleShutdownTime", "10", , BaseKeys.System)
+				txtIdleTime.Text = Registry.GetKey("IdleTime", "10", , BaseKeys.System)
 			End If
 
 			' The flag and toolbar entry come last, so an exception earlier leaves the panel
