@@ -181,11 +181,14 @@ Partial Public Class frmMain
                     Continue For
                 End If
 
-                If Me.txtOriginal.Text.Contains(sLine) Then
+                ' A file already listed is skipped: line j of txtPaths and txtOriginal together make
+                ' its full path.
+                Dim saPaths() As String = Me.txtPaths.Lines
+                If Me.txtOriginal.Lines.Where(Function(sName, j) j < saPaths.Length AndAlso saPaths(j) & sName = sLine).Any() Then
                     Continue For
                 End If
 
-                iIndexOfSlash = sLine.LastIndexOf("\"c)
+                iIndexOfSlash = sLine.LastIndexOf(Path.DirectorySeparatorChar)
                 iIndexOfPeriod = sLine.LastIndexOf("."c)
 
                 If (iIndexOfPeriod = -1) Then
@@ -200,7 +203,7 @@ Partial Public Class frmMain
 
                 ' txtPaths, txtOriginal and txtNew get one line per file, and cmdConvert_Click
                 ' pairs them by line index.
-                Me.txtPaths.Text &= If(Me.txtNew.Text.Length > 0, Environment.NewLine, "") & sPath
+                Me.txtPaths.Text &= If(Me.txtPaths.Text.Length > 0, Environment.NewLine, "") & sPath
                 Me.txtOriginal.Text &= If(Me.txtOriginal.Text.Length > 0, Environment.NewLine, "") & sFilename & sExtension
 
                 ' Strip words are removed wherever they occur in the name, with a case-sensitive
@@ -209,7 +212,7 @@ Partial Public Class frmMain
 
                     For Each sString As String In goOptions.StripList
 
-                        If (sFilename.Contains(sString)) Then
+                        If (sString.Length > 0 AndAlso sFilename.Contains(sString)) Then
 
                             sFilename = sFilename.Replace(sString, "")
 
@@ -230,16 +233,23 @@ Partial Public Class frmMain
                 If (Me.chkFixYear.Checked) Then
 
                     ' Every number from 1900 to 2100 found in the name is bracketed, so "The Movie
-                    ' Name 1973" becomes "The Movie Name (1973)".
+                    ' Name 1973" becomes "The Movie Name (1973)"; a year already in brackets stays.
                     For i = 2100 To 1900 Step -1
 
                         If (sFilename.Contains(i.ToString)) Then
 
-                            sFilename = sFilename.Replace(i.ToString, "(" & i.ToString & ")")
+                            sFilename = sFilename.Replace(i.ToString, "(" & i.ToString & ")").Replace("((" & i.ToString & "))", "(" & i.ToString & ")")
 
                         End If
 
                     Next
+
+                End If
+
+                If (Me.chkTitleCase.Checked) Then
+
+                    ' "the movie name (1973)" becomes "The Movie Name (1973)".
+                    sFilename = Globalization.CultureInfo.CurrentCulture.TextInfo.ToTitleCase(sFilename)
 
                 End If
 
@@ -270,7 +280,7 @@ Partial Public Class frmMain
                             sFile = goOptions.NotepadCmd.Substring(1, iExeIndex + 3)
                             sCommand = goOptions.NotepadCmd.Substring(iExeIndex + 5)
                         Else
-                            sFile = goOptions.NotepadCmd.Substring(0, iExeIndex + 3)
+                            sFile = goOptions.NotepadCmd.Substring(0, iExeIndex + 4)
                             sCommand = goOptions.NotepadCmd.Substring(iExeIndex + 4)
                         End If
 

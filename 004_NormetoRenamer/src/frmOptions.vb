@@ -130,6 +130,7 @@ Public Class frmOptions
 
                 'Save the base controls too!
                 MyBase.Save()
+                Registry.Flush()
 
             Else
                 'issue an error - in a messagebox or popup like this

@@ -41,7 +41,7 @@ Module Common
 				Dim laSolutions As String() = loUtility.SearchByExtensions(goOptions.SolutionPaths, "sln", IO.SearchOption.AllDirectories)
 				If laSolutions IsNot Nothing Then
 					For Each lcSolutionPath As String In laSolutions
-						lcReleasePath = lcSolutionPath.Substring(0, lcSolutionPath.LastIndexOf("\")) & "\_Releases"
+						lcReleasePath = IO.Path.Combine(IO.Path.GetDirectoryName(lcSolutionPath), "_Releases")
 						If IO.Directory.Exists(lcReleasePath) Then
 							Dim laReleases As String() = IO.Directory.GetDirectories(lcReleasePath, "??.*", IO.SearchOption.TopDirectoryOnly)
 							If laReleases.Length > 0 Then
@@ -50,8 +50,8 @@ Module Common
 									' Names starting with an underscore, such as _Archive, are
 									' skipped. Only names whose first two characters parse as a
 									' number count as releases.
-									If Not lcRelease.Substring(lcRelease.LastIndexOf("\") + 1).StartsWith("_") Then
-										Dim lcTemp As String = lcRelease.Substring(lcRelease.LastIndexOf("\") + 1).Substring(0, 2)
+									If Not IO.Path.GetFileName(lcRelease).StartsWith("_") Then
+										Dim lcTemp As String = IO.Path.GetFileName(lcRelease).Substring(0, 2)
 										Dim lnNumber As Integer = 0
 										If Integer.TryParse(lcTemp, lnNumber) Then
 											loReleases.Add(lcRelease)
@@ -77,8 +77,7 @@ Module Common
 																				   FileIO.RecycleOption.SendToRecycleBin, FileIO.UICancelOption.DoNothing)
 										Else
 											lcDirectory = lcCurrent
-											Dim lcArchive As String = loReleases(lnCntr).Substring(0, loReleases(lnCntr).LastIndexOf("\"c)) &
-												"\_Archive\" & loReleases(lnCntr).Substring(loReleases(lnCntr).LastIndexOf("\"c) + 1)
+											Dim lcArchive As String = IO.Path.Combine(lcReleasePath, "_Archive", IO.Path.GetFileName(loReleases(lnCntr)))
 											' Directory.Move fails when the target already exists,
 											' so a release that is already archived is recycled
 											' instead.
@@ -88,6 +87,7 @@ Module Common
 																					   FileIO.RecycleOption.SendToRecycleBin, FileIO.UICancelOption.DoNothing)
 											Else
 												goLog.Post("Moving: " & loReleases(lnCntr) & " - to - " & lcArchive)
+												IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(lcArchive))
 												IO.Directory.Move(loReleases(lnCntr), lcArchive)
 											End If
 										End If

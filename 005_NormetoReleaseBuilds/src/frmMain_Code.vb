@@ -270,10 +270,14 @@ Partial Public Class frmMain
 
             If lvSolutions.SelectedItems.Count > 0 Then
                 Dim buffer As String = lvSolutions.SelectedItems(0).Tag.ToString()
-                buffer = buffer.Substring(0, buffer.LastIndexOf("\"c))
+                buffer = Path.GetDirectoryName(buffer)
                 ' Tag holds the full .sln path stored by LoadData. Process.Start opens it with the
-                ' associated application.
-                Process.Start(lvSolutions.SelectedItems(0).Tag.ToString())
+                ' associated application; Mono can't, so xdg-open does it there.
+                If Environment.OSVersion.Platform = PlatformID.Unix Then
+                    Process.Start("xdg-open", $"""{lvSolutions.SelectedItems(0).Tag.ToString().Replace("\"c, "/"c)}""")
+                Else
+                    Process.Start(lvSolutions.SelectedItems(0).Tag.ToString())
+                End If
             End If
 
             goLog.StopProc("", Nothing, ErrorState.None, True)
@@ -339,7 +343,8 @@ Partial Public Class frmMain
         lvSolutions.Focus()
 
         Dim oUtil As New Utility
-        oUtil.OpenExplorerToPath(goOptions.AppPath)
+        ' AppPath is built with "\", which the argument to explorer loses off Windows.
+        oUtil.OpenExplorerToPath(goOptions.AppPath.Replace("\"c, Path.DirectorySeparatorChar))
 
     End Sub
 
@@ -540,8 +545,13 @@ Partial Public Class frmMain
                         Dim sKey As String = .Name
                         Dim sVersion As String = .Version
                         ' Keyed by Name, and every later lookup goes through the list item's text,
-                        ' so solution names must be unique across all configured folders. Excluded
-                        ' solutions are stored here too but are not listed.
+                        ' so solution names must be unique across all configured folders: a second
+                        ' solution of the same name is left out. Excluded solutions are stored here
+                        ' too but are not listed.
+                        If goSolutions.ContainsKey(sKey) Then
+                            goLog.Post($"Skipped, name already listed: {sPath}", "", Nothing)
+                            Continue For
+                        End If
                         goSolutions.Add(sKey, oSolution)
 
                         If .Excluded = False Then
@@ -721,10 +731,11 @@ Partial Public Class frmMain
 
                             .BuildPortable()
 
-                            ' Installing needs the global option on and the per-solution
-                            ' "Installers" flag, stored under the solution name.
-                            If goOptions.DisableInstallers = False AndAlso
-                                Registry.GetKeyB(.Name, False, "Installers", BaseKeys.Solutions) = True Then
+                            ' Installing needs the global option on, and either a "+ Installer"
+                            ' button or the per-solution "Installers" flag, stored under the
+                            ' solution name.
+                            If goOptions.DisableInstallers = False AndAlso (gbBuildInstaller OrElse
+                                Registry.GetKeyB(.Name, False, "Installers", BaseKeys.Solutions) = True) Then
 
                                 goLog.Post($"Installing ""{oItem.Text}""", "", Nothing)
                                 oInstallers.Add(oItem.Text)

@@ -528,7 +528,7 @@ Public Class Utility
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
                         ' The typed name is discarded and only the folder is returned, with a
                         ' trailing backslash, e.g. "C:\Data\".
-                        sFolder = .FileName.Substring(0, .FileName.LastIndexOf("\"c) + 1)
+                        sFolder = .FileName.Substring(0, .FileName.LastIndexOfAny({"\"c, IO.Path.DirectorySeparatorChar}) + 1)
                     End If
                 End With
             End Using

@@ -28,7 +28,7 @@ Public Class frmMain : Inherits Normeto.Inherits.Forms.FormBase
             goLog.StartProc(String.Format("frmMain.cmdTimer_Click({0})", Me.peIdleMode.ToString))
 
             If Me.peIdleMode = Common.IdleMode.Idle Then
-                If Me.txtMinutes.Text.Length > 0 AndAlso Integer.TryParse(Me.txtMinutes.Text, Me.piTime) Then
+                If Me.txtMinutes.Text.Length > 0 AndAlso Integer.TryParse(Me.txtMinutes.Text, Me.piTime) AndAlso Me.piTime > 0 Then
                     ' Stops a pending idle-shutdown tick before the timer is reconfigured.
                     Me.poTimer.Stop()
 
@@ -198,6 +198,19 @@ Public Class frmMain : Inherits Normeto.Inherits.Forms.FormBase
                                e As EventArgs) _
         Handles Me.Activated
         Me.txtMinutes.Focus()
+    End Sub
+
+    <DebuggerStepThrough()> _
+    Private Sub IdleShutdownTimer_Ping(sender As Object, _
+                                       e As EventArgs) _
+        Handles Me.IdleShutdownPing
+
+        ' Any activity on this form starts the idle-shutdown interval again; an active countdown
+        ' is left alone.
+        If Me.pbIdleShutdown AndAlso Me.peIdleMode = Common.IdleMode.Idle Then
+            Me.poTimer.Stop()
+            Me.poTimer.Start()
+        End If
     End Sub
 
     <DebuggerStepThrough()> _
