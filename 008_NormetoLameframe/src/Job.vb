@@ -112,10 +112,11 @@ Public Class Job
                 Me.psTargetFile = "New_" & Me.psTargetFile
                 Me.psTarget = Me.psTargetPath & Me.psTargetFile
             End If
-            ' The suffix match is case-sensitive. Trim drops the joining space when either
-            ' part is empty. Quoting the placeholders keeps paths with spaces as a single
+            ' The FFMpeg command goes before the profile's command line of any ffmpeg encoder
+            ' (ffmpeg.exe or /usr/bin/ffmpeg). Trim drops the joining space when either part is
+            ' empty. Quoting the placeholders keeps paths with spaces as a single
             ' argument.
-            If Me.poProfile.EncoderPath.EndsWith("ffmpeg.exe") Then
+            If Me.poProfile.Encoder = Encoder.FFMpeg Then
                 Return String.Format("{0} {1}", goOptions.FFMpegCmd, Me.poProfile.CommandLine).Trim.Replace("%SOURCE%", """" & Me.psSource & """").Replace("%TARGET%", """" & Me.psTarget & """")
             Else
                 Return Me.poProfile.CommandLine.Replace("%SOURCE%", """" & Me.psSource & """").Replace("%TARGET%", """" & Me.psTarget & """")
@@ -144,28 +145,28 @@ Public Class Job
     End Property
 
     ''' <summary>
-    ''' The split happens at the last backslash. With no backslash, the path is empty and the
+    ''' The split happens at the last directory separator. With none, the path is empty and the
     ''' file is the whole string. A file name with no dot makes Substring(0, -1) throw. Example:
     ''' C:\M\a.b.wav gives the path C:\M\, the file a.b.wav and the name a.b.
     ''' </summary>
     Public Sub SetSource(sValue As String)
         psSource = sValue
-        psSourcePath = psSource.Substring(0, psSource.LastIndexOf("\"c) + 1)
-        psSourceFile = psSource.Substring(psSource.LastIndexOf("\"c) + 1)
+        psSourcePath = psSource.Substring(0, psSource.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
+        psSourceFile = psSource.Substring(psSource.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
         psSourceFileNoExt = psSourceFile.Substring(0, psSourceFile.LastIndexOf("."))
     End Sub
 
     Public Sub SetTarget()
         ' This swaps everything after the last dot of the full source path. Otherwise
-        ' OutputPath is joined without a separator, so it needs a trailing backslash: D:\Out\
+        ' OutputPath is joined without a separator, so it needs a trailing separator: D:\Out\
         ' + song + . + mp3.
         If Me.poProfile.OutputToSourcePath Then
             Me.psTarget = psSource.Substring(0, psSource.LastIndexOf(".") + 1) & Me.poProfile.TargetExt
         Else
             Me.psTarget = Me.poProfile.OutputPath & Me.psSourceFileNoExt & "." & Me.poProfile.TargetExt
         End If
-        Me.psTargetPath = psTarget.Substring(0, psTarget.LastIndexOf("\"c) + 1)
-        Me.psTargetFile = psTarget.Substring(psTarget.LastIndexOf("\"c) + 1)
+        Me.psTargetPath = psTarget.Substring(0, psTarget.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
+        Me.psTargetFile = psTarget.Substring(psTarget.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
         Me.psTargetFileNoExt = psTargetFile.Substring(0, psTargetFile.LastIndexOf("."))
     End Sub
 

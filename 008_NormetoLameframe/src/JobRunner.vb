@@ -127,6 +127,7 @@ Public Class JobRunner
     Private Sub RunJob(oJob As Lameframe.Job)
         Try
             goLog.StartProc($"JobRunner.RunJob()")
+            Dim iExitCode As Integer
 
             'Create process
             Using oProcess As New Process()
@@ -141,6 +142,9 @@ Public Class JobRunner
                     .CreateNoWindow = True
                     .RedirectStandardOutput = True
                     .RedirectStandardError = True
+                    ' A closed input answers an encoder's overwrite prompt (ffmpeg asks on
+                    ' stdin) with no, instead of waiting on it.
+                    .RedirectStandardInput = True
                 End With
                 oProcess.EnableRaisingEvents = True
                 ' This runs on a pool thread. Encoder messages arrive on stderr, which is
@@ -161,8 +165,8 @@ Public Class JobRunner
                                                                End Select
 
                                                                ' The job still runs until the encoder exits.
-                                                               ' JobSkipped is posted once for each matching line.
-                                                               If sCleanData.Contains("already exists") Then
+                                                               ' JobSkipped is posted for the first matching line only.
+                                                               If sCleanData.Contains("already exists") AndAlso Not oJob.Skipped Then
                                                                    SyncLock (oJob)
                                                                        oJob.Skipped = True
                                                                    End SyncLock
@@ -189,16 +193,22 @@ Public Class JobRunner
                 oProcess.Start()
                 oProcess.BeginOutputReadLine()
                 oProcess.BeginErrorReadLine()
+                oProcess.StandardInput.Close()
 
                 'Wait for the process to exit
                 oProcess.WaitForExit()
+                iExitCode = oProcess.ExitCode
             End Using
 
             goLog.StopProc()
 
             ' WaitForExit() without a timeout also waits for the redirected output handlers,
-            ' so Skipped is final here.
-            If Not oJob.Skipped Then
+            ' so Skipped is final here. An encoder that reports an error by its exit code failed.
+            If Not oJob.Skipped AndAlso iExitCode <> 0 Then
+                poSyncContext.Post(Sub()
+                                       RaiseEvent JobFailed(oJob, New Exception($"{oJob.Profile.EncoderPath} exited with code {iExitCode}"))
+                                   End Sub, Nothing)
+            ElseIf Not oJob.Skipped Then
                 poSyncContext.Post(Sub()
                                        RaiseEvent JobCompleted(oJob)
                                    End Sub, Nothing)

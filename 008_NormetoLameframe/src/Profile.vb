@@ -205,6 +205,24 @@ Public Class Profile
     End Try
   End Function
 
+  ''' <summary>
+  ''' Reads the profile stored under Profiles/sKey, where frmOptions saves it.
+  ''' </summary>
+  Public Shared Function Load(sKey As String) As Profile
+    Dim sPath As String = "Profiles/" & sKey
+    ' EncoderWindowStyle defaults to 1, which is ProcessWindowStyle.Hidden. A non-numeric
+    ' ImageIndex makes Convert.ToInt32 throw, and frmMain.LoadProfiles then leaves the remaining
+    ' profiles unloaded.
+    Return New Profile With {
+      .CommandLine = Registry.GetKey("CommandLine", "", sPath, BaseKeys.CurrentUser), .EncoderPath = Registry.GetKey("EncoderPath", "", sPath, BaseKeys.CurrentUser),
+      .EncoderWindowStyle = CType(Registry.GetKeyI("EncoderWindowStyle", 1, sPath, BaseKeys.CurrentUser), System.Diagnostics.ProcessWindowStyle),
+      .ImageIndex = Convert.ToInt32(Registry.GetKey("ImageIndex", "0", sPath, BaseKeys.CurrentUser)), .Key = sKey,
+      .Name = Registry.GetKey("Name", "", sPath, BaseKeys.CurrentUser), .OutputPath = Registry.GetKey("OutputPath", "", sPath, BaseKeys.CurrentUser),
+      .OutputToSourcePath = Registry.GetKeyB("OutputToSourcePath", True, sPath, BaseKeys.CurrentUser), .SourceExt = Registry.GetKey("SourceExt", "", sPath, BaseKeys.CurrentUser),
+      .TargetExt = Registry.GetKey("TargetExt", "", sPath, BaseKeys.CurrentUser)
+    }
+  End Function
+
   <DebuggerStepThrough()>
   Public Function ToXML(Optional bTerse As Boolean = False) As String
     Try

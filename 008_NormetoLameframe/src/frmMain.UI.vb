@@ -265,9 +265,9 @@ Partial Public Class frmMain
 		If pbRemoveItems AndAlso pbEncoding Then
 			' Only items finished in the current run are DarkGray. Items finishing later are
 			' removed by JobRunner_JobCompleted.
-			For Each ooItem As ListViewItem In lvItems.Items
-				If ooItem.ForeColor = Color.DarkGray Then
-					ooItem.Remove()
+			For i As Integer = lvItems.Items.Count - 1 To 0 Step -1
+				If lvItems.Items(i).ForeColor = Color.DarkGray Then
+					lvItems.Items(i).Remove()
 				End If
 			Next
 		End If
@@ -289,18 +289,7 @@ Partial Public Class frmMain
 
 			If colProfiles IsNot Nothing AndAlso colProfiles.Count > 0 Then
 				For Each sCurrentKey In colProfiles
-					Dim sPath As String = "Profiles/" & sCurrentKey
-					' EncoderWindowStyle defaults to 1, which is ProcessWindowStyle.Hidden. A
-					' non-numeric ImageIndex makes Convert.ToInt32 throw, and the Catch then
-					' leaves the remaining profiles unloaded.
-					Dim ooProfile As New Profile With {
-						.CommandLine = Registry.GetKey("CommandLine", "", sPath, BaseKeys.CurrentUser), .EncoderPath = Registry.GetKey("EncoderPath", "", sPath, BaseKeys.CurrentUser),
-						.EncoderWindowStyle = CType(Registry.GetKeyI("EncoderWindowStyle", 1, sPath, BaseKeys.CurrentUser), System.Diagnostics.ProcessWindowStyle),
-						.ImageIndex = Convert.ToInt32(Registry.GetKey("ImageIndex", "0", sPath, BaseKeys.CurrentUser)), .Key = sCurrentKey,
-						.Name = Registry.GetKey("Name", "", sPath, BaseKeys.CurrentUser), .OutputPath = Registry.GetKey("OutputPath", "", sPath, BaseKeys.CurrentUser),
-						.OutputToSourcePath = Registry.GetKeyB("OutputToSourcePath", True, sPath, BaseKeys.CurrentUser), .SourceExt = Registry.GetKey("SourceExt", "", sPath, BaseKeys.CurrentUser),
-						.TargetExt = Registry.GetKey("TargetExt", "", sPath, BaseKeys.CurrentUser)
-					}
+					Dim ooProfile As Profile = Profile.Load(sCurrentKey)
 
 					goProfiles.Add(sCurrentKey, ooProfile)
 					Dim ooTSI As ToolStripItem = lstProfiles.DropDownItems.Add(ooProfile.Name)

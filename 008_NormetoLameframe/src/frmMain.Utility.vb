@@ -29,9 +29,9 @@ Partial Public Class frmMain
 						Dim sKey As String = sFile.GetHashCode.ToString.TrimStart("-"c)
 						If Not lvItems.Items.ContainsKey(sKey) Then
 							Dim ooItem As ListViewItem = CType(lvItems.Items.Add(sKey, sFile), ListViewItem)
-							' The Path column keeps the folder with its trailing backslash:
+							' The Path column keeps the folder with its trailing separator:
 							' D:\In\a.wav gives D:\In\.
-							ooItem.SubItems.Add(sFile.Substring(0, sFile.LastIndexOf("\"c) + 1))
+							ooItem.SubItems.Add(sFile.Substring(0, sFile.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1))
 							ooItem = Nothing
 						End If
 					End If
@@ -62,7 +62,7 @@ Partial Public Class frmMain
 				' Every item is reset to WhiteSmoke, so items finished in an earlier run are
 				' encoded again. Selecting item 0 below needs a nonempty list, and Encode is
 				' only enabled when items exist.
-				For Each oItem As ListViewItem In CType(lvItems.Items, ListView.ListViewItemCollection)
+				For Each oItem As ListViewItem In lvItems.Items
 					oItem.ForeColor = Color.WhiteSmoke
 				Next
 				'setup cancel button
@@ -79,7 +79,7 @@ Partial Public Class frmMain
 				CType(lvItems.Items(0), ListViewItem).Selected = True
 				'Build jobs collection
 				Dim ooJobs As New List(Of Job)
-				For Each ooItem As PKListViewItem In CType(lvItems.Items, ListView.ListViewItemCollection)
+				For Each ooItem As PKListViewItem In lvItems.Items
 					If ooItem.ForeColor = Color.WhiteSmoke Then
 						Dim ooJob As New Job(ooItem.ID, ooItem.Text, goProfiles(psCurrentProfileKey))
 						ooJobs.Add(ooJob)

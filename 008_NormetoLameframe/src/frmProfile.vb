@@ -65,7 +65,7 @@ Public Class frmProfile
             goLog.StopProc("", Nothing, ErrorState.None, True)
         Catch ex As Exception
             goLog.StopProc("", ex, ErrorState.None, True)
-            If gbIsIDE() = True Then Stop
+            If gbIsIDE = True Then Stop
         End Try
     End Sub
 
@@ -74,7 +74,7 @@ Public Class frmProfile
         Try
             goLog.StartProc("frmProfile.LoadData()")
             ' The label shows the configured FFmpeg command text and is visible only when the
-            ' encoder path names ffmpeg.exe.
+            ' encoder path names ffmpeg, as for Job, which then puts it before the command line.
             lblFFMPegCmd.Text = goOptions.FFMpegCmd
             If poProfile IsNot Nothing Then
                 SetFormTitle("Edit Profile", poProfile.Name)
@@ -84,8 +84,8 @@ Public Class frmProfile
                     Select Case .ImageIndex
                         Case 0 : imgBlue.BackColor = Color.SteelBlue
                         Case 1 : imgGreen.BackColor = Color.SteelBlue
-                        Case 2 : imgYellow.BackColor = Color.SteelBlue
-                        Case 3 : imgRed.BackColor = Color.SteelBlue
+                        Case 2 : imgRed.BackColor = Color.SteelBlue
+                        Case 3 : imgYellow.BackColor = Color.SteelBlue
                     End Select
 
                     txtSourceExtension.Text = .SourceExt
@@ -115,7 +115,7 @@ Public Class frmProfile
             goLog.StopProc("", Nothing, ErrorState.None, True)
         Catch ex As Exception
             goLog.StopProc("", ex, ErrorState.None, True)
-            If gbIsIDE() = True Then Stop
+            If gbIsIDE = True Then Stop
         End Try
     End Sub
 
@@ -144,7 +144,7 @@ Public Class frmProfile
             goLog.StopProc("", Nothing, ErrorState.None, True)
         Catch ex As Exception
             goLog.StopProc("", ex, ErrorState.None, True)
-            If gbIsIDE() = True Then Stop
+            If gbIsIDE = True Then Stop
         End Try
     End Sub
 
@@ -184,7 +184,7 @@ Public Class frmProfile
             Return bIsDirty
         Catch ex As Exception
             goLog.StopProc("", ex, ErrorState.None, True)
-            If gbIsIDE() = True Then Stop
+            If gbIsIDE = True Then Stop
             Return False
         End Try
     End Function
@@ -213,7 +213,7 @@ Public Class frmProfile
             Return bIsValid
         Catch ex As Exception
             goLog.StopProc("", ex, ErrorState.None, True)
-            If gbIsIDE() = True Then Stop
+            If gbIsIDE = True Then Stop
             Return False
         End Try
     End Function
@@ -232,9 +232,9 @@ Public Class frmProfile
                         .ImageIndex = 0
                     ElseIf imgGreen.BackColor = Color.SteelBlue Then
                         .ImageIndex = 1
-                    ElseIf imgYellow.BackColor = Color.SteelBlue Then
-                        .ImageIndex = 2
                     ElseIf imgRed.BackColor = Color.SteelBlue Then
+                        .ImageIndex = 2
+                    ElseIf imgYellow.BackColor = Color.SteelBlue Then
                         .ImageIndex = 3
                     End If
                     ' An unchecked box stores Hidden, so the encoder runs without a visible
@@ -245,10 +245,10 @@ Public Class frmProfile
                     .EncoderPath = txtEncoderPath.Text.Trim()
                     .CommandLine = txtCommandLine.Text.Trim()
                     .OutputPath = txtOutputPath.Text.Trim()
-                    ' A non-empty folder gets a trailing backslash, e.g. "C:\Out" becomes
+                    ' A non-empty folder gets a trailing separator, e.g. "C:\Out" becomes
                     ' "C:\Out\". An empty path stays empty.
-                    If .OutputPath.Length > 0 AndAlso .OutputPath.EndsWith("\") = False Then
-                        .OutputPath += "\"
+                    If .OutputPath.Length > 0 AndAlso .OutputPath.EndsWith(IO.Path.DirectorySeparatorChar) = False Then
+                        .OutputPath += IO.Path.DirectorySeparatorChar
                     End If
                     .OutputToSourcePath = chkOutputToSourcePath.Checked
                     Dim oSplitChars As Char() = {" ", "!", "@", "#", "$", "%", "^", "&", "*", "(", ")", "-", "_", "=", "+",
@@ -274,7 +274,7 @@ Public Class frmProfile
             Return bSuccess
         Catch ex As Exception
             goLog.StopProc("", ex, ErrorState.None, True)
-            If gbIsIDE() = True Then Stop
+            If gbIsIDE = True Then Stop
             Return False
         End Try
     End Function
@@ -293,7 +293,7 @@ Public Class frmProfile
             goLog.StopProc(sPath)
         Catch ex As Exception
             goLog.StopProc(, ex)
-            If gbIsIDE() = True Then Stop
+            If gbIsIDE = True Then Stop
         End Try
     End Sub
 
@@ -309,7 +309,7 @@ Public Class frmProfile
             goLog.StopProc(sPath)
         Catch ex As Exception
             goLog.StopProc(, ex)
-            If gbIsIDE() = True Then Stop
+            If gbIsIDE = True Then Stop
         End Try
     End Sub
 
@@ -333,7 +333,7 @@ Public Class frmProfile
                 goLog.StopProc("", Nothing, ErrorState.None, True)
             Catch ex As Exception
                 goLog.StopProc("", ex, ErrorState.None, True)
-                If gbIsIDE() = True Then Stop
+                If gbIsIDE = True Then Stop
             End Try
         End If
     End Sub
@@ -359,7 +359,7 @@ Public Class frmProfile
             goLog.StopProc("", Nothing, ErrorState.None, True)
         Catch ex As Exception
             goLog.StopProc("", ex, ErrorState.None, True)
-            If gbIsIDE() = True Then Stop
+            If gbIsIDE = True Then Stop
         End Try
     End Sub
 
@@ -373,7 +373,7 @@ Public Class frmProfile
             goLog.StopProc("", Nothing, ErrorState.None, True)
         Catch ex As Exception
             goLog.StopProc("", ex, ErrorState.None, True)
-            If gbIsIDE() = True Then Stop
+            If gbIsIDE = True Then Stop
         End Try
     End Sub
 
@@ -422,7 +422,7 @@ Public Class frmProfile
     End Sub
 
     Private Sub txtEncoderPath_TextChanged(sender As Object, e As EventArgs) Handles txtEncoderPath.TextChanged
-        If txtEncoderPath.Text.ToLower.Contains("ffmpeg.exe") = True Then
+        If txtEncoderPath.Text.ToLower.Contains("ffmpeg") = True Then
             ' The label goes where the command line box originally started, and the box is shifted
             ' right of it. The box keeps its original right edge. For example, with the box at X
             ' 124 and width 479 (right edge 603), and an 18-wide label with a right margin of 3,

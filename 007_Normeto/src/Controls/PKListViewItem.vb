@@ -105,6 +105,10 @@ Public Class PKListViewItemCollection
 		Return Add(New PKListViewItem With {.Text = sKey, .sID = sKey, .ImageIndex = iImageIndex})
 	End Function
 
+	Public Function Add(sKey As String, sText As String) As PKListViewItem
+		Return Add(New PKListViewItem With {.Text = sText, .sID = sKey})
+	End Function
+
 	Public Sub AddRange(aItems() As ListViewItem)
 		poItems.AddRange(aItems)
 	End Sub

@@ -95,6 +95,15 @@ Namespace My
                     If goOptions.CommandLine.ContainsKey("PROFILE") AndAlso goOptions.CommandLine.ContainsKey("FILE") Then
                         Dim sProf As String = goOptions.CommandLine.Item("PROFILE")
                         Dim sFile As String = goOptions.CommandLine.Item("FILE")
+                        ' Encodes the file with the stored profile through the job runner, as the
+                        ' Encode button does, then exits without opening the main form. The
+                        ' runner's events arrive on pool threads here.
+                        Threading.SynchronizationContext.SetSynchronizationContext(New Threading.SynchronizationContext)
+                        Dim oDone As New Threading.ManualResetEvent(False)
+                        Dim oJobRunner As New JobRunner
+                        AddHandler oJobRunner.JobsCompleted, Sub() oDone.Set()
+                        oJobRunner.RunJobs(New List(Of Job) From {New Job(0, sFile, Profile.Load(sProf))})
+                        oDone.WaitOne()
                         oStartup.Cancel = True
                     End If
                     goOptions.Telemetry()
