@@ -123,7 +123,7 @@ Module Common
                     .Shortcut = sFullPath
                     .URL = sURL
                     ' The file name of the shortcut. With no path, the title is empty.
-                    .Title = sFullPath.Substring(sFullPath.LastIndexOf("\"c) + 1)
+                    .Title = IO.Path.GetFileName(sFullPath)
                     If (sURL.ToLower().Contains("playlist?")) Then .IsPlaylist = True
                 End With
             Else 'Blank line/URL

@@ -319,9 +319,10 @@ Public Class Options
       psWatchPath = Registry.GetKey("WatchPath", psWatchPath)
       psYTDLPath = Registry.GetKey("YTDLPath", psYTDLPath)
       ' Paths are normalised after reading so callers can append a file name directly, e.g.
-      ' "D:\Video" becomes "D:\Video\". An empty path stays empty and is not turned into "\".
-      If psDownloadPath.Length > 0 AndAlso Not psDownloadPath.EndsWith("\") Then psDownloadPath &= "\"
-      If psWatchPath.Length > 0 AndAlso Not psWatchPath.EndsWith("\") Then psWatchPath &= "\"
+      ' "D:\Video" becomes "D:\Video\" (on Linux "/video" becomes "/video/"). An empty path
+      ' stays empty and is not turned into a bare separator.
+      If psDownloadPath.Length > 0 AndAlso Not psDownloadPath.EndsWith(IO.Path.DirectorySeparatorChar) Then psDownloadPath &= IO.Path.DirectorySeparatorChar
+      If psWatchPath.Length > 0 AndAlso Not psWatchPath.EndsWith(IO.Path.DirectorySeparatorChar) Then psWatchPath &= IO.Path.DirectorySeparatorChar
       psMPCCommandLine = Registry.GetKey("MPCCommandLine", psMPCCommandLine)
       psYTDLCommandLine = Registry.GetKey("YTDLCommandLine", psYTDLCommandLine)
       psYTDLCommandLineR = Registry.GetKey("YTDLCommandLineR", psYTDLCommandLineR)
@@ -367,7 +368,7 @@ Public Class Options
     Try
       goLog.StartProc("Options.Save()")
       ' This only normalises DownloadPath; WatchPath is written exactly as it was set.
-      If psDownloadPath.Length > 0 AndAlso Not psDownloadPath.EndsWith("\") Then psDownloadPath &= "\"
+      If psDownloadPath.Length > 0 AndAlso Not psDownloadPath.EndsWith(IO.Path.DirectorySeparatorChar) Then psDownloadPath &= IO.Path.DirectorySeparatorChar
       Call Registry.SetKeyB("AutoStartWatch", pbAutoStartWatch)
       Call Registry.SetKeyB("WatchDownloads", pbWatchDownloads)
       Call Registry.SetKey("DownloadPath", psDownloadPath)

@@ -329,7 +329,7 @@ Public Class ctlDownload
                     If sTemp.Contains("already been downloaded") Then
                         ' Strip 11 leading and 27 trailing characters, leaving the file name.
                         ' Reporting 100 here treats the file as complete.
-                        psFile = sTemp.Substring(11, sTemp.Length - 11 - 27)
+                        psFile = sTemp.Substring(11, sTemp.Length - 11 - 27).Trim()
                         UpdateStats("", 100, psFile)
                     End If
                 End If
@@ -411,7 +411,7 @@ Public Class ctlDownload
                             Dim oListItem = frmMain.lvHistory.Items.Insert(0, sID, Date.Now.ToString("MM/dd/yyyy"), 0)
                             oListItem.SubItems.Add(sID)
                             oListItem.SubItems.Add(psFile)
-                            oListItem.Tag = psID
+                            oListItem.Tag = sID
                         End If
                     Else
                         peState = States.Finished
@@ -438,6 +438,9 @@ Public Class ctlDownload
                     ' Active counts as success: a process that exits without an ERROR line, a
                     ' cancel or a 100 still ends in Active.
                     Case States.Active, States.Finished
+                        ' A playlist never reaches Finished in UpdateStats, so it is set here, which
+                        ' also lets Clear Downloads remove it.
+                        peState = States.Finished
                         oProgressBar.Color = Color.DarkGreen
                         If Not IsPlaylist Then
                             cmdX.Visible = False
@@ -470,7 +473,7 @@ Public Class ctlDownload
                                                 IO.File.SetCreationTime(sFile, Date.Now)
                                                 IO.File.SetLastWriteTime(sFile, Date.Now)
                                                 IO.File.SetLastAccessTime(sFile, Date.Now)
-                                                psFile = sFile.Substring(sFile.LastIndexOf("\"c) + 1)
+                                                psFile = IO.Path.GetFileName(sFile)
                                                 Exit For
                                             End If
                                         Next
@@ -553,7 +556,11 @@ Public Class ctlDownload
                         ' attached. Group 0 sends the event to every process on that console. The
                         ' 2 second wait blocks the UI thread. The handler is then restored and the
                         ' console released.
-                        If AttachConsole(poProcess.Id) Then
+                        If Environment.OSVersion.Platform <> PlatformID.Win32NT Then
+                            ' There is no console to attach to here, so the process is ended and
+                            ' Exited shows Cancelled.
+                            poProcess.Kill()
+                        ElseIf AttachConsole(poProcess.Id) Then
                             SetConsoleCtrlHandler(IntPtr.Zero, True)
                             GenerateConsoleCtrlEvent(CTRL_C_EVENT, 0)
                             System.Threading.Thread.Sleep(2000)

@@ -10,8 +10,8 @@ Public Class frmAddURL : Inherits [Inherits].Forms.FormBase
     Sub New(sURLs As String)
         Call InitializeComponent()
         Dim lURLs As New List(Of String) ' Could have used the SplitOnNewLine extension, but this keeps it in here.
-        ' Lines separated by a bare LF stay joined, and blank lines are dropped.
-        lURLs.AddRange(sURLs.Split(New String() {Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries))
+        ' Lines may end in CRLF or a bare LF, and blank lines are dropped.
+        lURLs.AddRange(sURLs.Split(New String() {vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries))
         For Each sURL In lURLs
             Me.poURL.Add(sURL, "")
         Next
@@ -58,7 +58,7 @@ Public Class frmAddURL : Inherits [Inherits].Forms.FormBase
 
             goLog.StopProc() : Exit Sub
         Catch ex As Exception
-            goLog.StopProc(ex:=ex) : If gbIsIDE Then Stop
+            goLog.StopProc(oError:=ex) : If gbIsIDE Then Stop
         End Try
     End Sub
 
@@ -69,7 +69,7 @@ Public Class frmAddURL : Inherits [Inherits].Forms.FormBase
             lURLs = New List(Of String)
             ' In preview mode the box holds parsed IDs, so the sync runs against those IDs, not
             ' the raw text saved in psText.
-            lURLs.AddRange(Me.txtAddURL.Text.Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries))
+            lURLs.AddRange(Me.txtAddURL.Text.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries))
             If Me.poURL.Count > 0 Then ' Remove from url list
                 ' Walk backwards so that Remove(i) only shifts entries that have already been
                 ' checked.
@@ -87,7 +87,7 @@ Public Class frmAddURL : Inherits [Inherits].Forms.FormBase
 
             Me.Close() : goLog.StopProc() : Exit Sub
         Catch ex As Exception
-            goLog.StopProc(ex:=ex) : If gbIsIDE Then Stop
+            goLog.StopProc(oError:=ex) : If gbIsIDE Then Stop
         End Try
     End Sub
 
@@ -101,7 +101,7 @@ Public Class frmAddURL : Inherits [Inherits].Forms.FormBase
                     ' Back restores this snapshot, so edits made during preview are lost.
                     Me.psText = Me.txtAddURL.Text
                     lOldIDs = New List(Of String)
-                    lOldIDs.AddRange(Me.txtAddURL.Text.Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries))
+                    lOldIDs.AddRange(Me.txtAddURL.Text.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries))
                     Me.txtAddURL.Text = ""
                     For Each sURL In lOldIDs
                         Me.txtAddURL.Text &= ParseURL(sURL) & vbNewLine
@@ -113,7 +113,7 @@ Public Class frmAddURL : Inherits [Inherits].Forms.FormBase
             End Select
             goLog.StopProc() : Exit Sub
         Catch ex As Exception
-            goLog.StopProc(ex:=ex) : If gbIsIDE Then Stop
+            goLog.StopProc(oError:=ex) : If gbIsIDE Then Stop
         End Try
     End Sub
 
@@ -123,7 +123,7 @@ Public Class frmAddURL : Inherits [Inherits].Forms.FormBase
             ' Cleared so that a caller reading URL after Cancel gets nothing to queue.
             Me.poURL.Clear() : Me.Close() : goLog.StopProc() : Exit Sub
         Catch ex As Exception
-            goLog.StopProc(ex:=ex) : If gbIsIDE Then Stop
+            goLog.StopProc(oError:=ex) : If gbIsIDE Then Stop
         End Try
     End Sub
 

@@ -10,7 +10,7 @@ Public Class frmCreateURL
             ' Output is rebuilt from scratch on every edit. Blank input lines are dropped, while
             ' lines that cannot be parsed still add an empty output line.
             txtOutput.Text = ""
-            For Each s As String In txtAddURL.Text.Split(New String() {Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries)
+            For Each s As String In txtAddURL.Text.Split(New String() {vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
                 txtOutput.Text &= ParseURL(s) & Environment.NewLine
             Next
         Catch ex As Exception

@@ -33,7 +33,7 @@ Partial Public Class frmMain
             goOptions.HasTrayIcon = True
             ' This runs again after Options closes, so a changed MinimizeToTray setting shows or
             ' hides the icon at once.
-            poTray.Visible = Registry.GetKeyB("MinimizeToTray", pbMinimizeToTray, "Main")
+            poTray.Visible = Registry.GetKeyB("MinimizeToTray", pbMinimizeToTray, "Main", BaseKeys.ApplicationForms)
 
             goLog.StopProc()
         Catch ex As Exception

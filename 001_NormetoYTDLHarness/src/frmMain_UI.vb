@@ -104,7 +104,7 @@ Partial Public Class frmMain
                 Try
                     goLog.StartProc("frmMain_UI.lvHistory_KeyUp(Delete)")
 
-                    For Each Item As ListViewItem In lvHistory.SelectedItems
+                    For Each Item As ListViewItem In lvHistory.SelectedItems.Cast(Of ListViewItem).ToList()
                         Dim poLVI As ListViewItem = Item ' <-- mis en place
                         Dim poHistory As History = goHistory.Find(Function(x As History) x.VideoID = poLVI.Tag.ToString)
                         If Not poHistory Is Nothing Then
@@ -349,7 +349,7 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Each non-empty line is Created|VideoID|URL|Title. A line with fewer than four fields, or a
-    ''' date that won't parse, throws and ends the load; lines read before it stay loaded.
+    ''' date that won't parse, is logged and skipped, and the lines after it still load.
     ''' </summary>
     <DebuggerStepThrough()> _
     Private Sub LoadHistory()
@@ -367,8 +367,12 @@ Partial Public Class frmMain
                             sLine = .ReadLine
                             If sLine.Length > 0 Then
                                 sArray = sLine.Split("|"c)
-                                ' Convert.ToDateTime parses the date with the current culture.
-                                goHistory.Add(New History() With {.Created = Convert.ToDateTime(sArray(0)), .VideoID = sArray(1), .URL = sArray(2), .Title = sArray(3)})
+                                Try
+                                    ' Convert.ToDateTime parses the date with the current culture.
+                                    goHistory.Add(New History() With {.Created = Convert.ToDateTime(sArray(0)), .VideoID = sArray(1), .URL = sArray(2), .Title = sArray(3)})
+                                Catch ex As Exception
+                                    goLog.Post("Skipped history line: " & sLine, "", ex)
+                                End Try
                             End If
                         End While
                     End With
@@ -390,7 +394,7 @@ Partial Public Class frmMain
             ' time.
             Using oWriter As New IO.StreamWriter(String.Format("{0}history.data", goOptions.AppPath))
                 For Each poResource As History In goHistory
-                    oWriter.WriteLine(poResource("|"))
+                    oWriter.WriteLine(poResource.Join("|"))
                 Next
             End Using
             goLog.StopProc()
@@ -447,7 +451,7 @@ Partial Public Class frmMain
                 End If
 
                 If Not poLVItemsFileCheckCache Is Nothing Then
-                    For Each lviActual As ListViewItem In lvHistory.Items
+                    For Each lviActual As ListViewItem In lvHistory.Items.Cast(Of ListViewItem).ToList()
                         bFileExists = False
                         For Each sFile As String In poLVItemsFileCheckCache
                             ' Matches case-insensitively on the VideoID column.

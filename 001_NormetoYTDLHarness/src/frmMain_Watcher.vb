@@ -231,14 +231,17 @@ Partial Public Class frmMain
             Try
                 goLog.StartProc(String.Format("frmMain_Watcher.OnRenamed(,{0})", e.OldFullPath))
 
-                ' Only the first history entry whose Title equals the old full path is updated.
+                ' Only the first history entry whose Title equals the old file name is updated.
                 For Each poResource As History In goHistory
-                    If poResource.Title = e.OldFullPath Then
+                    If poResource.Title = e.OldName Then
                         goLog.Post(String.Format("Matched {0}", e.OldFullPath))
-                        poResource.Title = e.FullPath
+                        poResource.Title = e.Name
                         Exit For
                     End If
                 Next
+                ' A finished download renames its .part file to .mp4, which makes the
+                ' missing-file cache stale.
+                poLVItemsFileCheckCache = Nothing
 
                 goLog.StopProc()
             Catch ex As Exception
