@@ -155,7 +155,7 @@ Public Class Game
   ''' </summary>
   ''' <param name="iGameID">ID of the game</param>
   ''' <returns>Game record</returns>
-  Public Function Load(iGameID As Integer) As Boolean
+  Public Overloads Function Load(iGameID As Integer) As Boolean
     Try
       ' IDs of zero or less skip the database and only keep the ID, so Save later inserts the game
       ' as new.
@@ -185,7 +185,7 @@ Public Class Game
   ''' </summary>
   ''' <param name="dtGames">Game records</param>
   ''' <returns>Game record</returns>
-  Public Function Load(dtGames As DataTable) As Boolean
+  Public Overloads Function Load(dtGames As DataTable) As Boolean
     Try
       If dtGames IsNot Nothing AndAlso dtGames.Rows.Count > 0 Then
 
@@ -229,10 +229,31 @@ Public Class Game
 
 
   ''' <summary>
+  ''' Loads game data from one row, which holds the game and one of its players
+  ''' </summary>
+  ''' <param name="drGame">Game record</param>
+  ''' <returns>True if successful</returns>
+  Public Overrides Function Load(drGame As DataRow) As Boolean
+    Dim dtGame As DataTable = drGame.Table.Clone
+    dtGame.ImportRow(drGame)
+    Return Load(dtGame)
+  End Function
+
+
+  ''' <summary>
+  ''' Save a game under the session it already holds
+  ''' </summary>
+  ''' <returns>True if successful</returns>
+  Public Overrides Function Save() As Boolean
+    Return Save(piSessionID)
+  End Function
+
+
+  ''' <summary>
   ''' Save a game
   ''' </summary>
   ''' <returns>True if successful</returns>
-  Public Function Save(iSessionID As Integer) As Boolean
+  Public Overloads Function Save(iSessionID As Integer) As Boolean
     Try
       ' An unsaved game (ID below 1) is always written, even when nothing changed.
       If pbDirty OrElse piID < 1 Then   ' save only if dirty

@@ -40,6 +40,9 @@ Public Class Games
     Public Sub New()
         piTime = 0
     End Sub
+    Public Sub New(ByVal iPlayerID As Integer)
+        Me.New(iPlayerID, 0)
+    End Sub
     Public Sub New(ByVal iPlayerID As Integer, ByVal iSessionID As Integer)
         piTime = 0
         Try
@@ -94,10 +97,13 @@ Public Class Games
                 ' one leaves it unchanged.
                 If oResult > 0 Then oGame.AwardID = oResult
                 Dim iPlayerID As Integer = ToInt(dr("PlayerID").ToString)
+                ' A deleted player is no longer in goPlayers; their games keep an empty dashboard.
+                Dim oPlayer As Player = Nothing
+                If Not goPlayers.TryGetValue(iPlayerID, oPlayer) Then oPlayer = New Player With {.Dashboard = New Dashboard}
                 Dim lRank As New List(Of Integer)
-                lRank.Add(ToInt(goPlayers(iPlayerID).Dashboard.EightBall.Rank.ToString))
-                lRank.Add(ToInt(goPlayers(iPlayerID).Dashboard.NineBall.Rank.ToString))
-                oGame.Players.Add(iPlayerCount, New GamePlayer With {.ID = ToInt("0" & dr("PlayerID").ToString), .Name = If(dr("Name").ToString, ""), .Win = ToInt("0" & dr("Win").ToString), .Score = ToInt("0" & dr("Score").ToString), .AwardID = oResult, .Dashboard = goPlayers(iPlayerID).Dashboard, .Rank = lRank, .ImagePath = goPlayers(iPlayerID).ImagePath})
+                lRank.Add(ToInt(oPlayer.Dashboard.EightBall.Rank.ToString))
+                lRank.Add(ToInt(oPlayer.Dashboard.NineBall.Rank.ToString))
+                oGame.Players.Add(iPlayerCount, New GamePlayer With {.ID = ToInt("0" & dr("PlayerID").ToString), .Name = If(dr("Name").ToString, ""), .Win = ToInt("0" & dr("Win").ToString), .Score = ToInt("0" & dr("Score").ToString), .AwardID = oResult, .Dashboard = oPlayer.Dashboard, .Rank = lRank, .ImagePath = oPlayer.ImagePath})
                 iPlayerCount += 1
             Next
             Return True

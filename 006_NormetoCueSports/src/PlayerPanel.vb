@@ -41,7 +41,7 @@ Public Class PlayerPanel
                     Dim lWidth As Integer = imgPlayerRank.Width
                     Dim lHeight As Integer = imgPlayerRank.Height
                     Dim oBMP As Bitmap = New Bitmap(lWidth, lHeight)
-                    Dim oG As Graphics = Graphics.FromImage(oBMP)
+                    Dim oG As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(oBMP)
                     oG.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
 
                     Select Case peGameType
@@ -90,7 +90,7 @@ Public Class PlayerPanel
             End If
             goLog.StopProc()
         Catch ex As Exception
-            goLog.StopProc(oEx:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE Then Stop
         End Try
     End Sub

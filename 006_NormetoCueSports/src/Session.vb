@@ -230,7 +230,7 @@ Public Class Session : Inherits CollectionItem
     ''' </summary>
     ''' <param name="iSessionID">Session ID to load</param>
     ''' <returns>False on error</returns>
-    Public Function Load(ByVal iSessionID As Integer) As Boolean
+    Public Overloads Function Load(ByVal iSessionID As Integer) As Boolean
         Try
             If iSessionID > 0 Then
                 ' The stored procedure takes the session ID inside an XML parameter, not as a
@@ -257,7 +257,7 @@ Public Class Session : Inherits CollectionItem
     ''' </summary>
     ''' <param name="dtGames">Games of the Session</param>
     ''' <returns>False on error</returns>
-    Public Function Load(ByVal dtGames As DataTable) As Boolean
+    Public Overloads Function Load(ByVal dtGames As DataTable) As Boolean
         Try
             ' The session ID and creation date come from the first row only, so the table must
             ' have at least one row.
@@ -273,6 +273,16 @@ Public Class Session : Inherits CollectionItem
             If gbIsIDE Then Debugger.Break()
             Return False
         End Try
+    End Function
+    ''' <summary>
+    ''' Populates the Session from one row, which holds a game and one of its players
+    ''' </summary>
+    ''' <param name="drGame">Game of the Session</param>
+    ''' <returns>False on error</returns>
+    Public Overrides Function Load(ByVal drGame As DataRow) As Boolean
+        Dim dtGames As DataTable = drGame.Table.Clone
+        dtGames.ImportRow(drGame)
+        Return Load(dtGames)
     End Function
     ''' <summary>
     ''' Append Games to a Session
@@ -408,11 +418,11 @@ Public Class Session : Inherits CollectionItem
     Public ReadOnly Property Players() As List(Of GamePlayer)
         <DebuggerStepThrough()> _
         Get
-            ' Players seen in any game are added to the cached list once each, using List.Contains
-            ' equality. The list is returned itself, not a copy.
+            ' Players seen in any game are added to the cached list once each, matched by player
+            ' ID. The list is returned itself, not a copy.
             For Each oGame As Game In poGames.Values
                 For Each oPlayer As GamePlayer In oGame.Players.Values
-                    If Not poPlayers.Contains(oPlayer) Then
+                    If Not poPlayers.Exists(Function(p) p.ID = oPlayer.ID) Then
                         poPlayers.Add(oPlayer)
                     End If
                 Next

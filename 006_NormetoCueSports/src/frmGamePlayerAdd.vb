@@ -56,7 +56,7 @@ Public Class frmGamePlayerAdd
             goLog.StopProc()
         Catch ex As Exception
             ' Errors are logged and swallowed, leaving the dialog open.
-            goLog.StopProc(ex:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE() Then Debugger.Break()
         End Try
     End Sub
@@ -92,7 +92,7 @@ Public Class frmGamePlayerAdd
 
             goLog.StopProc()
         Catch ex As Exception
-            goLog.StopProc(ex:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE() Then Debugger.Break()
         End Try
     End Sub
@@ -114,7 +114,7 @@ Public Class frmGamePlayerAdd
 
             goLog.StopProc()
         Catch ex As Exception
-            goLog.StopProc(ex:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE() Then Debugger.Break()
         End Try
     End Sub

@@ -214,13 +214,17 @@ Partial Public Class frmGame
     ''' </summary>
     Private Sub txtTeamScore_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles txtTeam1Score.GotFocus, txtTeam2Score.GotFocus
-        cmdSaveScoredGame.Focus()
+        ' Cribbage scores are typed into the boxes themselves.
+        If peGameType <> GameTypes.Cribbage Then cmdSaveScoredGame.Focus()
     End Sub
 
     Private Sub cmdAddPlayers_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles cmdAddPlayers.Click
         ' The dialog receives the current waiting list; players it returns join the queue.
-        Using frm As New frmGamePlayerAdd(pqPlayers.ToList)
+        Dim oCurrentPlayers As List(Of GamePlayer) = pqPlayers.ToList
+        oCurrentPlayers.Add(poPlayer1)
+        oCurrentPlayers.Add(poPlayer2)
+        Using frm As New frmGamePlayerAdd(oCurrentPlayers)
             frm.ShowDialog()
             If frm.DialogResult = Windows.Forms.DialogResult.OK Then
                 pqPlayers.Push(frm.NewPlayers)
@@ -410,7 +414,7 @@ Partial Public Class frmGame
                         ' Rank is indexed by GameTypes - 1.
                         Case GameTypes.EightBall : iRank = poPlayer1.Rank(peGameType - 1)
                         Case GameTypes.NineBall : iRank = poPlayer1.Rank(peGameType - 1)
-                        Case GameTypes.Cribbage : iRank = poPlayer1.Rank(peGameType - 1)
+                        Case GameTypes.Cribbage : iRank = 0 ' no cribbage rank is kept
                         Case Else : iRank = 0
                     End Select
                     ' Above 50 is green, above 30 dark orange, above 0 crimson. A rank of 0 or
@@ -468,7 +472,7 @@ Partial Public Class frmGame
                     oGraphics.SmoothingMode = SmoothingMode.AntiAlias
 
                     ' Same colour and width rules as the seat 1 panel.
-                    iRank = poPlayer2.Rank(peGameType - 1)
+                    iRank = If(peGameType = GameTypes.Cribbage, 0, poPlayer2.Rank(peGameType - 1))
                     Select Case iRank
                         Case Is > 50
                             oFillColor = Color.ForestGreen
@@ -689,23 +693,26 @@ Partial Public Class frmGame
     End Sub
 
     ''' <summary>
-    ''' Score boxes never hold focus, so keys typed while the results panel is up arrive here on the
-    ''' save button. Enter and Space are left alone so they still click it. Any other key replaces
-    ''' the loser's score with one character. Team 2's box is the loser's box when team 1 won,
-    ''' otherwise team 1's. Example: key D5 has KeyValue 53, which gives "5". A key that is not a
-    ''' digit fails the parse and clears the box.
+    ''' Score boxes never hold focus outside cribbage, so keys typed while the results panel is up
+    ''' arrive here on the save button. Enter and Space are left alone so they still click it. Any
+    ''' other key replaces the loser's score with one character, unless the award locked it. Team
+    ''' 2's box is the loser's box when team 1 won, otherwise team 1's. Example: key D5 or NumPad5
+    ''' gives "5". A key that is not a digit fails the parse and clears the box.
     ''' </summary>
     Private Sub cmdSaveScoredGame_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) _
         Handles cmdSaveScoredGame.KeyUp
         Try
             goLog.StartProc(String.Format("frmGame.cmdSaveScoredGame_KeyUp(KeyCode:={0})", e.KeyCode))
             If e.KeyCode <> Keys.Enter AndAlso e.KeyCode <> Keys.Space Then
+                ' Numpad digits give the same character as the digit keys above the letters.
+                Dim sKey As String = If(e.KeyCode >= Keys.NumPad0 AndAlso e.KeyCode <= Keys.NumPad9, CInt(e.KeyCode - Keys.NumPad0).ToString, Convert.ToChar(e.KeyValue).ToString)
                 If piWinningTeam = 1 Then
                     Select Case peGameType
                         ' Nine-ball scores are fixed at 1-0, so no key is written to the box.
                         Case GameTypes.NineBall
                         Case Else
-                            txtTeam2Score.Text = Convert.ToChar(e.KeyValue)
+                            ' A score the award has locked stays as it is.
+                            If txtTeam2Score.Enabled Then txtTeam2Score.Text = sKey
                     End Select
                     If txtTeam2Score.Text.Length = 1 Then
                         Dim iNumValue As Integer = 0
@@ -721,8 +728,7 @@ Partial Public Class frmGame
                             Select Case peAward
                                 Case Awards.GameBallEarly
                                     ' After a game-ball-early award, a loser score above 6 clears
-                                    ' the box and must be typed again. This is checked only when
-                                    ' team 1 won.
+                                    ' the box and must be typed again.
                                     If ToInt(txtTeam2Score.Text) > 6 Then txtTeam2Score.Text = ""
                             End Select
                         Else
@@ -735,7 +741,7 @@ Partial Public Class frmGame
                     Select Case peGameType
                         Case GameTypes.NineBall
                         Case Else
-                            txtTeam1Score.Text = Convert.ToChar(e.KeyValue)
+                            If txtTeam1Score.Enabled Then txtTeam1Score.Text = sKey
                     End Select
                     If txtTeam1Score.Text.Length = 1 Then
                         Dim iNumValue As Integer = 0
@@ -745,6 +751,10 @@ Partial Public Class frmGame
                                     If ToInt(txtTeam1Score.Text) > 7 Then txtTeam1Score.Text = "7"
                                 Case GameTypes.Cribbage
                                     If ToInt(txtTeam1Score.Text) > 7 Then txtTeam1Score.Text = "7"
+                            End Select
+                            Select Case peAward
+                                Case Awards.GameBallEarly
+                                    If ToInt(txtTeam1Score.Text) > 6 Then txtTeam1Score.Text = ""
                             End Select
                         Else
                             txtTeam1Score.Text = ""

@@ -110,6 +110,8 @@ Public Class frmMain
         If gbShutdown Then
             Me.Close()
         Else
+            ' The session's games change the players' records on the dashboard.
+            LoadData()
             Me.FadeIn(0.999!)
         End If
     End Sub
@@ -124,6 +126,8 @@ Public Class frmMain
         If gbShutdown Then
             Me.Close()
         Else
+            ' The session's games change the players' records on the dashboard.
+            LoadData()
             Me.FadeIn(0.999!)
         End If
     End Sub

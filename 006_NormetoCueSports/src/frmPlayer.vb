@@ -126,7 +126,7 @@ Public Class frmPlayer : Inherits Normeto.Inherits.Forms.FormBase
     End Sub
 
     Private Sub LoadData()
-        If poPlayer.ImagePath.Length > 0 Then
+        If poPlayer.ImagePath.Length > 0 AndAlso IO.File.Exists(poPlayer.ImagePath) Then
             ' Image.FromFile keeps the file open while the image is in use.
             imgPlayer.Image = Image.FromFile(poPlayer.ImagePath)
         End If

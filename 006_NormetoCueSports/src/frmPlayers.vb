@@ -7,8 +7,8 @@ Public Class frmPlayers : Inherits Normeto.Inherits.Forms.FormBase
     End Enum
 
     ''' <summary>
-    ''' Set once any add or edit dialog returns OK and never reset, so a single save marks the whole
-    ''' session as saved.
+    ''' Set once any add or edit dialog returns OK, or a player is deleted, and never reset, so a
+    ''' single change marks the whole session as saved.
     ''' </summary>
     Private pbPlayersSaved As Boolean = False
 
@@ -56,6 +56,8 @@ Public Class frmPlayers : Inherits Normeto.Inherits.Forms.FormBase
             For Each item As Normeto.Controls.PKListViewItem In lvPlayers.SelectedItems
                 Common.goDatabase.Parameters.Add("@PlayerID", item.ID)
                 Common.goDatabase.Execute("spDeletePlayer")
+                Common.goPlayers.Remove(item.ID)
+                pbPlayersSaved = True
                 item.Remove()
             Next
 
@@ -64,7 +66,7 @@ Public Class frmPlayers : Inherits Normeto.Inherits.Forms.FormBase
 
     Private Sub frmPlayers_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         If pbPlayersSaved Then
-            ' Reports OK to the caller only when an add or edit dialog was accepted; otherwise the
+            ' Reports OK to the caller only when an add, edit or delete was made; otherwise the
             ' closing result is left as it is.
             Me.DialogResult = DialogResult.OK
         End If

@@ -21,7 +21,7 @@ Public Class frmStartSession : Inherits Normeto.Inherits.Forms.FormBase
             lvList.Sorting = SortOrder.None
             For Each oPlayer As Player In goPlayers.Values
                 ' Skip players already moved to lvSelected so no player shows in both lists.
-                If Not lvSelected.Items.ContainsKey(oPlayer.sID) Then
+                If Not lvSelected.Items.ContainsKey(oPlayer.ID.ToString) Then
                     lvList.Items.Add(oPlayer.ID, oPlayer.Name)
                 End If
             Next

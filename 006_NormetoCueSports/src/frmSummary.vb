@@ -115,7 +115,7 @@ Public Class frmSummary
         Catch ex As Exception
             ' A failure is logged and stops the debugger only under the IDE. The form still opens
             ' with whatever was loaded before the error.
-            Common.goLog.StopProc(ex:=ex)
+            Common.goLog.StopProc(oError:=ex)
             If Common.gbIsIDE Then Stop
         End Try
 
@@ -416,7 +416,7 @@ Public Class frmSummary
             Dim iWidth As Integer = imgRank.Width
             Dim iHeight As Integer = imgRank.Height
             Dim oBitmap As New Bitmap(iWidth, iHeight)
-            Dim oDrawing As Graphics = Graphics.FromImage(oBitmap)
+            Dim oDrawing As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(oBitmap)
             oDrawing.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
 
             Dim iPercent As Integer
@@ -454,7 +454,7 @@ Public Class frmSummary
             Common.goLog.StopProc()
 
         Catch ex As Exception
-            Common.goLog.StopProc(ex:=ex)
+            Common.goLog.StopProc(oError:=ex)
             If Common.gbIsIDE Then Stop
         End Try
 

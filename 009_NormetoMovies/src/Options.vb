@@ -12,6 +12,31 @@ Public Enum MetadataRetention
   TwelveMonths = 3
 End Enum
 
+' HighlightNew setting as frmOptions.3 saves it: the age in which an item counts as new.
+Public Enum HighlightNew
+  None = 0
+  Day = 1
+  Week = 2
+  Month = 3
+End Enum
+
+' The same HighlightNew setting as frmOptions.2 reads it; 3 and 4 both mean a month.
+Public Enum HighLightNewTypes
+  None = 0
+  Year = 1
+  Decade = 2
+  Recent = 3
+  RecentCheck = 4
+End Enum
+
+' MetadataRetention under the names frmOptions.2 lists them.
+Public Enum MetadataRetentionTypes
+  Three = MetadataRetention.ThreeMonths
+  Six = MetadataRetention.SixMonths
+  Nine = MetadataRetention.NineMonths
+  Twelve = MetadataRetention.TwelveMonths
+End Enum
+
 ''' <summary>
 ''' Saved to the registry as an integer, so renumbering these members changes the meaning of
 ''' settings already saved.
@@ -332,7 +357,7 @@ Public Class Options
 
   <DebuggerStepThrough()> Public Overrides Function Load() As Boolean
     Try
-      goLog.StartProc()
+      goLog.StartProc("Options.Load()")
 
       ' Fields are assigned directly here, so the property setters and their pbDirty marking are
       ' bypassed while loading. Each call passes the current field as the fallback, so a missing

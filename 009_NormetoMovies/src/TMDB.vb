@@ -1,4 +1,3 @@
-Imports Normeto.Debugging.DevTools
 Imports System
 Imports System.Data
 Imports System.IO
@@ -17,11 +16,11 @@ Public Class TMDB
     ''' Paths are built by plain concatenation (DataPath &amp; "Search.json"), so the value must end
     ''' with a path separator, or files land beside the folder instead of inside it.
     ''' </summary>
-    Private psDataPath As String = Core.Configuration.Registry.GetKey("DataPath", "", "TMDB", Core.Configuration.BaseKeys.CurrentUser)
-    Private psAPIKey As String = Core.Configuration.Registry.GetKey("APIKey", "", "TMDB", Core.Configuration.BaseKeys.CurrentUser)
-    Private psAPISearchRoot As String = Core.Configuration.Registry.GetKey("APISearchRoot", "https://api.themoviedb.org/3/search/movie?", "TMDB", Core.Configuration.BaseKeys.CurrentUser)
-    Private psAPIMovieRoot As String = Core.Configuration.Registry.GetKey("APIMovieRoot", "https://api.themoviedb.org/3/movie/", "TMDB", Core.Configuration.BaseKeys.CurrentUser)
-    Private psImageRoot As String = Core.Configuration.Registry.GetKey("ImageRoot", "http://image.tmdb.org/t/p/original/", "TMDB", Core.Configuration.BaseKeys.CurrentUser)
+    Private psDataPath As String = Registry.GetKey("DataPath", "", "TMDB", BaseKeys.Application)
+    Private psAPIKey As String = Registry.GetKey("APIKey", "", "TMDB", BaseKeys.Application)
+    Private psAPISearchRoot As String = Registry.GetKey("APISearchRoot", "https://api.themoviedb.org/3/search/movie?", "TMDB", BaseKeys.Application)
+    Private psAPIMovieRoot As String = Registry.GetKey("APIMovieRoot", "https://api.themoviedb.org/3/movie/", "TMDB", BaseKeys.Application)
+    Private psImageRoot As String = Registry.GetKey("ImageRoot", "http://image.tmdb.org/t/p/original/", "TMDB", BaseKeys.Application)
     ''' <summary>
     ''' When set, no network requests are made and only cached files are used.
     ''' </summary>
@@ -253,7 +252,7 @@ Public Class TMDB
                 .Add("@PosterPath", oMovieDetails.PosterPath)
                 .Add("@BackdropPath", oMovieDetails.BackdropPath)
                 .Add("@PosterURL", oMovieDetails.PosterURL)
-                .Add("@BackdropURL ", oMovieDetails.BackdropURL)
+                .Add("@BackdropURL", oMovieDetails.BackdropURL)
             End With
 
             goDatabase.Execute("TMDB.spSaveMovie")
@@ -297,7 +296,7 @@ Public Class TMDB
                 .Add("@PosterPath", ojsonMovieSync.poster_path)
                 .Add("@BackdropPath", ojsonMovieSync.backdrop_path)
                 .Add("@PosterURL", ojsonMovieSync.poster_url)
-                .Add("@BackdropURL ", ojsonMovieSync.backdrop_url)
+                .Add("@BackdropURL", ojsonMovieSync.backdrop_url)
             End With
 
             goDatabase.Execute("TMDB.spSaveMovieByURI")

@@ -133,7 +133,7 @@ Public Class frmCatalog
                 poCatalog.Name = txtName.Text
                 ' A trailing backslash is added only once, e.g. "D:\Films" becomes "D:\Films\" and
                 ' "D:\Films\" stays as it is.
-                poCatalog.URI = txtURI.Text & If(txtURI.Text.EndsWith("\"), "", "\")
+                poCatalog.URI = txtURI.Text & If(txtURI.Text.EndsWith(IO.Path.DirectorySeparatorChar), "", IO.Path.DirectorySeparatorChar)
                 poCatalog.Type = CType(CType(lstTypes.SelectedItem, Normeto.Controls.ListItem).Value, CatalogTypes)
                 poCatalog.ExcludeSubfolders = chkSubfolders.Checked
                 poCatalog.Password = txtPassword.Text

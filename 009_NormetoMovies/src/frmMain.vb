@@ -50,6 +50,14 @@ Public Class frmMain
     ''' stored indexes are not valid during the rebuild.
     ''' </summary>
     Private pbCatalogLoading As Boolean = False
+    ''' <summary>
+    ''' Set once the player's window title reads "null", as it always does under Mono.
+    ''' </summary>
+    Private pbNoWindowTitle As Boolean = False
+    ''' <summary>
+    ''' Which of the two series lists is showing; PlayFile and tmrMPC_Tick act on that one.
+    ''' </summary>
+    Private piSeriesMode As SeriesMode = SeriesMode.Episodes
 
     ''' <summary>
     ''' The values are stored in each context menu item's Tag and cast back in the click handlers.
@@ -399,7 +407,8 @@ Public Class frmMain
                                                                                            .Title = If(oRow.Item("EpisodeTitle").ToString Is Nothing, "", oRow.Item("EpisodeTitle").ToString), _
                                                                                            .URI = oRow.Item("URI").ToString, _
                                                                                            .zOrder = ToInt(If(oRow.Item("EpisodeOrder").ToString Is Nothing, "", oRow.Item("EpisodeOrder").ToString)), _
-                                                                                           .Watched = bEpisodeWatched})
+                                                                                           .Watched = bEpisodeWatched, _
+                                                                                           .Added = If(IsDBNull(oRow.Item("Added")), Nothing, Convert.ToDateTime(oRow.Item("Added")))})
                             iEpisodeCount += 1
                             If bEpisodeWatched Then iEpisodeWatched += 1
                         Next
@@ -670,7 +679,7 @@ Public Class frmMain
 
             Dim lFiles As List(Of String) = SearchFolder(sPath, (If(goOptions.Catalog.ExcludeSubfolders, SearchOption.TopDirectoryOnly, SearchOption.AllDirectories)))
             If goOptions.OtherOrderByDate Then
-                lFiles.Sort()
+                lFiles = lFiles.OrderByDescending(Function(sFile) File.GetLastWriteTime(sFile)).ToList
             Else
                 lFiles.Sort()
             End If
@@ -685,7 +694,7 @@ Public Class frmMain
                 Dim lvItem As ListViewItem = lvOther.Items.Add(sTitle)
                 lvItem.ForeColor = goOptions.TrackColor
                 ' The full path is kept in Tag because the shown text has lost both the root and
-                ' the extension. PlayFile and btnOpenFolder use Tag.
+                ' the extension. PlayFile, btnOpenFolder and the context menu use Tag.
                 lvItem.Tag = lFiles.Item(iFile)
             Next
             lvOther.EndUpdate()
@@ -1395,7 +1404,7 @@ Public Class frmMain
                 End If
                 Select Case eMenu
                     Case ContextMenuItems.OpenFolder
-                        ContextMenuItems_OpenFolder(goOptions.Catalog.URI & lvOther.SelectedItems(0).Text)
+                        ContextMenuItems_OpenFolder(lvOther.SelectedItems(0).Tag.ToString)
 
                     Case ContextMenuItems.CopyTitle
                         Clipboard.Clear()
@@ -1403,7 +1412,7 @@ Public Class frmMain
 
                     Case ContextMenuItems.CopyURI
                         Clipboard.Clear()
-                        Clipboard.SetText(goOptions.Catalog.URI & lvOther.SelectedItems(0).Text)
+                        Clipboard.SetText(lvOther.SelectedItems(0).Tag.ToString)
 
                 End Select
             End If
@@ -1467,10 +1476,33 @@ Public Class frmMain
                     ' the player closing, restores the row colour, clears all playing state and
                     ' brings this form to the front.
                     Using oProc As Process = Process.GetProcessById(piProcessID)
+                        ' Mono still finds a player that has exited; that counts as closed too.
+                        If oProc.HasExited Then Throw New InvalidOperationException("The player has exited.")
                         sTitle = oProc.MainWindowTitle
+                        ' Mono has no window titles on Linux and answers "null".
+                        If sTitle = "null" Then
+                            sTitle = ""
+                            pbNoWindowTitle = True
+                        End If
                     End Using
                 Catch eEx As Exception
                     tmrMPC.Enabled = False
+                    ' Without a window title no change of item is ever seen, so the item still
+                    ' playing when the player exits is marked by the same duration rule.
+                    If pbNoWindowTitle AndAlso goOptions.MarkAsWatched AndAlso psPlayingID <> "0" AndAlso DateTime.Now.Subtract(pdStart).TotalMinutes > goOptions.MarkAsWatchedDuration _
+                        AndAlso (goOptions.Catalog.Type = CatalogTypes.Series OrElse goOptions.Catalog.Type = CatalogTypes.RestrictedSeries) Then
+                        goDatabase.Parameters.Clear()
+                        If piSeriesMode = SeriesMode.Episodes Then
+                            goSeries(goOptions.sSeriesID).Episodes(psPlayingID).Watched = True
+                            goWatchedAdd(CatalogTypes.Series, goSeries(goOptions.sSeriesID).Episodes(psPlayingID).URI)
+                            goDatabase.Parameters.Add("@EpisodeID", psPlayingID)
+                        Else
+                            goSeries(goOptions.sSeriesID).Extras(psPlayingID).Watched = True
+                            goWatchedAdd(3, goSeries(goOptions.sSeriesID).Extras(psPlayingID).URI)
+                            goDatabase.Parameters.Add("@ExtraID", psPlayingID)
+                        End If
+                        goDatabase.Execute("spMarkWatched")
+                    End If
                     If piPlayingIndex >= 0 Then
                         Select Case goOptions.Catalog.Type
                             Case CatalogTypes.Movie, CatalogTypes.RestrictedMovie
@@ -1505,8 +1537,8 @@ Public Class frmMain
                 ' must match the file name part exactly.
                 If sTitle.Length > 0 Then
                     psPlayingFile = sTitle.Remove(sTitle.Length - 4)
-                    ' Only the part after the last backslash is kept.
-                    If psPlayingFile.Contains("\") Then psPlayingFile = psPlayingFile.Substring(psPlayingFile.LastIndexOf("\"c) + 1)
+                    ' Only the part after the last backslash or slash is kept.
+                    psPlayingFile = psPlayingFile.Substring(psPlayingFile.Replace("\"c, "/"c).LastIndexOf("/"c) + 1)
                     If goOptions.Catalog.Type = CatalogTypes.Series OrElse goOptions.Catalog.Type = CatalogTypes.RestrictedSeries Then
                         ' For "Show - S01E02 - Pilot", episodes keep the text after the last "- ",
                         ' giving "Pilot". Extras keep the text after the first "- ", giving
@@ -1596,7 +1628,7 @@ Public Class frmMain
                                                 goWatchedAdd(3, goSeries(goOptions.sSeriesID).Extras(psOldPlayingID).URI)
 
                                                 goDatabase.Parameters.Clear()
-                                                goDatabase.Parameters.Add("@ExtrasID", psOldPlayingID)
+                                                goDatabase.Parameters.Add("@ExtraID", psOldPlayingID)
                                                 goDatabase.Execute("spMarkWatched")
                                                 If goOptions.ShowWatched Then
                                                     lvExtras.Items(piOldPlayingIndex).ForeColor = goOptions.PlayedColor
@@ -2299,6 +2331,11 @@ Public Class frmMain
                 Using p As New Process()
                     ' Passing the URL as FileName lets the shell open it with the default browser.
                     p.StartInfo.FileName = sPath
+                    ' Mono can't shell-open a URL; xdg-open hands it to the default browser there.
+                    If Environment.OSVersion.Platform = PlatformID.Unix Then
+                        p.StartInfo.FileName = "xdg-open"
+                        p.StartInfo.Arguments = """" & sPath & """"
+                    End If
                     p.StartInfo.WindowStyle = ProcessWindowStyle.Normal
                     p.Start()
                 End Using

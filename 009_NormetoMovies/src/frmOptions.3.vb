@@ -1,9 +1,7 @@
-Imports normeto.Framework
 Imports System.IO
 Imports System.Text
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Text
-Imports Normeto.Framework.Forms.Options
 Imports Normeto.Controls
 
 Partial Public Class frmOptions
@@ -89,6 +87,7 @@ Partial Public Class frmOptions
                 oOptions.MetadataRetention = CType(CType(lstMetadataRetention.SelectedItem, ListItem).Value, MetadataRetention)
 
                 goOptions.TMDBEnabled = chkEnableTMDB.Checked
+                goOptions.TMDBCacheOnly = chkTMDBCacheOnly.Checked
                 goOptions.TMDBDataPath = txtTMDBCache.Text
                 goOptions.TMDBAPIKey = txtTMDBAPIKey.Text
                 goOptions.TMDBImageRoot = txtTMDBImageRoot.Text
@@ -208,7 +207,7 @@ Partial Public Class frmOptions
                             ' two and two. They are shown as the second pair, then the third, then
                             ' the first four, so "ABCDEFGH" displays as "EF/GH/ABCD". A shorter
                             ' key throws, and the catch ends the load. The raw key stays in Tag
-                            ' for export and delete.
+                            ' for restore, export and delete.
                             lvBackups.Items.Add($"{lsKey.Substring(4, 2)}/{lsKey.Substring(6, 2)}/{lsKey.Substring(0, 4)}").Tag = lsKey
                         Next
 
@@ -250,28 +249,28 @@ Partial Public Class frmOptions
             ' a 2-pixel border on the top and left and a 4-pixel border on the right and bottom.
             roBMP = New Bitmap(48, 48)
             roBrush2 = New SolidBrush(CType(loColorPanel, ColorPanel).TrackColor)
-            Dim roGraphics1 As Graphics = Graphics.FromImage(roBMP)
+            Dim roGraphics1 As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(roBMP)
             roGraphics1.FillRectangle(roBrush, 0, 0, 48, 48)
             roGraphics1.FillRectangle(roBrush2, 2, 2, 42, 42)
             imgDefault.Image = roBMP
 
             roBMP = New Bitmap(48, 48)
             roBrush2 = New SolidBrush(CType(loColorPanel, ColorPanel).PlayedColor)
-            Dim roGraphics2 As Graphics = Graphics.FromImage(roBMP)
+            Dim roGraphics2 As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(roBMP)
             roGraphics2.FillRectangle(roBrush, 0, 0, 48, 48)
             roGraphics2.FillRectangle(roBrush2, 2, 2, 42, 42)
             imgPlayed.Image = roBMP
 
             roBMP = New Bitmap(48, 48)
             roBrush2 = New SolidBrush(CType(loColorPanel, ColorPanel).PlayingColor)
-            Dim roGraphics3 As Graphics = Graphics.FromImage(roBMP)
+            Dim roGraphics3 As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(roBMP)
             roGraphics3.FillRectangle(roBrush, 0, 0, 48, 48)
             roGraphics3.FillRectangle(roBrush2, 2, 2, 42, 42)
             imgPlaying.Image = roBMP
 
             roBMP = New Bitmap(48, 48)
             roBrush2 = New SolidBrush(CType(loColorPanel, ColorPanel).NewColor)
-            Dim roGraphics4 As Graphics = Graphics.FromImage(roBMP)
+            Dim roGraphics4 As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(roBMP)
             roGraphics4.FillRectangle(roBrush, 0, 0, 48, 48)
             roGraphics4.FillRectangle(roBrush2, 2, 2, 42, 42)
             imgNew.Image = roBMP
@@ -316,7 +315,7 @@ Partial Public Class frmOptions
 
                 roBMP = New Bitmap(48, 48)
                 roBrush2 = New SolidBrush(lcColor)
-                Dim roGraphics1 As Graphics = Graphics.FromImage(roBMP)
+                Dim roGraphics1 As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(roBMP)
                 roGraphics1.FillRectangle(roBrush, 0, 0, 48, 48)
                 roGraphics1.FillRectangle(roBrush2, 2, 2, 42, 42)
 
@@ -598,7 +597,7 @@ Partial Public Class frmOptions
             goLog.StartProc("frmOptions.cmdMetadataRestore_Click()")
 
             goDatabase.Parameters.Clear()
-            goDatabase.Parameters.Add("@Key", lvBackups.SelectedItems(0).Text)
+            goDatabase.Parameters.Add("@Key", lvBackups.SelectedItems(0).Tag.ToString)
             ' @Restore = 1 makes the same procedure restore the given key instead of taking a
             ' backup.
             goDatabase.Parameters.Add("@Restore", 1)

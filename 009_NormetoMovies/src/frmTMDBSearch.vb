@@ -140,7 +140,7 @@ Public Class frmTMDBSearch : Inherits Normeto.Inherits.Forms.FormBase
             Search()
             goLog.StopProc()
         Catch oErr As Exception
-            goLog.StopProc(exErr:=oErr)
+            goLog.StopProc(oError:=oErr)
             If gbIsIDE Then Stop
         End Try
     End Sub
@@ -180,7 +180,7 @@ Public Class frmTMDBSearch : Inherits Normeto.Inherits.Forms.FormBase
 
             goLog.StopProc()
         Catch oErr As Exception
-            goLog.StopProc(exErr:=oErr)
+            goLog.StopProc(oError:=oErr)
             If gbIsIDE Then Stop
         End Try
     End Sub
@@ -193,7 +193,7 @@ Public Class frmTMDBSearch : Inherits Normeto.Inherits.Forms.FormBase
                 Return New Bitmap(oImage)
             End Using
         Catch oErr As Exception
-            goLog.StartStopProc("frmTMDBSearch.GetCopyImage()", exErr:=oErr)
+            goLog.StartStopProc("frmTMDBSearch.GetCopyImage()", oError:=oErr)
             If gbIsIDE Then Stop
             Return Nothing
         End Try
@@ -230,7 +230,7 @@ Public Class frmTMDBSearch : Inherits Normeto.Inherits.Forms.FormBase
             goLog.StopProc()
             Me.Close()
         Catch oErr As Exception
-            goLog.StopProc(exErr:=oErr)
+            goLog.StopProc(oError:=oErr)
             If gbIsIDE Then Stop
         End Try
     End Sub
@@ -245,12 +245,12 @@ Public Class frmTMDBSearch : Inherits Normeto.Inherits.Forms.FormBase
                     End If
                 Next
             Catch oErr As Exception
-                Stop
+                If gbIsIDE Then Stop
             End Try
 
             goLog.StopProc()
         Catch oErr As Exception
-            goLog.StopProc(exErr:=oErr)
+            goLog.StopProc(oError:=oErr)
             If gbIsIDE Then Stop
         End Try
     End Sub
@@ -270,7 +270,7 @@ Public Class frmTMDBSearch : Inherits Normeto.Inherits.Forms.FormBase
             LoadSearch(Await New TMDB().SearchForMovie(psQuery, piYear))
             goLog.StopProc()
         Catch oErr As Exception
-            goLog.StopProc(exErr:=oErr)
+            goLog.StopProc(oError:=oErr)
             If gbIsIDE Then Stop
         End Try
     End Sub

@@ -28,7 +28,7 @@ Module Utilities
                             ' LastIndexOf runs on the full path and still points at the right
                             ' place, because the last backslash lies before the cut. Example:
                             ' "D:\Movies\Alien (1979).mkv" gives "Alien (1979)".
-                            sMovieName = sMovieName.Remove(sMovieName.Length - 4).Substring(sMovieName.LastIndexOf("\"c) + 1)
+                            sMovieName = sMovieName.Remove(sMovieName.Length - 4).Substring(sMovieName.LastIndexOf(Path.DirectorySeparatorChar) + 1)
                             Dim sTitle As String = ""
                             Dim sYear As String = ""
                             ' The last bracket pair is used, so "Heat (Remake) (2001)" gives title
@@ -142,7 +142,7 @@ Module Utilities
                 If aFiles.Count > 0 Then
                     ' With root "D:\TV\" and folder "D:\TV\Show\Season 2", the title is "Show -
                     ' Season 2". A root without a trailing backslash leaves a leading " - ".
-                    Dim sSeriesTitle As String = sFolder.TrimEnd("\"c).Substring(goOptions.Catalog.URI.Length).Replace("\", " - ")
+                    Dim sSeriesTitle As String = sFolder.TrimEnd(Path.DirectorySeparatorChar).Substring(goOptions.Catalog.URI.Length).Replace(Path.DirectorySeparatorChar, " - ")
                     ' This ID is only a key in oCatalog; the saved series gets the ID returned by
                     ' spSaveSeries.
                     Dim oSeries As New Series With {.ID = iSeriesID, .Title = sSeriesTitle}
@@ -151,7 +151,7 @@ Module Utilities
                     For Each sFileName As String In aFiles
                         sFileName = StripUnicode(sFileName)
                         Dim sURI As String = sFileName
-                        sFileName = sFileName.Remove(sFileName.Length - 4).Substring(sFileName.LastIndexOf("\"c) + 1)
+                        sFileName = sFileName.Remove(sFileName.Length - 4).Substring(sFileName.LastIndexOf(Path.DirectorySeparatorChar) + 1)
                         Dim iDash1 As Integer = 0
                         Dim iDash2 As Integer = 0
                         Dim sCode As String = ""
@@ -256,14 +256,14 @@ Module Utilities
                     Next
                     ' Extras are searched in all subfolders and sorted by path. The title is the
                     ' text after the first " - ", and a repeated title is logged and skipped.
-                    If Directory.Exists(sFolder & "\Extras") Then
-                        Dim aExtras As List(Of String) = SearchFolder(sFolder & "\Extras", SearchOption.AllDirectories)
+                    If Directory.Exists(Path.Combine(sFolder, "Extras")) Then
+                        Dim aExtras As List(Of String) = SearchFolder(Path.Combine(sFolder, "Extras"), SearchOption.AllDirectories)
                         If aExtras.Count > 0 Then
                             aExtras.Sort()
                             If oSeries.Extras Is Nothing Then oSeries.Extras = New Dictionary(Of String, Title)
                             For Each sExtraURI As String In aExtras
                                 sExtraURI = StripUnicode(sExtraURI)
-                                Dim sExtraTitle As String = sExtraURI.Remove(sExtraURI.Length - 4).Substring(sExtraURI.LastIndexOf("\"c) + 1)
+                                Dim sExtraTitle As String = sExtraURI.Remove(sExtraURI.Length - 4).Substring(sExtraURI.LastIndexOf(Path.DirectorySeparatorChar) + 1)
                                 If sExtraTitle.Contains("-") Then sExtraTitle = sExtraTitle.Substring(sExtraTitle.IndexOf("-"c) + 2)
                                 Try
                                     oSeries.Extras.Add(sExtraTitle, New Title With {.Name = sExtraTitle, .URI = sExtraURI})
@@ -331,7 +331,7 @@ Module Utilities
             Try
                 goLog.StartProc("Utilities.ImportWatchedList()")
                 Dim aLines As New List(Of String)
-                Dim aTables As String() = {"Movies", "Episodes", "Extras"}
+                Dim aTables As String() = {"Movies", "Episodes", "SeriesExtras"}
                 Dim sSQL As String = ""
                 Dim sLine As String = ""
                 Dim iCount As Integer = 0
@@ -361,7 +361,7 @@ Module Utilities
                                             If sLine.Length > 0 Then
                                                 Dim aParts As String() = sLine.Split("|"c)
                                                 ' aParts(0) is 1, 2 or 3 and picks Movies, Episodes
-                                                ' or Extras. WatchedOn takes the date text from the
+                                                ' or SeriesExtras. WatchedOn takes the date text from the
                                                 ' file.
                                                 sSQL &= String.Format("UPDATE {0} SET Watched=1, WatchedOn={1} WHERE URI={2};", aTables(Convert.ToInt32(aParts(0)) - 1), goDatabase.SQLText(aParts(1)), goDatabase.SQLText(aParts(2)))
                                             End If

@@ -21,7 +21,7 @@ Namespace My
                 gbIsDeveloper = gbIsIDE OrElse goOptions.CommandLine.ContainsKey("DEVELOPER")
 
                 'initialize the logger
-                If Registry.GetKeyB("ApplicationLog") Then
+                If Registry.GetKeyB("ApplicationLog", False, "", BaseKeys.System) Then
 
                     ' A missing Version key, as on a first run, also differs, so the old log is
                     ' archived.
@@ -33,7 +33,7 @@ Namespace My
                     End If
 
                     'setup log options
-                    Select Case Registry.GetKey("ApplicationLogStyle", "Compact").ToUpper
+                    Select Case Registry.GetKey("ApplicationLogStyle", "Compact", "", BaseKeys.System).ToUpper
                         ' ToUpper makes the match case-insensitive; a value outside these cases
                         ' leaves the verbosity unchanged.
                         Case "1", "HTML"
@@ -46,7 +46,7 @@ Namespace My
                     goLog.StartLog("ApplicationEvents.Main()")
 
                     'initialize merged log
-                    If Registry.GetKeyB("ApplicationLogMerge") Then
+                    If Registry.GetKeyB("ApplicationLogMerge", False, "", BaseKeys.System) Then
                         ' Passing goLog merges the core DLL's entries into the application log.
                         Normeto.Debugging.CoreDLL.LogFile.StartLog(gbIsDeveloper, LogVerbosity.Normal,, , goLog)
                     Else
@@ -217,7 +217,7 @@ Namespace My
 
                 goLog.StartProc("ApplicationEvents.TheEnd()")
 
-                Registry.SetKey("LastRun", Date.Now().ToString)
+                Registry.SetKey("LastRun", Date.Now().ToString, "", BaseKeys.System)
                 ' Written on every shutdown, so the first-run branch only repeats until the app
                 ' has closed normally once.
                 Registry.SetKeyB("RunOnce", True)

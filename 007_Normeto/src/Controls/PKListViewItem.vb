@@ -105,6 +105,10 @@ Public Class PKListViewItemCollection
 		Return Add(New PKListViewItem With {.Text = sKey, .sID = sKey, .ImageIndex = iImageIndex})
 	End Function
 
+	Public Function Add(sText As String) As PKListViewItem
+		Return Add(New PKListViewItem With {.Text = sText})
+	End Function
+
 	Public Function Add(sKey As String, sText As String) As PKListViewItem
 		Return Add(New PKListViewItem With {.Text = sText, .sID = sKey})
 	End Function
@@ -140,6 +144,13 @@ Public Class PKListViewItemCollection
 	Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
 		Return poItems.GetEnumerator()
 	End Function
+
+	''' <summary>
+	''' The list's own item collection, for callers that take the untyped one.
+	''' </summary>
+	Public Shared Widening Operator CType(oItems As PKListViewItemCollection) As ListView.ListViewItemCollection
+		Return oItems.poItems
+	End Operator
 End Class
 
 ''' <summary>

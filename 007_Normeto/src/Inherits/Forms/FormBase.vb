@@ -86,9 +86,10 @@ Public Class FormBase
 	End Sub
 
 	''' <summary>
-	''' Animates Opacity up to the target.
+	''' Shows the form if it is hidden and animates Opacity up to the target.
 	''' </summary>
 	Public Sub FadeIn(sTarget As Single)
+		If Not Visible Then Show()
 		For sStep As Single = CSng(Opacity) To sTarget Step 0.1F
 			Opacity = sStep
 			Refresh()
