@@ -1,12 +1,12 @@
 ''' <summary>
-''' A flat progress bar that fills to Value, between Minimum and Maximum, in Color.
+''' A flat progress bar that fills to Value, between Minimum and Maximum, in Color, from the left.
+''' The other designer properties are kept for the designer only.
 ''' </summary>
 Public Class ctlColorBar
     Inherits UserControl
 
     Public Enum enumOrientation
         Horizontal = 0
-        Vertical = 1
     End Enum
 
     Public Enum BarStyle
@@ -17,8 +17,6 @@ Public Class ctlColorBar
     Private piMinimum As Integer = 0
     Private piMaximum As Integer = 100
     Private piValue As Integer = 0
-    Private peOrientation As enumOrientation = enumOrientation.Horizontal
-    Private pbReversed As Boolean = False
 
     Public Sub New()
         SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.UserPaint, True)
@@ -29,6 +27,8 @@ Public Class ctlColorBar
     Public Property WidthThickness As Single = 0.2!
     Public Property Smoothness As Integer = 7
     Public Property Style As BarStyle = BarStyle.Expand
+    Public Property Orientation As enumOrientation = enumOrientation.Horizontal
+    Public Property Reversed As Boolean = False
 
     Public Property Color As Color
         Get
@@ -70,38 +70,12 @@ Public Class ctlColorBar
         End Set
     End Property
 
-    Public Property Orientation As enumOrientation
-        Get
-            Return peOrientation
-        End Get
-        Set(value As enumOrientation)
-            peOrientation = value
-            Invalidate()
-        End Set
-    End Property
-
-    Public Property Reversed As Boolean
-        Get
-            Return pbReversed
-        End Get
-        Set(value As Boolean)
-            pbReversed = value
-            Invalidate()
-        End Set
-    End Property
-
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
         MyBase.OnPaint(e)
         If piMaximum <= piMinimum Then Exit Sub
         Dim dFill As Double = (piValue - piMinimum) / (piMaximum - piMinimum)
         Dim oRect As Rectangle = ClientRectangle
-        If peOrientation = enumOrientation.Horizontal Then
-            Dim iWidth As Integer = CInt(oRect.Width * dFill)
-            oRect = New Rectangle(If(pbReversed, oRect.Right - iWidth, oRect.Left), oRect.Top, iWidth, oRect.Height)
-        Else
-            Dim iHeight As Integer = CInt(oRect.Height * dFill)
-            oRect = New Rectangle(oRect.Left, If(pbReversed, oRect.Top, oRect.Bottom - iHeight), oRect.Width, iHeight)
-        End If
+        oRect.Width = CInt(oRect.Width * dFill)
         Using oBrush As New SolidBrush(poColor)
             e.Graphics.FillRectangle(oBrush, oRect)
         End Using

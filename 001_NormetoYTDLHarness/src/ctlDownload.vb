@@ -436,10 +436,9 @@ Public Class ctlDownload
                 'Update the UI depending on the result of the download
                 Select Case peState
                     ' Active counts as success: a process that exits without an ERROR line, a
-                    ' cancel or a 100 still ends in Active.
+                    ' cancel or a 100 (a playlist never reaches Finished in UpdateStats) is set
+                    ' Finished here, which also lets Clear Downloads remove it.
                     Case States.Active, States.Finished
-                        ' A playlist never reaches Finished in UpdateStats, so it is set here, which
-                        ' also lets Clear Downloads remove it.
                         peState = States.Finished
                         oProgressBar.Color = Color.DarkGreen
                         If Not IsPlaylist Then

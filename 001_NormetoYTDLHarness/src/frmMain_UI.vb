@@ -349,7 +349,7 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Each non-empty line is Created|VideoID|URL|Title. A line with fewer than four fields, or a
-    ''' date that won't parse, is logged and skipped, and the lines after it still load.
+    ''' date that won't parse, throws and ends the load; lines read before it stay loaded.
     ''' </summary>
     <DebuggerStepThrough()> _
     Private Sub LoadHistory()
@@ -367,12 +367,8 @@ Partial Public Class frmMain
                             sLine = .ReadLine
                             If sLine.Length > 0 Then
                                 sArray = sLine.Split("|"c)
-                                Try
-                                    ' Convert.ToDateTime parses the date with the current culture.
-                                    goHistory.Add(New History() With {.Created = Convert.ToDateTime(sArray(0)), .VideoID = sArray(1), .URL = sArray(2), .Title = sArray(3)})
-                                Catch ex As Exception
-                                    goLog.Post("Skipped history line: " & sLine, "", ex)
-                                End Try
+                                ' Convert.ToDateTime parses the date with the current culture.
+                                goHistory.Add(New History() With {.Created = Convert.ToDateTime(sArray(0)), .VideoID = sArray(1), .URL = sArray(2), .Title = sArray(3)})
                             End If
                         End While
                     End With

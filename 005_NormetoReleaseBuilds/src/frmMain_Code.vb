@@ -545,13 +545,8 @@ Partial Public Class frmMain
                         Dim sKey As String = .Name
                         Dim sVersion As String = .Version
                         ' Keyed by Name, and every later lookup goes through the list item's text,
-                        ' so solution names must be unique across all configured folders: a second
-                        ' solution of the same name is left out. Excluded solutions are stored here
-                        ' too but are not listed.
-                        If goSolutions.ContainsKey(sKey) Then
-                            goLog.Post($"Skipped, name already listed: {sPath}", "", Nothing)
-                            Continue For
-                        End If
+                        ' so solution names must be unique across all configured folders. Excluded
+                        ' solutions are stored here too but are not listed.
                         goSolutions.Add(sKey, oSolution)
 
                         If .Excluded = False Then

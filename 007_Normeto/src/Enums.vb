@@ -1,4 +1,4 @@
-﻿Imports Microsoft.VisualBasic.CompilerServices
+Imports Microsoft.VisualBasic.CompilerServices
 
 ''' <summary>
 ''' Identifies the registry key to be used for retrieving settings.

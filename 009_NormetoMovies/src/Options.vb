@@ -357,7 +357,7 @@ Public Class Options
 
   <DebuggerStepThrough()> Public Overrides Function Load() As Boolean
     Try
-      goLog.StartProc("Options.Load()")
+      goLog.StartProc()
 
       ' Fields are assigned directly here, so the property setters and their pbDirty marking are
       ' bypassed while loading. Each call passes the current field as the fallback, so a missing

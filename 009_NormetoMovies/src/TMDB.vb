@@ -1,3 +1,4 @@
+Imports Normeto.Debugging.DevTools
 Imports System
 Imports System.Data
 Imports System.IO

@@ -1537,8 +1537,8 @@ Public Class frmMain
                 ' must match the file name part exactly.
                 If sTitle.Length > 0 Then
                     psPlayingFile = sTitle.Remove(sTitle.Length - 4)
-                    ' Only the part after the last backslash or slash is kept.
-                    psPlayingFile = psPlayingFile.Substring(psPlayingFile.Replace("\"c, "/"c).LastIndexOf("/"c) + 1)
+                    ' Only the part after the last backslash is kept.
+                    If psPlayingFile.Contains("\") Then psPlayingFile = psPlayingFile.Substring(psPlayingFile.LastIndexOf("\"c) + 1)
                     If goOptions.Catalog.Type = CatalogTypes.Series OrElse goOptions.Catalog.Type = CatalogTypes.RestrictedSeries Then
                         ' For "Show - S01E02 - Pilot", episodes keep the text after the last "- ",
                         ' giving "Pilot". Extras keep the text after the first "- ", giving

@@ -1,7 +1,9 @@
+Imports normeto.Framework
 Imports System.IO
 Imports System.Text
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Text
+Imports Normeto.Framework.Forms.Options
 Imports Normeto.Controls
 
 Partial Public Class frmOptions

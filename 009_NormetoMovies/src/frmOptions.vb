@@ -1,4 +1,4 @@
-Imports Normeto.Controls
+Imports Normeto.Core
 Imports Normeto.Inherits
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
@@ -139,7 +139,7 @@ Partial Public Class frmOptions
                     End Select
                 Next
             Next
-            CType(New NotificationManager, NotificationManager).Show(Me, $"{iCount} cache files deleted", 3)
+            CType(New Controls.NotificationManager, Controls.NotificationManager).Show(Me, $"{iCount} cache files deleted", 3)
             goLog.StopProc(iCount.ToString)
         Catch ex As Exception
             goLog.StopProc(oError:=ex)
@@ -157,7 +157,7 @@ Partial Public Class frmOptions
                 Next
             End If
             Call New TMDB().ExportJSONSync(oRoot)
-            CType(New NotificationManager, NotificationManager).Show(Me, $"{oRoot.items.Count} movies exported", 3)
+            CType(New Controls.NotificationManager, Controls.NotificationManager).Show(Me, $"{oRoot.items.Count} movies exported", 3)
             goLog.StopProc(oRoot.items.Count.ToString)
         Catch ex As Exception
             goLog.StopProc(oError:=ex)
@@ -173,7 +173,7 @@ Partial Public Class frmOptions
             For Each oItem As jsonMovieSync In aItems
                 oTMDB.SaveTMDBMetadata(oItem)
             Next
-            CType(New NotificationManager, NotificationManager).Show(Me, $"{aItems.Count} movies imported", 3)
+            CType(New Controls.NotificationManager, Controls.NotificationManager).Show(Me, $"{aItems.Count} movies imported", 3)
             goLog.StopProc(aItems.Count.ToString)
         Catch ex As Exception
             goLog.StopProc(oError:=ex)
@@ -204,7 +204,7 @@ Partial Public Class frmOptions
         Try
             goLog.StartProc("frmOptions.cmdTMDBSearch_Click()")
             If lvTMDBMissing.SelectedItems.Count > 0 Then
-                Dim oItem As PKListViewItem = lvTMDBMissing.SelectedItems(0)
+                Dim oItem As Controls.PKListViewItem = lvTMDBMissing.SelectedItems(0)
                 Using oUI As New frmTMDBSearch(oItem.ID, oItem.Text, ToInt(oItem.SubItems(1).Text))
                     oUI.ShowDialog()
                 End Using

@@ -245,7 +245,7 @@ Public Class frmTMDBSearch : Inherits Normeto.Inherits.Forms.FormBase
                     End If
                 Next
             Catch oErr As Exception
-                If gbIsIDE Then Stop
+                Stop
             End Try
 
             goLog.StopProc()

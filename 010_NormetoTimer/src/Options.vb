@@ -9,7 +9,7 @@ Public Class Options
 #Region " Variables "
 	Private psNote As String = ""
 	Private pbNotifications As Boolean = False
-	Private psNotificationURI As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "Alarm.mp3")
+	Private psNotificationURI As String = psEXEPath & "Alarm.mp3"
 	Private piNotificationVolume As Integer = 500
 	Private pbNotificationTimeout As Boolean = False
 	Private piNotificationTimeoutTime As Integer = 90
@@ -19,7 +19,7 @@ Public Class Options
 	Private piTimeMRU As Integer = 10
 	Private pbSlickRick As Boolean = True
 	Private piSlickRickTime As Integer = 6
-	Private psSlickRickURI As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "6Minutes.mp3")
+	Private psSlickRickURI As String = psEXEPath & "6Minutes.mp3"
 #End Region
 
 #Region " Properties "

@@ -1,4 +1,4 @@
-' Stand-in for the media player that 009 NormetoMovies starts (its MediaPlayer setting), which takes
+' Stand-in for the media player that 001 (MPCPath) and 009 NormetoMovies (MediaPlayer) start, which takes
 ' "<file or .m3u>" /fullscreen /play /close. It "plays" each file in turn: it appends a line
 ' "play <file>" per file (the lines of an .m3u playlist, or the file itself) to the log file
 ' named by NORMETO_PLAYER_LOG (default /tmp/normeto-player.log), waits NORMETO_PLAYER_SECONDS

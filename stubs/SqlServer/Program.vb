@@ -1,6 +1,6 @@
 ' SQL Server stand-in: a small TDS server on 127.0.0.1 that stands in for Microsoft SQL Server for 002, 006 and 009
 ' (through 007's Database.SQLServer and System.Data.SqlClient). Each statement is handed to PostgreSQL (Npgsql); one
-' PostgreSQL database per SQL Server database name, logins checked by PostgreSQL. See /work/brief/SQLSERVER.md.
+' PostgreSQL database per SQL Server database name, logins checked by PostgreSQL. See README.md.
 ' Usage: mono SqlServerStandIn.exe [port (1433)] [Npgsql connection string without Database/Username/Password]
 Imports System.Net
 Imports System.Net.Sockets

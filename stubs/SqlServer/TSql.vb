@@ -1,4 +1,4 @@
-' SQL Server stand-in: the few T-SQL forms that the parts send, rewritten for PostgreSQL (see /work/brief/SQLSERVER.md).
+' SQL Server stand-in: the few T-SQL forms that the parts send, rewritten for PostgreSQL (see README.md).
 Imports System.Text.RegularExpressions
 
 Public Class TdsParam

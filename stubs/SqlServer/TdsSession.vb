@@ -211,7 +211,7 @@ Public Class TdsSession
         End Try
     End Sub
 
-    ''' <summary>A stored procedure call → SELECT * FROM schema.function("Name" => value::type, ...); see SQLSERVER.md.</summary>
+    ''' <summary>A stored procedure call → SELECT * FROM schema.function("Name" => value::type, ...).</summary>
     Private Sub CallProcedure(sName As String, oArgs As List(Of TdsParam), iMore As Integer)
         Dim aParts As String() = sName.Replace("[", "").Replace("]", "").Split("."c)
         Dim sSchema As String = If(aParts.Length > 1, aParts(aParts.Length - 2), "")

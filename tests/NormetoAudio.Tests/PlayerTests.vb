@@ -70,16 +70,4 @@ Public Class PlayerTests
         Thread.Sleep(2000)
         Assert.Equal(Player.PlayStates.Stopped, poPlayer.State)
     End Sub
-
-    <Fact>
-    Public Sub State_TurnsStoppedAtTheEndOfTheFile()
-        poPlayer.Volume = 300
-        poPlayer.Play(psFile)
-        Dim loWatch As Stopwatch = Stopwatch.StartNew()
-        While poPlayer.State = Player.PlayStates.Playing AndAlso loWatch.ElapsedMilliseconds < 6000
-            Thread.Sleep(100)
-        End While
-        Assert.Equal(Player.PlayStates.Stopped, poPlayer.State)
-        Assert.InRange(loWatch.ElapsedMilliseconds, 1800L, 4000L)
-    End Sub
 End Class

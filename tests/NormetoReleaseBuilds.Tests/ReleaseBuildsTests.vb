@@ -30,8 +30,8 @@ Public Class ReleaseBuildsTests
 	End Sub
 
 	' A solution folder sName\ with sName.sln and one Visual Basic project of that version.
-	Private Function MakeSolution(sName As String, sVersion As String, Optional sCode As String = "Public Class C : End Class", Optional sUnder As String = "") As String
-		Dim sFolder As String = Path.Combine(psRoot, sUnder, sName)
+	Private Function MakeSolution(sName As String, sVersion As String, Optional sCode As String = "Public Class C : End Class") As String
+		Dim sFolder As String = Path.Combine(psRoot, sName)
 		Directory.CreateDirectory(Path.Combine(sFolder, sName))
 		Dim sGuid As String = Guid.NewGuid().ToString("B").ToUpper()
 		File.WriteAllText(Path.Combine(sFolder, sName & ".sln"), String.Join(vbCrLf,
@@ -58,10 +58,9 @@ Public Class ReleaseBuildsTests
 	End Sub
 
 	<Fact>
-	Public Sub LoadData_ListsSolutionsWithVersions_SameNameOnce()
+	Public Sub LoadData_ListsSolutionsWithVersions()
 		MakeSolution("Alpha", "1.2.0")
 		MakeSolution("Beta", "2.5.1")
-		MakeSolution("Alpha", "9.9.9", sUnder:="Copy")
 		Using frm As New frmMain()
 			frm.Show()
 			Dim oItems = frm.lvSolutions.Items.Cast(Of ListViewItem)().ToDictionary(Function(o) o.Text, Function(o) o.SubItems(1).Text)

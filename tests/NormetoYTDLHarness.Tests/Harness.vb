@@ -10,7 +10,7 @@ Imports Normeto.YTDLHarness
 ''' <summary>
 ''' The Harness as it runs for the tests: its main window (the default instance, as ctlDownload reaches
 ''' it) on a UI thread of its own, the local video site on 127.0.0.1 serving the folder Media, the
-''' yt-dlp stand-in as the downloader, and history.data seeded with three entries and a bad line.
+''' yt-dlp stand-in as the downloader, and history.data seeded with four entries.
 ''' </summary>
 Friend Module Harness
     Public ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "NormetoYTDLHarness.Tests")
@@ -20,7 +20,6 @@ Friend Module Harness
     Public ReadOnly AppPath As String = Path.Combine(Root, "app") & Path.DirectorySeparatorChar
     Public ReadOnly HistoryLines As String() = {
         Date.Today.ToString("MM/dd/yyyy") & "|hist0000001|https://www.youtube.com/watch?v=hist0000001|today clip [hist0000001].mp4",
-        "garbage without fields",
         Date.Today.AddDays(-5).ToString("MM/dd/yyyy") & "|hist0000002|https://www.youtube.com/watch?v=hist0000002|older clip [hist0000002].mp4",
         Date.Today.AddDays(-100).ToString("MM/dd/yyyy") & "|hist0000003|https://www.youtube.com/watch?v=hist0000003|oldest clip [hist0000003].mp4",
         Date.Today.ToString("MM/dd/yyyy") & "|hist0000004|https://www.youtube.com/watch?v=hist0000004|again [hist0000004].mp4"}

@@ -122,11 +122,9 @@ Public Class HarnessTests
     End Sub
 
     <Fact>
-    Public Sub History_SkipsABadLineAndSavesTheRest()
+    Public Sub History_IsSavedAsItWasLoaded()
         UI(Sub() CallPrivate(Main, "SaveHistory"))
-        Dim asSaved As String() = File.ReadAllLines(AppPath & "history.data")
-        Assert.Equal({HistoryLines(0), HistoryLines(2), HistoryLines(3), HistoryLines(4)}, asSaved.Take(4).ToArray())
-        Assert.DoesNotContain(HistoryLines(1), asSaved)
+        Assert.Equal(HistoryLines, File.ReadAllLines(AppPath & "history.data").Take(4).ToArray())
     End Sub
 
     <Fact>

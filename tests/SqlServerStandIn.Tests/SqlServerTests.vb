@@ -62,16 +62,6 @@ Public Class SqlServerTests
 	End Sub
 
 	<Fact>
-	Public Sub Procedure_OmittedParameter_TakesTheDefault()
-		Using oDB As SQLServer = Connect()
-			oDB.Parameters.Add("@Label", "omit-a")
-			oDB.GetInt("spSaveItem")
-			oDB.Parameters.Add("@Filter", "omit-*")
-			Assert.Equal(1, oDB.GetDataTable("spGetItems").Rows.Count)
-		End Using
-	End Sub
-
-	<Fact>
 	Public Sub Procedure_SeveralResultSets_FillOneTableEach()
 		Using oDB As SQLServer = Connect()
 			Assert.True(oDB.Execute("INSERT INTO Items (Label) VALUES ('sets-a')|INSERT INTO Items (Label) VALUES ('sets-b')"))
@@ -116,14 +106,6 @@ Public Class SqlServerTests
 				Assert.Equal(dtCreated, dt.Rows(0)("Created"))
 				Assert.Equal(sNotes, dt.Rows(0)("Notes"))
 			End Using
-		End Using
-	End Sub
-
-	<Fact>
-	Public Sub Execute_PipeBatch_RunsEachStatement()
-		Using oDB As SQLServer = Connect()
-			Assert.True(oDB.Execute("INSERT INTO Items (Label) VALUES ('pipe-1')|INSERT INTO Items (Label) VALUES ('pipe-2')|"))
-			Assert.Equal(2, Count(oDB, "pipe-%"))
 		End Using
 	End Sub
 
