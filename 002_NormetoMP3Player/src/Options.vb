@@ -512,7 +512,7 @@ Public Class Options
       ' fails into the catch.
       Me.ptBookmarkColor = ColorTranslator.FromHtml(Registry.GetKey("BookmarkColor", "#008000", psCatalogKey))
       Me.ptErrorColor = ColorTranslator.FromHtml(Registry.GetKey("ErrorColor", "#ff0000", psCatalogKey))
-      Me.ptLoopColor = ColorTranslator.FromHtml(Registry.GetKey("Loopcolor", "#0080ff", psCatalogKey))
+      Me.ptLoopColor = ColorTranslator.FromHtml(Registry.GetKey("LoopColor", "#0080ff", psCatalogKey))
       Me.ptNextColor = ColorTranslator.FromHtml(Registry.GetKey("NextColor", "#0080ff", psCatalogKey))
       Me.ptQuickQueueColor = ColorTranslator.FromHtml(Registry.GetKey("QuickQueueColor", "#ff8000", psCatalogKey))
       Me.ptPlayedColor = ColorTranslator.FromHtml(Registry.GetKey("PlayedColor", "#AAAAAA", psCatalogKey))

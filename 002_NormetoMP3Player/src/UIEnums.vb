@@ -22,6 +22,7 @@ Public Class SleepTimerOptions
 		Logoff = 3
 		Shutdown = 4
 		DelSystem32 = 5
+		Fade = 6
 	End Enum
 
 	Public Property Enabled As Boolean = False
@@ -327,7 +328,7 @@ Public Class Track
 	Public Property Index As Int32 = -1
 	Public Property Album As String = ""
 	Public Property Artist As String = ""
-	Public Property Bookmarked As Boolean = True
+	Public Property Bookmarked As Boolean = False
 	Public Property Deleted As Boolean = False
 	Private piDuration As Int32 = 0
 	Private psDurationTime As String = "0:00"

@@ -170,6 +170,10 @@ Public Class frmAdd2Playlist
             ' it.
             chkNavigate.Enabled = Not pbDisableNavigate
 
+            ' The stored playlist only preselects; PlaylistID is set again only by a choice made
+            ' here, so closing the dialog any other way returns -1.
+            piPlaylistID = -1
+
             goLog.StopProc("", Nothing, ErrorState.None, True)
         Catch ex As Exception
             goLog.StopProc("", ex, ErrorState.None, True)

@@ -275,6 +275,21 @@ Public Class frmBookmarks
                         Clipboard.SetText(sList)
                     End If
 
+                Case lvTracksContextMenu.Delete, lvTracksContextMenu.Exclude
+                    DeleteTracks(oCtl = lvTracksContextMenu.Exclude)
+
+                Case lvTracksContextMenu.Add2Playlist
+                    Using f As New frmAdd2Playlist(ViewStates.Default, False) With {.Owner = Me, .StartPosition = FormStartPosition.CenterParent}
+                        f.ShowDialog()
+                        If f.PlaylistID > 0 Then
+                            Dim sb As New Text.StringBuilder
+                            For Each oItem As TrackListViewItem In lvTracks.SelectedItems
+                                sb.Append($"INSERT INTO PlaylistTracks_Map (PlaylistID,TrackID) VALUES ({f.PlaylistID},{oItem.ID});")
+                            Next
+                            goDatabase.Execute(sb.ToString)
+                        End If
+                    End Using
+
                 Case lvTracksContextMenu.OpenFolder
                     Dim oUtil As New Utility
                     ' This option is only offered when exactly one track is selected, so item 0
@@ -290,6 +305,33 @@ Public Class frmBookmarks
         End Try
     End Sub
 #End Region
+
+    ''' <summary>
+    ''' Deletes (or excludes) the selected tracks as frmHistory does: out of both lists, the
+    ''' recycle bin told, and spDeleteTrackEx with the ttDeleteTrack rows.
+    ''' </summary>
+    Private Sub DeleteTracks(ByVal bExclude As Boolean)
+        Dim dt As New DataTable
+        dt.Columns.Add("TrackID", GetType(Integer))
+        dt.Columns.Add("Deleted", GetType(Integer))
+        dt.Columns.Add("Excluded", GetType(Integer))
+
+        For Each oItem As TrackListViewItem In lvTracks.SelectedItems
+            dt.Rows.Add(oItem.ID, 1, If(bExclude, 1, 0))
+            If frmMain.RecycleBin_TrackDeletedHandler IsNot Nothing Then frmMain.RecycleBin_TrackDeletedHandler.Invoke(goTracks.Item(oItem.sID))
+            If frmMain.lvTracks.Items.ContainsKey(oItem.sID) Then frmMain.lvTracks.Items(oItem.sID).Remove()
+            If goTracks.ContainsKey(oItem.sID) Then goTracks.Remove(goTracks.Item(oItem.sID))
+        Next
+        For i As Integer = 0 To goTracks.Count - 1
+            goTracks.Item(i).Index = i
+        Next
+
+        If dt.Rows.Count > 0 Then
+            goDatabase.Parameters.Add("@T", dt, "ttDeleteTrack")
+            goDatabase.Execute("spDeleteTrackEx")
+        End If
+        LoadItems()
+    End Sub
 
 #Region "Form Events..."
     ''' <summary>

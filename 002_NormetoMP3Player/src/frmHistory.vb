@@ -91,7 +91,7 @@ Public Class frmHistory
             goLog.StopProc()
 
         Catch ex As Exception
-            goLog.StopProc(ex:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE Then Debugger.Break()
         Finally
             Me.lvTracks.Focus()
@@ -140,7 +140,7 @@ Public Class frmHistory
             goLog.StopProc()
 
         Catch ex As Exception
-            goLog.StopProc(ex:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE Then Debugger.Break()
         Finally
             Me.Cursor = Cursors.Default
@@ -194,7 +194,8 @@ Public Class frmHistory
                 End If
 
                 ''Remove from other listview & collection.
-                CType(frmMain.lvTracks.Items.Item(IDs), ListViewItem).Remove()
+                If frmMain.lvTracks.Items.ContainsKey(IDs) Then CType(frmMain.lvTracks.Items.Item(IDs), ListViewItem).Remove()
+                If goTracks.ContainsKey(IDs) Then goTracks.Remove(goTracks.Item(IDs))
 
                 ''Remove from this listview.
                 olvi.Remove()
@@ -240,7 +241,7 @@ Public Class frmHistory
             goLog.StopProc()
 
         Catch ex As Exception
-            goLog.StopProc(ex:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE Then Debugger.Break()
         Finally
             Me.Cursor = Cursors.Default
@@ -298,7 +299,7 @@ Public Class frmHistory
             goLog.StopProc()
 
         Catch ex As Exception
-            goLog.StopProc(ex:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE Then Debugger.Break()
         Finally
             Me.Cursor = Cursors.Default
@@ -344,7 +345,7 @@ Public Class frmHistory
             goLog.StopProc()
 
         Catch ex As Exception
-            goLog.StopProc(ex:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE Then Debugger.Break()
         Finally
             Me.Cursor = Cursors.Default
@@ -370,7 +371,7 @@ Public Class frmHistory
 
             goLog.StopProc()
         Catch ex As Exception
-            goLog.StopProc(ex:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE Then Debugger.Break()
         End Try
     End Sub
@@ -394,7 +395,7 @@ Public Class frmHistory
             goLog.StopProc()
 
         Catch ex As Exception
-            goLog.StopProc(ex:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE Then Debugger.Break()
         Finally
             Me.Cursor = Cursors.Default
@@ -420,7 +421,7 @@ Public Class frmHistory
 
             goLog.StopProc()
         Catch ex As Exception
-            goLog.StopProc(ex:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE Then Debugger.Break()
         Finally
             Me.Cursor = Cursors.Default
@@ -440,7 +441,7 @@ Public Class frmHistory
 
                 goLog.StopProc()
             Catch ex As Exception
-                goLog.StopProc(ex:=ex)
+                goLog.StopProc(oError:=ex)
                 If gbIsIDE Then Debugger.Break()
             End Try
         End If
@@ -592,7 +593,7 @@ Public Class frmHistory
 
             goLog.StopProc()
         Catch ex As Exception
-            goLog.StopProc(ex:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE Then Debugger.Break()
         End Try
     End Sub
@@ -616,7 +617,7 @@ Public Class frmHistory
                 goLog.StopProc()
 
             Catch ex As Exception
-                goLog.StopProc(ex:=ex)
+                goLog.StopProc(oError:=ex)
                 If gbIsIDE Then Debugger.Break()
             Finally
                 Me.Cursor = Cursors.Default
@@ -659,7 +660,7 @@ Public Class frmHistory
 
             goLog.StopProc()
         Catch ex As Exception
-            goLog.StopProc(ex:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE Then Debugger.Break()
         End Try
     End Sub
@@ -675,7 +676,7 @@ Public Class frmHistory
             goLog.StopProc()
 
         Catch ex As Exception
-            goLog.StopProc(ex:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE Then Debugger.Break()
         Finally
             Me.Cursor = Cursors.Default
@@ -694,7 +695,7 @@ Public Class frmHistory
 
             goLog.StopProc()
         Catch ex As Exception
-            goLog.StopProc(ex:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE Then Debugger.Break()
         Finally
             Me.Cursor = Cursors.Default
@@ -717,7 +718,7 @@ Public Class frmHistory
 
             goLog.StopProc()
         Catch ex As Exception
-            goLog.StopProc(ex:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE Then Debugger.Break()
         End Try
     End Sub

@@ -34,6 +34,7 @@ Partial Public Class frmMain
         Bookmark
         '-
         Delete
+        AddTracks
     End Enum
 
     ''' <summary>

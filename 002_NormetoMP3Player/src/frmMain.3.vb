@@ -181,7 +181,6 @@ Partial Public Class frmMain
 			Me.Cursor = Cursors.WaitCursor
 
 			Dim loMenuItem As ToolStripItem = DirectCast(sender, ToolStripItem)
-			Dim loCatalog As New Catalog
 			If loMenuItem.Tag IsNot Nothing Then
 				' Integer tags are catalog IDs from BuildCatalogMenu; String tags are the function
 				' names added after the separator.

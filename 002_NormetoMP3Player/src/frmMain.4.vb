@@ -260,7 +260,7 @@ Partial Public Class frmMain
             goOptions.HasTrayIcon = True
             ' Whether the menu is visible comes from the MinimizeToTray registry value, with
             ' pbMinimizeToTray as the default.
-            mnuTrayIcon.Visible = Registry.GetKeyB("MinimizeToTray", pbMinimizeToTray, "Main", BaseKeys.Application)
+            TrayIcon.Visible = Registry.GetKeyB("MinimizeToTray", pbMinimizeToTray, "Main", BaseKeys.Application)
 
             ' Set menu properties
             With mnuTrayIcon
@@ -485,8 +485,8 @@ Partial Public Class frmMain
                         End If
                     Next
 
-                    ' This UPDATE is limited by ArtistID only, with no CatalogID condition.
-                    goDatabase.Execute("UPDATE Tracks SET Played=1, Modified=" & goDatabase.SQLDate(Date.Now.ToString) & " WHERE ArtistID=" & goTracks.PlayingTrack.ArtistID.ToString())
+                    ' Artists are shared by all catalogs, so the UPDATE is limited to this catalog too.
+                    goDatabase.Execute("UPDATE Tracks SET Played=1, Modified=" & goDatabase.SQLDate(Date.Now.ToString) & " WHERE CatalogID=" & goOptions.CatalogID.ToString & " AND ArtistID=" & goTracks.PlayingTrack.ArtistID.ToString())
                     ' Next runs only after the artist's tracks are flagged as played in memory and
                     ' in the database.
                     ControlButtonsClick(ToolbuttonIndexes.Next)
@@ -498,7 +498,7 @@ Partial Public Class frmMain
                         End If
                     Next
 
-                    goDatabase.Execute("UPDATE Tracks SET Played=1, Modified=" & goDatabase.SQLDate(Date.Now.ToString) & " WHERE AlbumID=" & goTracks.PlayingTrack.AlbumID.ToString())
+                    goDatabase.Execute("UPDATE Tracks SET Played=1, Modified=" & goDatabase.SQLDate(Date.Now.ToString) & " WHERE CatalogID=" & goOptions.CatalogID.ToString & " AND AlbumID=" & goTracks.PlayingTrack.AlbumID.ToString())
                     ' Next runs only after the album's tracks are flagged as played in memory and
                     ' in the database.
                     ControlButtonsClick(ToolbuttonIndexes.Next)

@@ -33,13 +33,13 @@ Partial Public Class frmMain
                 If .PlayGroupID <> PlayGroups.None AndAlso .PlayListID <> -1 Then
                     goLog.Post($"Set LastPlaylist{goTracks.PlayGroupID}, {goTracks.PlayListID}, {goOptions.CatalogKey}")
                     goLog.Post($"Set Playlist{goTracks.PlayGroupID}|{goTracks.PlayListID}, ""{lvTracks.Columns(0).Width},{lvTracks.Columns(1).Width},{lvTracks.Columns(2).Width}"", {goOptions.CatalogKey}\ColumnWidths")
-                    SetKeyI($"LastPlaylist{.PlayGroupID}", .PlayListID, goOptions.CatalogKey)
-                    SetKey($"Playlist{.PlayGroupID}{.PlayListID}", $"{lvTracks.Columns(0).Width},{lvTracks.Columns(1).Width},{lvTracks.Columns(2).Width}", goOptions.CatalogKey & "\ColumnWidths")
+                    Registry.SetKeyI($"LastPlaylist{.PlayGroupID}", .PlayListID, goOptions.CatalogKey)
+                    Registry.SetKey($"Playlist{.PlayGroupID}{.PlayListID}", $"{lvTracks.Columns(0).Width},{lvTracks.Columns(1).Width},{lvTracks.Columns(2).Width}", goOptions.CatalogKey & "\ColumnWidths")
                 End If
                 If iPlaylistID = -1 Then
                     ' Falls back to playlist 0 when no last playlist is stored. A stored -1 is
                     ' also mapped to 0.
-                    iPlaylistID = GetKeyI($"LastPlaylist{.PlayGroupID}", 0, goOptions.CatalogKey)
+                    iPlaylistID = Registry.GetKeyI($"LastPlaylist{.PlayGroupID}", 0, goOptions.CatalogKey)
                     If iPlaylistID = -1 Then iPlaylistID = 0
                 End If
                 .PlayListID = iPlaylistID
@@ -130,7 +130,7 @@ Partial Public Class frmMain
             End Using
             ' Reads the same key that was written for the outgoing playlist, now for the new one.
             ' "0,0,0" means nothing has been saved yet.
-            sColWidths = GetKey($"Playlist{goTracks.PlayGroupID}{goTracks.PlayListID}", "0,0,0", goOptions.CatalogKey & "\ColumnWidths")
+            sColWidths = Registry.GetKey($"Playlist{goTracks.PlayGroupID}{goTracks.PlayListID}", "0,0,0", goOptions.CatalogKey & "\ColumnWidths")
             goLog.Post($"Playlist{goTracks.PlayGroupID}|{goTracks.PlayListID}\ColumnWidths", sColWidths)
             If sColWidths.Length = 0 OrElse sColWidths = "0,0,0" Then
                 With lvTracks
@@ -256,7 +256,7 @@ Partial Public Class frmMain
                 ' The first playlist row (index 0) is never deleted.
                 If .SelectedItems.Count > 0 AndAlso .SelectedItems(0).Index > 0 Then
 
-                    Dim iPlaylistID = Convert.ToInt32(.SelectedItems(0).Tag)
+                    Dim iPlaylistID = .SelectedItems(0).ID
                     Dim iIndex As Integer = Convert.ToInt32(.SelectedItems(0).Index)
                     ' After removal, the last valid index is Count - 2. With 5 rows, deleting row
                     ' 4 selects row 3, and deleting row 1 selects row 1.
@@ -292,7 +292,7 @@ Partial Public Class frmMain
                         .Items(If(iIndex >= iMax, iMax, iIndex)).Selected = True
                         ' LoadPlayList first stores the state of the playlist that was showing,
                         ' then loads the newly selected one.
-                        LoadPlayList(Convert.ToInt32(.SelectedItems(0).Tag))
+                        LoadPlayList(.SelectedItems(0).ID)
                     End If
                 End If
             End With
@@ -359,7 +359,8 @@ Partial Public Class frmMain
 
                     oDR = dtTracks.NewRow
                     oDR("TrackID") = sID
-                    oDR("Deleted") = 1
+                    ' Deleted 0 only takes the track out of the open playlist ("remove from playlist only").
+                    oDR("Deleted") = Convert.ToByte(bShift OrElse bExclude)
                     ' Convert.ToByte turns True into 1 and False into 0.
                     oDR("Excluded") = Convert.ToByte(bExclude)
                     dtTracks.Rows.Add(oDR)
@@ -425,6 +426,7 @@ Partial Public Class frmMain
                 ' ttDeleteTrack table type. The database write happens only after the list and
                 ' markers have been updated.
                 goDatabase.Parameters.Add("@T", dtTracks, "ttDeleteTrack")
+                goDatabase.Parameters.Add("@PlaylistID", goTracks.PlayListID)
                 goDatabase.Execute("spDeleteTrackEx")
             End If
             goLog.StopProc()

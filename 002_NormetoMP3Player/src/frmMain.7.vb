@@ -19,7 +19,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Fires when a track is started playing
     ''' </summary>
-    Public Event History_TrackPlayedHandler As History_TrackPlayed
+    Public History_TrackPlayedHandler As History_TrackPlayed
 
 #End Region
 
@@ -109,7 +109,7 @@ Partial Public Class frmMain
                                 goDatabase.Parameters.Add("@CatalogID", goOptions.CatalogID)
                                 goDatabase.Parameters.Add("@TrackID", oTrack.ID)
                                 goDatabase.Execute("spSaveHistory")
-                                RaiseEvent History_TrackPlayedHandler(oTrack)
+                                If History_TrackPlayedHandler IsNot Nothing Then History_TrackPlayedHandler.Invoke(oTrack)
 
                                 ' GetPreviousTrack pops this entry, so pass bAddToHistory
                                 ' False when replaying from history, or the track is pushed
@@ -620,7 +620,7 @@ Partial Public Class frmMain
     ''' Clears Played on every track and in the Tracks table, except missing files. Returns
     ''' False when no track is left to play.
     ''' </summary>
-    Public Function ResetPlayedFlag() As Boolean
+    Public Function ResetPlayedFlag() As Boolean Handles btnResetFlag.Click
         Try
             goLog.StartProc("frmMain_Utility.ResetPlayedFlag()")
             Me.Cursor = Cursors.AppStarting

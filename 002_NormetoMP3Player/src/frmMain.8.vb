@@ -49,7 +49,7 @@ Partial Public Class frmMain
             Dim iFiles As Integer = saFiles.Count
             Dim oRow As DataRow
             Dim iSkipped As Integer
-            Dim oTrack As Audio.Track = Nothing
+            Dim oTrack As Track = Nothing
             Dim bUpdateUI As Boolean
             Dim oRows() As DataRow
             Dim bSkipped As Boolean
@@ -99,18 +99,15 @@ Partial Public Class frmMain
                     ' It is only honoured when the UI is shown and a form was passed.
                     If Not bSupressUI Then If bUpdateUI AndAlso oForm.Cancel Then Exit For
 
-                    ' EndsWith here is case-sensitive, so a name ending in "MP3" or "FLAC" falls
-                    ' to the Else branch and gets a filename-only track. The Else branch never
-                    ' yields Nothing, so "Tag Error" only comes from the tag readers.
-                    If sFilepath.EndsWith("mp3") Then
+                    ' The extension is matched ignoring case. The Else branch never yields Nothing,
+                    ' so "Tag Error" only comes from the tag readers.
+                    If sFilepath.EndsWith("mp3", StringComparison.OrdinalIgnoreCase) Then
                         oTrack = MP3Tag.ReadID3v2Tag(sFilepath)
-                    ElseIf sFilepath.EndsWith("flac") Then
+                    ElseIf sFilepath.EndsWith("flac", StringComparison.OrdinalIgnoreCase) Then
                         oTrack = FLACTag.ReadFLACTag(sFilepath)
                     Else
-                        ' The title is the text after the last backslash, e.g. "C:\Music\a.wav"
-                        ' gives "a.wav". With no backslash, LastIndexOf returns -1 and the whole
-                        ' path becomes the title.
-                        oTrack = New Track With {.Title = sFilepath.Substring(sFilepath.LastIndexOf("\"c) + 1), .FileName = sFilepath}
+                        ' The title is the file name, e.g. "C:\Music\a.wav" gives "a.wav".
+                        oTrack = New Track With {.Title = Path.GetFileName(sFilepath), .FileName = sFilepath}
                     End If
 
                     ' *** Only process if this is a media file
@@ -271,6 +268,9 @@ Partial Public Class frmMain
                             End If
                         End If
 
+                        ' The tracks also go into the playlist they were imported to.
+                        If iPlaylistID > 0 AndAlso Not bSkipped Then sb.Append($"INSERT INTO PlaylistTracks_Map (PlaylistID,TrackID) VALUES ({iPlaylistID},{If(oRows.Length > 0, oRows(0).Item("TrackID"), iTrackID)})|")
+
                         oRows = Nothing
 
                     Else
@@ -298,6 +298,8 @@ Partial Public Class frmMain
                     End If
 
                 Next
+
+                If sb.Length > 0 Then goDatabase.Execute(sb.ToString.TrimEnd("|"c))
 
             Catch ex As Exception
                 If Common.gbIsIDE Then Stop
@@ -416,7 +418,7 @@ Partial Public Class frmMain
     End Sub
 
     <DebuggerStepThrough>
-    Private Sub ExportPlaylist(ByVal oTracks As List(Of Audio.Track), ByVal eMode As ExportMode, Optional ByVal sName As String = "Track Export")
+    Private Sub ExportPlaylist(ByVal oTracks As List(Of Track), ByVal eMode As ExportMode, Optional ByVal sName As String = "Track Export")
 
         Try
 
@@ -433,14 +435,12 @@ Partial Public Class frmMain
 
                 Select Case eMode
                     Case ExportMode.Folder
-                        ' The chosen folder is joined without a separator, so it must already end
-                        ' in a backslash. For example, "D:\Export\" plus "Track Export\" gives
-                        ' "D:\Export\Track Export\".
-                        sFolder &= $"{sName}\"
+                        ' The playlist gets its own folder in the chosen one, e.g. "Export/Track Export".
+                        sFolder = Path.Combine(sFolder, sName)
                         Directory.CreateDirectory(sFolder)
 
-                        For Each oTrack As Audio.Track In oTracks
-                            Dim sTarget As String = sFolder & oTrack.FileName.Substring(oTrack.FileName.LastIndexOf("\") + 1)
+                        For Each oTrack As Track In oTracks
+                            Dim sTarget As String = Path.Combine(sFolder, Path.GetFileName(oTrack.FileName))
                             ' Existing files are never overwritten. Two tracks with the same file
                             ' name in different folders yield a single copy.
                             If Not File.Exists(sTarget) Then
@@ -451,8 +451,8 @@ Partial Public Class frmMain
 
                     Case ExportMode.TextFile
                         ' The text file is overwritten. Each line is Artist|Album|Title|FileName.
-                        Using oFile As New StreamWriter($"{sFolder}{sName}.txt")
-                            For Each oTrack As Audio.Track In oTracks
+                        Using oFile As New StreamWriter(Path.Combine(sFolder, $"{sName}.txt"))
+                            For Each oTrack As Track In oTracks
                                 oFile.WriteLine($"{oTrack.Artist}|{oTrack.Album}|{oTrack.Title}|{oTrack.FileName}")
                             Next
                         End Using

@@ -228,7 +228,7 @@ Partial Public Class frmMain
                 ' Paste is offered only when the clipboard holds file-drop data, such as files
                 ' copied in Explorer. Clipboard access needs the UI (STA) thread, which this
                 ' handler runs on.
-                If Clipboard.GetDataObject().GetDataPresent(DataFormats.FileDrop) Then
+                If Clipboard.ContainsData(DataFormats.FileDrop) Then
                     cmList.Items.Add("&Paste", My.Resources.paste_24x24, AddressOf lvTracksContextMenu_Click).Tag = LVTracksMenuItems.Paste
                 End If
                 cmList.Items.Add("-")
@@ -484,6 +484,13 @@ Partial Public Class frmMain
         Try
             goLog.StartProc("frmMain_ContextMenu.LVTracksMenuItemsCopy()")
 
+            ' The files go to the clipboard as a file drop, which Paste (here or in another
+            ' catalog) imports again.
+            Dim oFiles As New Specialized.StringCollection
+            For Each oItem As TrackListViewItem In lvTracks.SelectedItems
+                oFiles.Add(goTracks(oItem.sID).FileName)
+            Next
+            If oFiles.Count > 0 Then Clipboard.SetFileDropList(oFiles)
 
             goLog.StopProc("", Nothing, ErrorState.None, True)
 

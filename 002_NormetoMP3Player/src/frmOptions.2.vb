@@ -34,7 +34,7 @@ Partial Public Class frmOptions
             goDatabase.Available = e.Result
             goLog.StopProc()
         Catch ex As Exception
-            goLog.StopProc(exception:=ex)
+            goLog.StopProc(oError:=ex)
             ' Breaks into the debugger only when running in the IDE; otherwise the exception is
             ' only logged.
             If gbIsIDE Then Stop
@@ -50,7 +50,7 @@ Partial Public Class frmOptions
             RemoveHandler SQLTested, AddressOf SQLTested_Event
             goLog.StopProc()
         Catch ex As Exception
-            goLog.StopProc(exception:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE Then Stop
         End Try
     End Sub

@@ -66,7 +66,7 @@ Public Class frmProgress
 
             goLog.StopProc()
         Catch ex As Exception
-            goLog.StopProc(exception:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE Then Stop
         End Try
     End Sub
@@ -79,7 +79,7 @@ Public Class frmProgress
         Try
             lvItems.Items.Add(oLVItem)
         Catch ex As Exception
-            goLog.StartStopProc("frmProgress.ProgressUpdatedEvent()", exception:=ex)
+            goLog.StartStopProc("frmProgress.ProgressUpdatedEvent()", oError:=ex)
             If gbIsIDE Then Stop
         End Try
     End Sub
@@ -106,7 +106,7 @@ Public Class frmProgress
 
             goLog.StopProc()
         Catch ex As Exception
-            goLog.StopProc(exception:=ex)
+            goLog.StopProc(oError:=ex)
             If gbIsIDE Then Stop
         End Try
     End Sub
@@ -151,7 +151,7 @@ Public Class frmProgress
             ' Lets the resize and focus change paint before the handler returns.
             My.Application.DoEvents()
         Catch ex As Exception
-            goLog.StartStopProc("frmProgress.btnExpand_Click()", exception:=ex)
+            goLog.StartStopProc("frmProgress.btnExpand_Click()", oError:=ex)
             If gbIsIDE Then Stop
         End Try
     End Sub

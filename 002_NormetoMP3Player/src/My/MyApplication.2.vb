@@ -53,6 +53,7 @@ Namespace My
 						Exit Do
 
 					Else
+						If goDatabase Is Nothing Then goDatabase = New Normeto.Database.SQLServer(goOptions.SQL)
 						CType(goDatabase, Normeto.Database.IDatabase).Available = False
 						End If
 

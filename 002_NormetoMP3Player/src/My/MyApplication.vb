@@ -65,6 +65,9 @@ Namespace My
                         End If
                     End If
 
+                ' With the log off the player is still needed, without a log.
+                If goPlayer Is Nothing Then goPlayer = New Normeto.Audio.Player(Nothing)
+
                 goOptions.Load()
 
                 ' The setup dialog appears on first launch, or when the RUNONCE switch forces it.
@@ -164,7 +167,7 @@ Namespace My
 
                                     For Each dr As DataRow In oDT.Rows
 
-                                        If sKey.ToUpper() = dr("Label").ToString().ToUpper() Then
+                                        If sKey.ToUpper() = dr("Label").ToString().Replace(" ", "").ToUpper() Then
                                             bFound = True
                                             Exit For
                                             End If
