@@ -21,7 +21,7 @@ Public Class SystemVolume
     Public Shared Property Volume As Integer = 100
 
     Public Shared Sub SetVolume(ByVal iVolume As Integer)
-        Volume = Math.Max(0, Math.Min(100, iVolume))
+        Volume = iVolume
     End Sub
 
 End Class

@@ -282,11 +282,11 @@ Public Class frmBookmarks
                     Using f As New frmAdd2Playlist(ViewStates.Default, False) With {.Owner = Me, .StartPosition = FormStartPosition.CenterParent}
                         f.ShowDialog()
                         If f.PlaylistID > 0 Then
-                            Dim sb As New Text.StringBuilder
                             For Each oItem As TrackListViewItem In lvTracks.SelectedItems
-                                sb.Append($"INSERT INTO PlaylistTracks_Map (PlaylistID,TrackID) VALUES ({f.PlaylistID},{oItem.ID});")
+                                goDatabase.Parameters.Add("@PlaylistID", f.PlaylistID)
+                                goDatabase.Parameters.Add("@TrackID", oItem.ID)
+                                goDatabase.Execute("INSERT INTO PlaylistTracks_Map (PlaylistID,TrackID) VALUES (@PlaylistID,@TrackID)")
                             Next
-                            goDatabase.Execute(sb.ToString)
                         End If
                     End Using
 

@@ -295,11 +295,11 @@ Partial Public Class frmMain
                     oForm.ShowDialog()
 
                     If oForm.PlaylistID > 0 Then
-                        Dim oPlaylist As New Text.StringBuilder
                         For Each oItem As TrackListViewItem In lvTracks.SelectedItems
-                            oPlaylist.Append($"INSERT INTO PlaylistTracks_Map (PlaylistID,TrackID) VALUES ({oForm.PlaylistID},{oItem.sID})|")
+                            goDatabase.Parameters.Add("@PlaylistID", oForm.PlaylistID)
+                            goDatabase.Parameters.Add("@TrackID", oItem.ID)
+                            goDatabase.Execute("INSERT INTO PlaylistTracks_Map (PlaylistID,TrackID) VALUES (@PlaylistID,@TrackID)")
                         Next
-                        goDatabase.Execute(oPlaylist.ToString.TrimEnd("|"c))
 
                         If oForm.Navigate Then
                             LoadPlayLists(PlayGroups.Tracks, oForm.PlaylistID)

@@ -258,7 +258,7 @@ Partial Public Class frmMain
 
             ' Set tray icon menu visibility
             goOptions.HasTrayIcon = True
-            ' Whether the menu is visible comes from the MinimizeToTray registry value, with
+            ' Whether the tray icon is visible comes from the MinimizeToTray registry value, with
             ' pbMinimizeToTray as the default.
             TrayIcon.Visible = Registry.GetKeyB("MinimizeToTray", pbMinimizeToTray, "Main", BaseKeys.Application)
 

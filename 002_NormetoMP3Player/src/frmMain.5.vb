@@ -297,7 +297,7 @@ Partial Public Class frmMain
                             ' Each item's key is the row's ID as text, which later lookups by
                             ' iPlayListID.ToString depend on. Genre rows reuse the Tracks image
                             ' index.
-                            With .Add(CInt(oRow(sID & "ID")), oRow!Label.ToString, CInt(If(ePlayGroupID = PlayGroups.Genre, PlayGroups.Tracks, ePlayGroupID)))
+                            With .Add(oRow(sID & "ID").ToString, oRow!Label.ToString, CInt(If(ePlayGroupID = PlayGroups.Genre, PlayGroups.Tracks, ePlayGroupID)))
                                 .ToolTipText = oRow!Label.ToString
 
                                 If Convert.ToInt32(oRow(sID & "ID")) = iPlayListID Then .Selected = True

@@ -269,7 +269,11 @@ Partial Public Class frmMain
                         End If
 
                         ' The tracks also go into the playlist they were imported to.
-                        If iPlaylistID > 0 AndAlso Not bSkipped Then sb.Append($"INSERT INTO PlaylistTracks_Map (PlaylistID,TrackID) VALUES ({iPlaylistID},{If(oRows.Length > 0, oRows(0).Item("TrackID"), iTrackID)})|")
+                        If iPlaylistID > 0 AndAlso Not bSkipped Then
+                            goDatabase.Parameters.Add("@PlaylistID", iPlaylistID)
+                            goDatabase.Parameters.Add("@TrackID", If(oRows.Length > 0, oRows(0).Item("TrackID"), iTrackID))
+                            goDatabase.Execute("INSERT INTO PlaylistTracks_Map (PlaylistID,TrackID) VALUES (@PlaylistID,@TrackID)")
+                        End If
 
                         oRows = Nothing
 
@@ -298,8 +302,6 @@ Partial Public Class frmMain
                     End If
 
                 Next
-
-                If sb.Length > 0 Then goDatabase.Execute(sb.ToString.TrimEnd("|"c))
 
             Catch ex As Exception
                 If Common.gbIsIDE Then Stop

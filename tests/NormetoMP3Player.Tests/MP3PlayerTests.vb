@@ -414,6 +414,25 @@ Public Class MP3PlayerTests
 	End Sub
 
 	<Fact>
+	Public Sub ExportPlaylist_ToTextFile_WritesItsTracks()
+		Import()
+		' The folder is picked in Mono's file dialog (a non-public DialogForm), reached through its owner.
+		Dim oTimer As New Timer With {.Interval = 50}
+		AddHandler oTimer.Tick, Sub()
+									Dim oForm As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "DialogForm" AndAlso f.Visible)
+									If oForm Is Nothing Then Return
+									oTimer.Stop()
+									Dim oDialog As Object = Field(Of Object)(oForm, "owner")
+									Dim eFlags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+									CType(GetType(FileDialog).GetField("fileNameComboBox", eFlags).GetValue(oDialog), ComboBox).Text = Path.Combine(psMusic, "Use this Folder")
+									CType(GetType(FileDialog).GetField("openSaveButton", eFlags).GetValue(oDialog), Button).PerformClick()
+								End Sub
+		oTimer.Start()
+		Run(Main, "ExtrasExportMenuItemCurrentPlaylistToFile")
+		Assert.Equal($"Alpha|First|One|{Path.Combine(psMusic, "a1.mp3")}", File.ReadAllLines(Path.Combine(psMusic, "Track Export.txt"))(0))
+	End Sub
+
+	<Fact>
 	Public Sub SleepTimer_SetInItsDialog_StopsPlaybackWhenItRunsOut()
 		Import()
 		SelectTrack("One")

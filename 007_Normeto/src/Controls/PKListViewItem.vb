@@ -113,6 +113,10 @@ Public Class PKListViewItemCollection
 		Return Add(New PKListViewItem With {.Text = sText, .sID = sKey})
 	End Function
 
+	Public Function Add(sKey As String, sText As String, iImageIndex As Integer) As PKListViewItem
+		Return Add(New PKListViewItem With {.Text = sText, .sID = sKey, .ImageIndex = iImageIndex})
+	End Function
+
 	Public Sub AddRange(aItems() As ListViewItem)
 		poItems.AddRange(aItems)
 	End Sub
