@@ -407,7 +407,7 @@ Public Class ctlDownload
                         ' file name.
                         Dim sID As String = psFile.Substring(psFile.IndexOf("["c) + 1, 11)
                         If Common.goHistory.Find(Function(x) x.VideoID = sID) Is Nothing Then
-                            Common.goHistory.Add(New History With {.VideoID = sID, .URL = psURL, .Title = psFile, .Created = Date.Now})
+                            Common.goHistory.Add(New History With {.VideoID = sID, .URL = Common.ParseURL(sID), .Title = psFile, .Created = Date.Now})
                             Dim oListItem = frmMain.lvHistory.Items.Insert(0, sID, Date.Now.ToString("MM/dd/yyyy"), 0)
                             oListItem.SubItems.Add(sID)
                             oListItem.SubItems.Add(psFile)
@@ -629,7 +629,8 @@ Public Class ctlDownload
     Private Sub Controls_MouseDoubleClick(sender As Object, e As EventArgs) Handles lblTitle.MouseDoubleClick, oProgressBar.MouseDoubleClick, lblStats.MouseDoubleClick, MyBase.MouseDoubleClick
         Select Case peState
             Case States.Finished
-                OpenFile(Nothing, Nothing)
+                ' On the title, bar and stats, DoubleClick has already run OpenFile.
+                If sender Is Me Then OpenFile(Nothing, Nothing)
             Case States.Failed
                 MessageBox.Show(psErrorText)
         End Select

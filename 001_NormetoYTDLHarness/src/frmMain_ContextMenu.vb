@@ -75,7 +75,7 @@ Partial Public Class frmMain
             ' one URL per line.
             Dim sURL As String = ""
             For Each lviActual As ListViewItem In lvHistory.SelectedItems
-                sURL &= ParseURL(lviActual.Tag.ToString()) & Environment.NewLine
+                sURL &= goHistory.Find(Function(x As History) x.VideoID = lviActual.Tag.ToString).URL & Environment.NewLine
             Next
 
             Clipboard.Clear()
@@ -106,7 +106,7 @@ Partial Public Class frmMain
                     ' Only the first selected item is opened. Embedded double quotes are stripped
                     ' before the URL is wrapped in quotes, so it reaches the program as one
                     ' argument.
-                    .Arguments = """" & ParseURL(lvHistory.SelectedItems.Item(0).Tag.ToString()).Replace("""", "") & """"
+                    .Arguments = """" & goHistory.Find(Function(x As History) x.VideoID = lvHistory.SelectedItems.Item(0).Tag.ToString).URL.Replace("""", "") & """"
                     ' With UseShellExecute off, YoutubeURLOpen must be an executable path, not a
                     ' URL or a document.
                     .UseShellExecute = False
@@ -140,7 +140,7 @@ Partial Public Class frmMain
                         If sFile.ToLower.Contains(lviActual.Tag.ToString.ToLower) Then IO.File.Delete(sFile)
                     Next
                     ' The download is queued even when no file matched.
-                    AddControl(BuildControl(ParseURL(lviActual.Tag.ToString())))
+                    AddControl(BuildControl(goHistory.Find(Function(x As History) x.VideoID = lviActual.Tag.ToString).URL))
                 Next
             Else
                 goLog.Post("Path Not Found: " & goOptions.DownloadPath)

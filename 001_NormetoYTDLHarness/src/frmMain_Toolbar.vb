@@ -137,7 +137,7 @@ Partial Public Class frmMain
             Else ' We have a URL
                 ' Without ".exe", the value is handed to the shell, which opens it with the
                 ' default handler.
-                Process.Start(goOptions.YoutubeURL)
+                Utility.OpenWithProgram(goOptions.YoutubeURL)
             End If
 
             goLog.StopProc()

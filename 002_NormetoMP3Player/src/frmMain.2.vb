@@ -268,8 +268,9 @@ Partial Public Class frmMain
             'Components Log
             goLog.StartProc("frmMain_ContextMenu.LVTracksMenuItemsPaste()")
 
-            ' A clipboard without file-list data yields Nothing here, which is passed on as is.
-            ParseFileDrop(CType(Clipboard.GetDataObject.GetData(DataFormats.FileDrop), String()))
+            ' A clipboard without file-list data yields Nothing here, which is passed on as is. The
+            ' list is a String() or, as SetFileDropList leaves it under Mono, a StringCollection.
+            ParseFileDrop(CType(Clipboard.GetDataObject.GetData(DataFormats.FileDrop), IEnumerable)?.Cast(Of String).ToArray)
 
             goLog.StopProc("", Nothing, ErrorState.None, True)
 

@@ -240,8 +240,12 @@ Partial Public Class frmMain
 							End If
 
 						Case "ChangePassword"
+							' Unlock and Change Password go on only when the current password is given.
+							If InputBox("Current password:", loMenuItem.Text) = goOptions.CatalogPassword Then SaveCatalogPassword(InputBox("New password:", loMenuItem.Text))
 						Case "UnlockCatalog"
+							If InputBox("Current password:", loMenuItem.Text) = goOptions.CatalogPassword Then SaveCatalogPassword("")
 						Case "LockCatalog"
+							SaveCatalogPassword(InputBox("Password:", loMenuItem.Text))
 					End Select
 				End If
 			End If
@@ -253,6 +257,17 @@ Partial Public Class frmMain
 		Finally
 			Me.Cursor = Cursors.Default
 		End Try
+	End Sub
+
+	''' <summary>
+	''' Stores the password on the open catalog's row; an empty one unlocks it.
+	''' </summary>
+	Private Sub SaveCatalogPassword(sPassword As String)
+		goOptions.CatalogPassword = sPassword
+		goDatabase.Parameters.Add("@Password", sPassword)
+		goDatabase.Parameters.Add("@CatalogID", goOptions.CatalogID)
+		goDatabase.Execute("UPDATE Catalogs SET Password=@Password WHERE CatalogID=@CatalogID")
+		BuildCatalogMenu(True)
 	End Sub
 
 #End Region

@@ -377,6 +377,13 @@ Partial Public Class frmMain
                 Next
                 lvTracks.EndUpdate()
 
+                ' Tracks above iMark keep their indexes, so only positions from iMark onward
+                ' are renumbered. Deleting rows 3 and 5 of 10 renumbers the remaining tracks
+                ' at 3 through 7. This comes before the new current track is focused by its index.
+                For I As Integer = iMark To goTracks.Count - 1
+                    goTracks.Item(I).Index = I
+                Next
+
                 If sSelectedItems.Contains(goTracks.CurrentTrack.sID & ",") Then
                     If goTracks.Count > 0 Then
                         ' The new current track is the one just before the first deleted row, or
@@ -399,12 +406,6 @@ Partial Public Class frmMain
                 If iSelectCount >= 100 AndAlso RecycleBin_TrackDeletedBulkHandler IsNot Nothing Then RecycleBin_TrackDeletedBulkHandler.Invoke()
 
                 If goTracks.Count > 0 Then
-                    ' Tracks above iMark keep their indexes, so only positions from iMark onward
-                    ' are renumbered. Deleting rows 3 and 5 of 10 renumbers the remaining tracks
-                    ' at 3 through 7.
-                    For I As Integer = iMark To goTracks.Count - 1
-                        goTracks.Item(I).Index = I
-                    Next
                     goTracks.BookmarkCount -= iBookmarkedCount
                     ' Only unplayed tracks reduce the remaining count. Deleting 10 tracks of which
                     ' 4 were played lowers it by 6.

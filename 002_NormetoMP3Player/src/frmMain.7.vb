@@ -109,7 +109,7 @@ Partial Public Class frmMain
                                 goDatabase.Parameters.Add("@CatalogID", goOptions.CatalogID)
                                 goDatabase.Parameters.Add("@TrackID", oTrack.ID)
                                 goDatabase.Execute("spSaveHistory")
-                                If History_TrackPlayedHandler IsNot Nothing Then History_TrackPlayedHandler.Invoke(oTrack)
+                                If History_TrackPlayedHandler IsNot Nothing Then History_TrackPlayedHandler.Invoke(goTracks.Item(wsID))
 
                                 ' GetPreviousTrack pops this entry, so pass bAddToHistory
                                 ' False when replaying from history, or the track is pushed

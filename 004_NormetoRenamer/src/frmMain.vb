@@ -175,9 +175,9 @@ Partial Public Class frmMain
 
             For Each sLine In saFiles
 
-                ' The extension is compared without its period. For a name with no period the
-                ' whole path is compared, and the check below skips that file anyway.
-                If goOptions.ExcludedExtensions.Contains(sLine.Substring(sLine.LastIndexOf("."c) + 1)) Then
+                ' The extension is compared without its period. For a name with no period it is
+                ' empty, and the check below skips that file anyway.
+                If goOptions.ExcludedExtensions.Contains(Path.GetExtension(sLine).TrimStart("."c)) Then
                     Continue For
                 End If
 
@@ -189,7 +189,8 @@ Partial Public Class frmMain
                 End If
 
                 iIndexOfSlash = sLine.LastIndexOf(Path.DirectorySeparatorChar)
-                iIndexOfPeriod = sLine.LastIndexOf("."c)
+                ' The period is looked for in the file's name only, not in its folders.
+                iIndexOfPeriod = sLine.LastIndexOf("."c, sLine.Length - 1, sLine.Length - iIndexOfSlash - 1)
 
                 If (iIndexOfPeriod = -1) Then
                     Continue For

@@ -345,7 +345,7 @@ Public Class frmOptions
             Common.goLog.StartProc("frmOptions.lnkViewSettings_LinkClicked(" & Registry.ConfigFile)
 
             ' Opens the file with whatever application Windows associates with it.
-            Process.Start(Registry.ConfigFile)
+            Utility.OpenWithProgram(Registry.ConfigFile)
 
             Common.goLog.StopProc()
 
@@ -371,7 +371,7 @@ Public Class frmOptions
             Common.goLog.StartProc("frmOptions.lnkViewLog_LinkClicked(" & Common.goLog.LogUNC & ")")
 
             If File.Exists(Common.goLog.LogUNC) Then
-                Process.Start(Common.goLog.LogUNC)
+                Utility.OpenWithProgram(Common.goLog.LogUNC)
             Else
                 ' Throwing sends a missing log through the same Catch logging as any other
                 ' failure.

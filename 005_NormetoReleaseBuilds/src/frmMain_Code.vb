@@ -271,13 +271,9 @@ Partial Public Class frmMain
             If lvSolutions.SelectedItems.Count > 0 Then
                 Dim buffer As String = lvSolutions.SelectedItems(0).Tag.ToString()
                 buffer = Path.GetDirectoryName(buffer)
-                ' Tag holds the full .sln path stored by LoadData. Process.Start opens it with the
-                ' associated application; Mono can't, so xdg-open does it there.
-                If Environment.OSVersion.Platform = PlatformID.Unix Then
-                    Process.Start("xdg-open", $"""{lvSolutions.SelectedItems(0).Tag.ToString().Replace("\"c, "/"c)}""")
-                Else
-                    Process.Start(lvSolutions.SelectedItems(0).Tag.ToString())
-                End If
+                ' Tag holds the full .sln path stored by LoadData. OpenWithProgram opens it with the
+                ' associated application.
+                Utility.OpenWithProgram(lvSolutions.SelectedItems(0).Tag.ToString())
             End If
 
             goLog.StopProc("", Nothing, ErrorState.None, True)
@@ -300,14 +296,15 @@ Partial Public Class frmMain
 
             Using frm As New frmOptions
                 If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    ' The folders are rescanned only when the exclusions changed, before
+                    ' LoadToolbar checks the new list for out-of-date solutions.
+                    If frm.ExcludedItemsChanged Then LoadData()
+
                     ' Margins are reset first because LoadToolbar only widens the left margin of
                     ' the first visible button. Without the reset, a button that was first earlier
                     ' would keep its wider margin.
                     ResetToolbar()
                     LoadToolbar()
-
-                    ' The folders are rescanned only when the exclusions changed.
-                    If frm.ExcludedItemsChanged Then LoadData()
 
                     If goOptions.CenterVersion = True Then
                         lvSolutions.Columns(1).TextAlign = HorizontalAlignment.Center

@@ -45,7 +45,7 @@ Public Class frmMetadata
 		pnlMain.Controls.Clear()
 		If poMetaData IsNot Nothing Then
 			For Each loItem As ListViewItem In poMetaData.Files
-				loItem.Text = loItem.Text.Substring(loItem.Text.LastIndexOf("\"c) + 1)
+				loItem.Text = IO.Path.GetFileName(loItem.Text)
 				Dim lblFile As New Label With {.Name = "lblFile" & lnPromptListViewItemTop.ToString(), .Text = loItem.Text, .Left = 2, .Top = lnPromptTop, .AutoSize = True}
 				AddHandler lblFile.Click, New EventHandler(AddressOf Me.Clicked)
 				pnlMain.Controls.Add(lblFile)
@@ -91,7 +91,8 @@ Public Class frmMetadata
 		Me.Close()
 	End Sub
 	Private Sub pnlMain_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.LostFocus
-		Me.Close()
+		' Closing disposes the form, which raises LostFocus again under Mono: that one is skipped.
+		If Not Me.Disposing Then Me.Close()
 	End Sub
 
 #End Region

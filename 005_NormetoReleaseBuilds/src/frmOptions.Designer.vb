@@ -233,7 +233,6 @@ Partial Class frmOptions
         '
         'cmdSave
         '
-        Me.cmdSave.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.cmdSave.FlatAppearance.BorderSize = 2
         Me.cmdSave.Location = New System.Drawing.Point(17411, 9)
         '

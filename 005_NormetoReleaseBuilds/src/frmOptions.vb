@@ -668,13 +668,8 @@ Public Class frmOptions
   Private Sub lnkViewSettings_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkViewSettings.LinkClicked
     Try
       Common.goLog.StartProc($"frmOptions.lnkViewSettings_LinkClicked({Registry.ConfigFile}")
-      ' Process.Start opens the file with its associated program; Mono can't, so xdg-open does
-      ' it there.
-      If Environment.OSVersion.Platform = PlatformID.Unix Then
-        Process.Start("xdg-open", $"""{Registry.ConfigFile.Replace("\"c, "/"c)}""")
-      Else
-        Process.Start(Registry.ConfigFile)
-      End If
+      ' OpenWithProgram opens the file with its associated program.
+      Utility.OpenWithProgram(Registry.ConfigFile)
       Common.goLog.StopProc()
     Catch ex As Exception
       Common.goLog.StopProc("", ex)
@@ -688,10 +683,8 @@ Public Class frmOptions
       Common.goLog.StartProc("frmOptions.lnkViewLog_LinkClicked(" & Common.goLog.LogUNC & ")")
       ' A missing log is turned into an exception so that it is logged, with its path, by the
       ' catch below.
-      If File.Exists(Common.goLog.LogUNC) AndAlso Environment.OSVersion.Platform = PlatformID.Unix Then
-        Process.Start("xdg-open", $"""{Common.goLog.LogUNC.Replace("\"c, "/"c)}""")
-      ElseIf File.Exists(Common.goLog.LogUNC) Then
-        Process.Start(Common.goLog.LogUNC)
+      If File.Exists(Common.goLog.LogUNC) Then
+        Utility.OpenWithProgram(Common.goLog.LogUNC)
       Else
         Throw New Exception("Could not open log: " & Common.goLog.LogUNC)
       End If

@@ -17,9 +17,9 @@ Public Class frmResumeSession
             .Add("Award", 420)
         End With
 
-        lvSessions.ShowColumnWidths = Normeto.Registry.GetKeyB("LVShowColumnWidths", False, "", Normeto.BaseKeys.Options)
-        lvSessions.ShowID = Normeto.Registry.GetKeyB("LVShowObjectIDs", False, "", Normeto.BaseKeys.Options)
-        lvDetails.ShowColumnWidths = Normeto.Registry.GetKeyB("LVShowColumnWidths", False, "", Normeto.BaseKeys.Options)
+        lvSessions.ShowColumnWidths = Normeto.Registry.GetKeyB("LVShowColumnWidths", False, "", Normeto.BaseKeys.Debug)
+        lvSessions.ShowID = Normeto.Registry.GetKeyB("LVShowObjectIDs", False, "", Normeto.BaseKeys.Debug)
+        lvDetails.ShowColumnWidths = Normeto.Registry.GetKeyB("LVShowColumnWidths", False, "", Normeto.BaseKeys.Debug)
 
         Me.AddSavedListview(lvSessions)
         Me.AddSavedListview(lvDetails)

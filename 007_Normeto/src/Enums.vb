@@ -250,9 +250,9 @@ Namespace Debugging
 		VersionChange = NewVersion
 
 		''' <summary>
-		''' Archives on request, whatever the size or version.
+		''' The version-change archive, as NewVersion.
 		''' </summary>
-		Request
+		Request = NewVersion
 	End Enum
 
 	''' <summary>

@@ -89,7 +89,7 @@ Public Class Update
 			Using oClient As New WebClient
 				oClient.DownloadFile(sURL, sFile)
 			End Using
-			If bRun Then Process.Start(sFile)
+			If bRun Then Utility.OpenWithProgram(sFile)
 			Return sFile
 		Catch ex As Exception
 			If pbLog Then goLog.Post("Update download failed", "", ex)

@@ -81,7 +81,7 @@ Public Class frmAbout
               .SubItems.Add(" v" & aAssembly(1).Split("="c)(1))
             End If
             ' Left-pads the hash code with zeros to eight characters, so 12345 shows as 00012345.
-            .SubItems.Add(New String("0"c, 8 - oAssembly.GetHashCode.ToString.Length) & oAssembly.GetHashCode.ToString)
+            .SubItems.Add(oAssembly.GetHashCode.ToString("00000000"))
 
           End With
 

@@ -58,7 +58,7 @@ Public Class frmErrorDialog : Inherits [Inherits].Forms.FormBase
     Private Sub cmdViewLog_Click(sender As System.Object, e As System.EventArgs) Handles cmdViewLog.Click
 
         'Abhängig von der gewünschen Log-Destination, Request weiterleiten
-        Process.Start(psLogUNC)
+        Utility.OpenWithProgram(psLogUNC)
 
     End Sub
 

@@ -84,7 +84,7 @@ Public Class frmUpdate
             ' identical.
             If cmdDownload.Text = "Open Location" Then
                 Dim oUtility As New Utility
-                oUtility.OpenExplorerToFile(cmdDownload.Tag.ToString)
+                oUtility.OpenExplorerToFile(cmdDownload.Tag.ToString.Replace("\"c, IO.Path.DirectorySeparatorChar))
                 Me.Close()
             Else
                 Me.Cursor = Cursors.WaitCursor

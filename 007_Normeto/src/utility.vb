@@ -81,6 +81,20 @@ Public Class Utility
 #Region "Explorer, File Search"
 
     ''' <summary>
+    ''' Opens a file, folder or link with its associated program, as Process.Start does on Windows; Mono's
+    ''' Process.Start can't, so on Unix xdg-open opens it and msiexec.exe /i runs an .msi.
+    ''' </summary>
+    Public Shared Sub OpenWithProgram(ByVal sPath As String)
+        If Environment.OSVersion.Platform <> PlatformID.Unix Then
+            Process.Start(sPath)
+        ElseIf sPath.EndsWith(".msi", StringComparison.OrdinalIgnoreCase) Then
+            Process.Start("msiexec.exe", $"/i ""{sPath.Replace("\"c, "/"c)}""")
+        Else
+            Process.Start("xdg-open", $"""{sPath.Replace("\"c, "/"c)}""")
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Calls an Explorer instance pointing to the specified file
     ''' </summary>
     ''' <param name="sFilename">path to file</param>

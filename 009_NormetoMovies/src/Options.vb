@@ -369,6 +369,7 @@ Public Class Options
       piMarkAsWatchedDuration = Registry.GetKeyI("MarkAsWatchedDuration", piMarkAsWatchedDuration)
       psMediaPlayer = Registry.GetKey("MediaPlayer", psMediaPlayer)
       peMetadataRetention = Registry.GetKeyE(Of MetadataRetention)("MetadataRetention", peMetadataRetention)
+      psMovieSearchURL = Registry.GetKey("MovieSearchURL", psMovieSearchURL)
       pbOtherOrderByDate = Registry.GetKeyB("OtherOrderByDate", pbOtherOrderByDate)
       piQueueMax = Registry.GetKeyI("QueueMax", piQueueMax)
       ' Read from the current catalogue's subkey, so poCatalog must already be set before Load.
@@ -428,6 +429,7 @@ Public Class Options
       Registry.SetKeyI("MarkAsWatchedDuration", piMarkAsWatchedDuration)
       Registry.SetKey("MediaPlayer", psMediaPlayer)
       Registry.SetKeyI("MetadataRetention", peMetadataRetention)
+      Registry.SetKey("MovieSearchURL", psMovieSearchURL)
       Registry.SetKeyB("OtherOrderByDate", pbOtherOrderByDate)
       Registry.SetKeyI("QueueMax", piQueueMax)
       Registry.SetKeyB("ShowRestricted", pbShowRestricted)

@@ -1797,6 +1797,8 @@ Public Class frmMain
                         End If
                     End Using
                     If .Catalog.Password.Length > 0 AndAlso gbIsDeveloper = False Then
+                        ' A wrong answer (or Cancel) leaves no catalog open.
+                        If InputBox("Password:", .Catalog.Name) <> .Catalog.Password Then .Catalog = New Catalog
                     End If
                 Else
                     .Autoplay = False
@@ -2026,10 +2028,13 @@ Public Class frmMain
                             End If
 
                         Case "ChangePassword"
+                            If InputBox("Current password:", "Change Password") = goOptions.Catalog.Password Then SaveCatalogPassword(InputBox("New password:", "Change Password"))
 
                         Case "UnlockCatalog"
+                            If InputBox("Current password:", "Unlock Catalog") = goOptions.Catalog.Password Then SaveCatalogPassword("")
 
                         Case "LockCatalog"
+                            SaveCatalogPassword(InputBox("Password:", "Lock Catalog"))
 
                     End Select
                 End If
@@ -2045,6 +2050,17 @@ Public Class frmMain
             Cursor = Cursors.Default
 
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Stores sPassword on the open catalog's row ("" unlocks it) and rebuilds the menu to match.
+    ''' </summary>
+    Private Sub SaveCatalogPassword(sPassword As String)
+        goDatabase.Parameters.Clear()
+        goDatabase.Parameters.Add("@Password", sPassword)
+        goDatabase.Parameters.Add("@CatalogID", goOptions.Catalog.ID)
+        If goDatabase.Execute("UPDATE Catalogs SET Password = @Password WHERE CatalogID = @CatalogID") Then goOptions.Catalog.Password = sPassword
+        BuildCatalogMenu()
     End Sub
 
 #End Region

@@ -125,6 +125,13 @@ Partial Public Class frmOptions
 
     End Function
 
+    Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
+        If Save() Then
+            DialogResult = DialogResult.OK
+            Close()
+        End If
+    End Sub
+
     <DebuggerStepThrough()>
     Public Overrides Function ValidateUI() As Boolean
 

@@ -120,7 +120,7 @@ Public Class frmOptions
         Try
             goLog.StartProc("frmOptions.OpenDocument(" & sFile & ")")
             If Not File.Exists(sFile) Then Throw New FileNotFoundException("Could not open: " & sFile)
-            Process.Start(sFile)
+            Utility.OpenWithProgram(sFile)
             goLog.StopProc("", Nothing, ErrorState.None, True)
         Catch ex As Exception
             goLog.StopProc("", ex, ErrorState.None, True)

@@ -144,6 +144,97 @@ Public Class LibraryTests
 		End Try
 	End Sub
 
+	''' <summary>
+	''' Puts a script named sName first on PATH that writes its arguments to the file returned.
+	''' </summary>
+	Private Shared Function Recorder(sName As String) As String
+		Dim sBin As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), $"library-{Guid.NewGuid()}")).FullName
+		File.WriteAllText(Path.Combine(sBin, sName), $"#!/bin/sh{vbLf}echo ""$@"" >> '{sBin}/run.log'{vbLf}")
+		Process.Start("chmod", $"+x '{Path.Combine(sBin, sName)}'").WaitForExit()
+		Environment.SetEnvironmentVariable("PATH", sBin & ":" & Environment.GetEnvironmentVariable("PATH"))
+		Return Path.Combine(sBin, "run.log")
+	End Function
+
+	Private Shared Function Recorded(sLog As String) As String
+		For i As Integer = 1 To 100
+			If File.Exists(sLog) Then Return File.ReadAllText(sLog).Trim()
+			Threading.Thread.Sleep(100)
+		Next
+		Return ""
+	End Function
+
+	<Fact>
+	Public Sub ErrorDialog_ViewLog_OpensTheLogWithXdgOpen()
+		Dim sRun As String = Recorder("xdg-open")
+		Using oForm As New frmErrorDialog With {.LogUNC = "/tmp/logs\App.log"}
+			oForm.GetType().GetMethod("cmdViewLog_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(oForm, {oForm, EventArgs.Empty})
+		End Using
+		Assert.Equal("/tmp/logs/App.log", Recorded(sRun))
+	End Sub
+
+	<Fact>
+	Public Sub About_ListsEveryAssembly()
+		Dim aoAssemblies As Reflection.Assembly() = AppDomain.CurrentDomain.GetAssemblies()
+		Using oForm As New frmAbout(New frmAbout.Application With {.Icon = SystemIcons.Application, .Assemblies = Array.AsReadOnly(aoAssemblies)})
+			oForm.Show()
+			Dim oList As System.Windows.Forms.ListView = CType(oForm.Controls.Find("lvAssemblies", True)(0), System.Windows.Forms.ListView)
+			Assert.Equal(aoAssemblies.Count(Function(a) Not {"VisualBasic", "EnterpriseServices", "Remoting"}.Any(Function(s) a.GetName.Name.Contains(s))), oList.Items.Count)
+			Assert.All(oList.Items.Cast(Of ListViewItem), Sub(i) Assert.True(i.SubItems(2).Text.Length >= 8))
+			oForm.Close()
+		End Using
+	End Sub
+
+	<Fact>
+	Public Sub ShowError_ShowsTheDialogFromAWindowsMessageLoop()
+		Dim bShown As Boolean = False
+		Dim oThread As New Threading.Thread(
+			Sub()
+				Using oForm As New Form, oAsk As New Timer With {.Interval = 200}, oClose As New Timer With {.Interval = 200}
+					AddHandler oClose.Tick, Sub()
+												 Dim oDialog As frmErrorDialog = Application.OpenForms.OfType(Of frmErrorDialog)().FirstOrDefault()
+												 If oDialog IsNot Nothing Then bShown = True : oDialog.Close()
+											 End Sub
+					AddHandler oAsk.Tick, Sub()
+											   oAsk.Stop()
+											   oClose.Start()
+											   Try
+												   Throw New Exception("Failed")
+											   Catch ex As Exception
+												   Call New LogFile(bLogToFile:=False).ShowError("Tests.Work()", ex)
+											   End Try
+											   oForm.Close()
+										   End Sub
+					oAsk.Start()
+					Application.Run(oForm)
+				End Using
+			End Sub) With {.IsBackground = True}
+		oThread.SetApartmentState(Threading.ApartmentState.STA)
+		oThread.Start()
+		Assert.True(oThread.Join(30000))
+		Assert.True(bShown)
+	End Sub
+
+	<Fact>
+	Public Sub ArchiveLog_RequestFollowsTheVersionChangeOption()
+		Dim oLog As New LogFile(LogVerbosity.Compact, False, False, True, New OptionsBase().AppPath, sApplicationName:=$"archive-{Guid.NewGuid()}")
+		oLog.StartLog("Tests.Start()")
+		oLog.StopLog()
+		Registry.SetKeyB("ApplicationLogArchiveOnVersionChange", False, "", BaseKeys.System)
+		oLog.ArchiveLog(LogArchiveContext.Request)
+		Assert.True(File.Exists(oLog.LogUNC))
+		Registry.SetKeyB("ApplicationLogArchiveOnVersionChange", True, "", BaseKeys.System)
+		oLog.ArchiveLog(LogArchiveContext.Request)
+		Assert.False(File.Exists(oLog.LogUNC))
+	End Sub
+
+	<Fact>
+	Public Sub Placeholders_AreImagesLibgdiplusCanDraw()
+		Dim oResources As New Resources.ResourceManager("Normeto.Resources", GetType(FormBase).Assembly)
+		For Each sName As String In {"TileGray_7x7", "TileBlue_8x8", "frmOptions_General_48x48"}
+			Assert.Equal(Imaging.PixelFormat.Format32bppArgb, CType(oResources.GetObject(sName), Bitmap).PixelFormat)
+		Next
+	End Sub
+
 	<Fact>
 	Public Sub LibraryForms_OpenWithTheirResources()
 		For Each oForm As Form In {New frmAbout(), New frmErrorDialog(), New frmPrivacy(), New frmUpdate("P", "1", "2", "")}
@@ -167,12 +258,14 @@ Public Class LibraryTests
 				' Schedule off: nothing is asked.
 				Assert.Equal(Normeto.Update.Actions.None, oUpdate.CheckForUpdate(Normeto.Update.Context.Startup, False))
 				Assert.Equal(Date.MinValue, Registry.GetKeyDT("LastUpdateCheck", "", "", BaseKeys.System))
-				' On launch, automatic: the newer installer is fetched and handed to the system to start.
+				' On launch, automatic: the newer installer is fetched and started, as Windows does an .msi, by msiexec /i.
 				Registry.SetKeyI("UpdateSchedule", 3, "", BaseKeys.System)
 				Registry.SetKeyB("UpdateAutomatically", True, "", BaseKeys.System)
-				oUpdate.CheckForUpdate(Normeto.Update.Context.Startup, False)
+				Dim sRun As String = Recorder("msiexec.exe")
+				Assert.Equal(Normeto.Update.Actions.UpdatePending, oUpdate.CheckForUpdate(Normeto.Update.Context.Startup, False))
 				Assert.NotEqual(Date.MinValue, Registry.GetKeyDT("LastUpdateCheck", "", "", BaseKeys.System))
 				Assert.Equal("installer", File.ReadAllText(oUpdate.AppPath & "Setup-2.msi"))
+				Assert.Equal("/i " & (oUpdate.AppPath & "Setup-2.msi").Replace("\"c, "/"c), Recorded(sRun))
 			Finally
 				oServer.Kill()
 			End Try

@@ -294,6 +294,30 @@ Public Class CueSportsTests
 	End Sub
 
 	<Fact>
+	Public Sub ResumeWindow_ShowsIDsAndWidthsAsTheDebugOptionsSay()
+		' The Debug panel is offered to developers only.
+		Common.gbIsDeveloper = True
+		Try
+			Using oOptions As New frmOptions
+				oOptions.Show()
+				For Each sBox As String In {"chkShowObjectIDs", "chkShowLVColumnWidths"}
+					CType(oOptions.Controls.Find(sBox, True).Single, CheckBox).Checked = True
+				Next
+				Run(oOptions, "cmdSave_Click", Nothing, EventArgs.Empty)
+			End Using
+			Using oResume As New frmResumeSession
+				oResume.Show()
+				Assert.True(oResume.lvSessions.ShowID)
+				Assert.Contains("|(", oResume.lvDetails.Columns(0).Text)
+			End Using
+		Finally
+			Common.gbIsDeveloper = False
+			Registry.SetKeyB("LVShowObjectIDs", False, , BaseKeys.Debug)
+			Registry.SetKeyB("LVShowColumnWidths", False, , BaseKeys.Debug)
+		End Try
+	End Sub
+
+	<Fact>
 	Public Sub DeletedPlayer_LeavesTheDashboard_AndTheirGamesStillLoad()
 		Dim oAnn As Player = AddPlayer("Ann"), oBob As Player = AddPlayer("Bob"), oCy As Player = AddPlayer("Cy")
 		Dim oSession As Session = SaveSession(NewGame(GameTypes.EightBall, oCy, oAnn, 10, 3))

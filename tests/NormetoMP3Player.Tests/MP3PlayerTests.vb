@@ -112,6 +112,25 @@ Public Class MP3PlayerTests
 		oTimer.Start()
 	End Sub
 
+	''' <summary>Answers the next InputBoxes (under Mono a plain Form with one TextBox) in turn, with OK.</summary>
+	Private Shared Sub AnswerInputBoxes(ParamArray asAnswers() As String)
+		Dim oAnswers As New Queue(Of String)(asAnswers)
+		Dim oLast As Form = Nothing
+		Dim oTimer As New Timer With {.Interval = 50}
+		Dim iTicks As Integer = 0
+		AddHandler oTimer.Tick, Sub()
+									iTicks += 1
+									If iTicks > 200 Then oTimer.Stop()
+									Dim oForm As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType Is GetType(Form) AndAlso f.Visible AndAlso f IsNot oLast)
+									If oForm Is Nothing Then Return
+									oLast = oForm
+									oForm.Controls.OfType(Of TextBox).First.Text = oAnswers.Dequeue
+									If oAnswers.Count = 0 Then oTimer.Stop()
+									oForm.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+								End Sub
+		oTimer.Start()
+	End Sub
+
 	Private Shared Function Scalar(sSQL As String) As Integer
 		Return Common.goDatabase.GetInt(sSQL, -1)
 	End Function
@@ -201,6 +220,23 @@ Public Class MP3PlayerTests
 		Assert.Equal("Other", sListed)
 		Assert.Equal(0, Scalar("SELECT COUNT(*) FROM Catalogs WHERE Label = 'Renamed'"))
 		Assert.Equal("Other", Common.goOptions.CatalogName)
+	End Sub
+
+	<Fact>
+	Public Sub CatalogMenu_LocksChangesPasswordAndUnlocks()
+		AnswerInputBoxes("secret")
+		Run(Main, "CatalogMenu_Click", New ToolStripMenuItem With {.Tag = "LockCatalog"}, EventArgs.Empty)
+		Assert.Equal(1, Scalar("SELECT COUNT(*) FROM Catalogs WHERE Password = 'secret'"))
+		AnswerInputBoxes("secret", "new")
+		Run(Main, "CatalogMenu_Click", New ToolStripMenuItem With {.Tag = "ChangePassword"}, EventArgs.Empty)
+		Assert.Equal(1, Scalar("SELECT COUNT(*) FROM Catalogs WHERE Password = 'new'"))
+		' A wrong current password leaves the catalog locked.
+		AnswerInputBoxes("wrong")
+		Run(Main, "CatalogMenu_Click", New ToolStripMenuItem With {.Tag = "UnlockCatalog"}, EventArgs.Empty)
+		Assert.Equal(1, Scalar("SELECT COUNT(*) FROM Catalogs WHERE Password = 'new'"))
+		AnswerInputBoxes("new")
+		Run(Main, "CatalogMenu_Click", New ToolStripMenuItem With {.Tag = "UnlockCatalog"}, EventArgs.Empty)
+		Assert.Equal(0, Scalar("SELECT COUNT(*) FROM Catalogs WHERE Password <> ''"))
 	End Sub
 
 	<Fact>
@@ -294,6 +330,19 @@ Public Class MP3PlayerTests
 	End Sub
 
 	<Fact>
+	Public Sub OpenHistory_ListsANeverPlayedTrackWhenItStarts()
+		Import()
+		Using oHistory As New frmHistory
+			oHistory.Show()
+			SelectTrack("Three")
+			Main.ControlButtonsClick(ToolbuttonIndexes.Play)
+			Assert.Equal("Three", Titles(oHistory.lvTracks))
+			oHistory.Close()
+		End Using
+		Main.ControlButtonsClick(ToolbuttonIndexes.Stop)
+	End Sub
+
+	<Fact>
 	Public Sub DroppedFiles_AreImportedIntoTheOpenPlaylist()
 		Import()
 		SelectTrack("One")
@@ -306,6 +355,32 @@ Public Class MP3PlayerTests
 		For Each oForm As frmProgress In Application.OpenForms.OfType(Of frmProgress).ToList
 			oForm.Close()
 		Next
+	End Sub
+
+	<Fact>
+	Public Sub CopiedTracks_PasteIntoAPlaylist_AndDeleteOnItsFirstRowStays()
+		Import()
+		SelectTrack("One")
+		Dim iPlaylist As Integer = AddSelectedToNewPlaylist("Paste")
+		Main.LoadPlayList(0)
+		SelectTrack("Two")
+		Main.lvTracks.Items(2).Selected = True
+		Run(Main, "LVTracksMenuItemsCopy")
+		Main.LoadPlayList(iPlaylist)
+		SelectTrack("One")
+		Run(Main, "LVTracksMenuItemsPaste")
+		Assert.Equal(3, Scalar($"SELECT COUNT(*) FROM PlaylistTracks_Map WHERE PlaylistID = {iPlaylist}"))
+		For Each oForm As frmProgress In Application.OpenForms.OfType(Of frmProgress).ToList
+			oForm.Close()
+		Next
+
+		' Delete on the first two rows of the playlist takes them out of it for good.
+		Main.LoadPlayList(iPlaylist)
+		SelectTrack("One")
+		Main.lvTracks.Items(1).Selected = True
+		Run(Main, "Form_KeyUp", Main, New KeyEventArgs(Keys.Delete))
+		Main.LoadPlayList(iPlaylist)
+		Assert.Equal("Three", Titles(Main.lvTracks))
 	End Sub
 
 	<Fact>

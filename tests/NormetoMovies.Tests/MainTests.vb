@@ -79,6 +79,46 @@ Public Class MainTests
     End Sub
 
     <Fact>
+    Public Sub CatalogMenu_LockAsksOnOpen_ChangeAndUnlockNeedTheCurrentPassword()
+        Dim iID As Integer = NewCatalog("Locked", poFix.Files("locked", "L (2001).mkv"), CatalogTypes.Movie)
+        Dim oAnswers As New Queue(Of String)
+        Using oMain As frmMain = OpenMain(iID, False), oTimer As New System.Windows.Forms.Timer With {.Interval = 100}
+            ' Each password prompt (a plain InputBox form) is answered with the next queued text.
+            AddHandler oTimer.Tick, Sub()
+                                        For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType() Is GetType(Form) AndAlso f.DialogResult = DialogResult.None).ToList
+                                            oBox.Controls.OfType(Of System.Windows.Forms.TextBox).First().Text = oAnswers.Dequeue()
+                                            oBox.DialogResult = DialogResult.OK
+                                        Next
+                                    End Sub
+            oTimer.Start()
+            Dim Choose As Action(Of String, String()) = Sub(sTag, aTyped)
+                                                            Array.ForEach(aTyped, AddressOf oAnswers.Enqueue)
+                                                            Run(oMain, "CatalogMenu_Click", New ToolStripMenuItem With {.Tag = sTag}, EventArgs.Empty)
+                                                        End Sub
+            Dim Password As Func(Of String) = Function() goDatabase.GetString("SELECT password FROM catalogs WHERE catalogid = " & iID)
+
+            Choose("LockCatalog", {"pw"})
+            Assert.Equal("pw", Password())
+            oAnswers.Enqueue("wrong")
+            Run(oMain, "LoadCatalog", iID)
+            Assert.Equal(0, goOptions.Catalog.ID)
+            oAnswers.Enqueue("pw")
+            Run(oMain, "LoadCatalog", iID)
+            Assert.Equal(iID, goOptions.Catalog.ID)
+
+            Choose("ChangePassword", {"wrong"})
+            Assert.Equal("pw", Password())
+            Choose("ChangePassword", {"pw", "new"})
+            Assert.Equal("new", Password())
+            Choose("UnlockCatalog", {"pw"})
+            Assert.Equal("new", Password())
+            Choose("UnlockCatalog", {"new"})
+            Assert.Equal("", Password())
+            Assert.Empty(oAnswers)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SeriesCatalog_Rescan_BuildsSeasonsEpisodesAndExtras()
         Dim sFolder As String = poFix.Files("shows", "Show A/Show A - S01E01 - Pilot.mkv", "Show A/Show A - S01E02 - Second.mkv",
                                             "Show A/Show A - S02E01 - Return.mp4", "Show A/Extras/Show A - Making Of.mkv", "Other/clip.avi")

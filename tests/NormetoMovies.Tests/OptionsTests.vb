@@ -43,6 +43,28 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
+    Public Sub SaveButton_ClosesOnlyAfterASave_SearchURLIsReadBack()
+        Dim sURL As String = goOptions.MovieSearchURL
+        Using oForm As New frmOptions
+            oForm.Show()
+            Dim txtMediaPlayer = Ctl(Of System.Windows.Forms.TextBox)(oForm, "txtMediaPlayer")
+            Dim cmdSave = Ctl(Of System.Windows.Forms.Button)(oForm, "cmdSave")
+            txtMediaPlayer.Text = ""
+            cmdSave.PerformClick()
+            Assert.False(oForm.IsDisposed)
+            txtMediaPlayer.Text = goOptions.MediaPlayer
+            Ctl(Of System.Windows.Forms.TextBox)(oForm, "txtSearchURL").Text = "https://find.example/?q=[MOVIE]"
+            cmdSave.PerformClick()
+            Assert.Equal(DialogResult.OK, oForm.DialogResult)
+            Assert.True(oForm.IsDisposed)
+        End Using
+        Dim oRead As New Options
+        oRead.Load()
+        Assert.Equal("https://find.example/?q=[MOVIE]", oRead.MovieSearchURL)
+        goOptions.MovieSearchURL = sURL
+    End Sub
+
+    <Fact>
     Public Sub MetadataBackup_ListsKey_RestoreAndDeleteByKey()
         Dim iID As Integer = NewCatalog("Backed", poFix.Files("backed", "Kept (1990).mkv"), CatalogTypes.Movie)
         OpenMain(iID).Dispose()

@@ -160,6 +160,46 @@ Public Class ReleaseBuildsTests
 	End Sub
 
 	<Fact>
+	Public Sub OptionsDialog_FailedSaveStaysOpen_SaveEnablesBuildOutOfDate()
+		MakeSolution("Fresh", "1.0.0")
+		Dim sPaths As String = goOptions.SolutionPaths
+		goOptions.SolutionPaths = ""
+		Dim bStayedOpen As Boolean
+		Using frm As New frmMain()
+			frm.Show()
+			Assert.False(frm.cmdBuildOutOfDate.Enabled)
+			' Runs inside the modal dialog's loop: a save with a wrong devenv path, then a good one.
+			frm.BeginInvoke(Sub()
+								Dim frmOpt As frmOptions = Application.OpenForms.OfType(Of frmOptions)().First()
+								Dim cmdSave As Button = CType(GetType(frmOptions).GetProperty("cmdSave", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frmOpt), Button)
+								frmOpt.txtSolutionPaths.Text = sPaths
+								frmOpt.txtDevEnvExe.Text = "/nonexistent/devenv.exe"
+								cmdSave.PerformClick()
+								' A modal dialog closes once its DialogResult is set.
+								bStayedOpen = frmOpt.DialogResult = DialogResult.None
+								frmOpt.txtDevEnvExe.Text = goOptions.DevEnvExe
+								cmdSave.PerformClick()
+							End Sub)
+			Click(frm, "cmdOptions_Click")
+			Assert.True(bStayedOpen)
+			Assert.True(frm.cmdBuildOutOfDate.Enabled)
+			frm.Close()
+		End Using
+	End Sub
+
+	<Fact>
+	Public Sub MetadataPopup_ListsFileNames_ClosesOnce()
+		Dim oSolution As New Solution(Path.Combine(MakeSolution("Popup", "1.0.0"), "Popup.sln"), False)
+		Using frm As New frmMetadata()
+			frm.Metadata = oSolution.Metadata
+			frm.Show()
+			Assert.Contains("Popup.sln", frm.pnlMain.Controls.Cast(Of Control)().Select(Function(o) o.Text))
+			Click(frm, "Clicked")
+			Assert.True(frm.IsDisposed)
+		End Using
+	End Sub
+
+	<Fact>
 	Public Sub CleanReleases_KeepsNewest_ArchivesOlderSeries_DeletesTheRest()
 		Dim sReleases As String = Path.Combine(MakeSolution("Old", "2.2"), "_Releases")
 		For Each sRelease As String In {"01.1", "01.2", "02.1", "02.2"}

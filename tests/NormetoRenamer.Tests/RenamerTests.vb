@@ -10,7 +10,8 @@ Public Class RenamerTests
 		Registry.ConfigFile = goOptions.AppPath & $"renamer-{Guid.NewGuid()}.settings"
 	End Sub
 
-	Private ReadOnly psDir As String = Path.Combine(Path.GetTempPath(), $"renamer-{Guid.NewGuid()}") & Path.DirectorySeparatorChar
+	' The folder's name holds a period, so a file with none (README) shows the extension is read from the file's name.
+	Private ReadOnly psDir As String = Path.Combine(Path.GetTempPath(), $"renamer.{Guid.NewGuid()}") & Path.DirectorySeparatorChar
 
 	' Makes the named empty files in a new folder and returns their full paths.
 	Private Function MakeFiles(ParamArray saNames() As String) As String()
@@ -34,7 +35,7 @@ Public Class RenamerTests
 	Public Sub AddFiles_AppliesRulesInOrder_KeepsBoxesAligned_SkipsRepeats()
 		goOptions.StripList = New List(Of String) From {"GROUP", "", "720p"}
 		goOptions.ExcludedExtensions = New List(Of String) From {"txt"}
-		Dim saFiles() As String = MakeFiles("The.Movie.Name.1973.GROUP.mp4", "another.film.2001.720p.mkv", "Old Movie (1950).avi", "notes.txt")
+		Dim saFiles() As String = MakeFiles("The.Movie.Name.1973.GROUP.mp4", "another.film.2001.720p.mkv", "Old Movie (1950).avi", "notes.txt", "README")
 		Dim oExpected As New Dictionary(Of String, String) From {
 			{"The.Movie.Name.1973.GROUP.mp4", "The Movie Name (1973).mp4"},
 			{"another.film.2001.720p.mkv", "Another Film (2001).mkv"},
@@ -131,5 +132,26 @@ Public Class RenamerTests
 		Assert.True(goOptions.NotePad)
 		Assert.Contains("nfo", goOptions.ExcludedExtensions)
 		goOptions.NotePad = False
+	End Sub
+
+	<Fact>
+	Public Sub Options_ViewSettings_OpensTheFileWithXdgOpen()
+		Directory.CreateDirectory(psDir)
+		File.WriteAllText(psDir & "xdg-open", $"#!/bin/sh{vbLf}echo ""$1"" >> '{psDir}open.log'{vbLf}")
+		Process.Start("chmod", $"+x '{psDir}xdg-open'").WaitForExit()
+		Dim sPath As String = Environment.GetEnvironmentVariable("PATH")
+		Environment.SetEnvironmentVariable("PATH", psDir & ":" & sPath)
+		Try
+			Using frm As New frmOptions()
+				frm.GetType().GetMethod("lnkViewSettings_LinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {frm, Nothing})
+			End Using
+			Dim dEnd As Date = Date.Now.AddSeconds(10)
+			Do Until File.Exists(psDir & "open.log") OrElse Date.Now > dEnd
+				Threading.Thread.Sleep(100)
+			Loop
+			Assert.Equal(Registry.ConfigFile.Replace("\"c, "/"c), File.ReadAllText(psDir & "open.log").Trim())
+		Finally
+			Environment.SetEnvironmentVariable("PATH", sPath)
+		End Try
 	End Sub
 End Class

@@ -71,6 +71,29 @@ Public Class TimerTests
     End Sub
 
     <Fact>
+    Public Sub Title_IsTheIdleTitleFromTheStart()
+        Dim sStart As String = poMain.Text
+        poMain.SetFormTitle(True)
+        Assert.Equal(poMain.Text, sStart)
+    End Sub
+
+    <Fact>
+    Public Sub Startup_ReadsTheLogStyle()
+        Dim oApp As Object = Activator.CreateInstance(GetType(frmMain).Assembly.GetType("Normeto.Timer.My.MyApplication"), True)
+        Dim oStartup As MethodInfo = oApp.GetType().GetMethod("Main", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Try
+            oStartup.Invoke(oApp, {Nothing, Nothing})
+            Normeto.Registry.SetKey("ApplicationLogStyle", "Flat", "", Normeto.BaseKeys.CurrentUser)
+            Normeto.Registry.Flush()
+            oStartup.Invoke(oApp, {Nothing, Nothing})
+            Assert.Equal(Normeto.Debugging.LogVerbosity.Flat, Common.goLog.LogVerbosity)
+        Finally
+            Common.goLog.StopLog("")
+            Common.goLog.LogVerbosity = Normeto.Debugging.LogVerbosity.Normal
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Tick_GreenAboveAQuarter_YellowDownToAnEighth_RedBelow()
         Start("10")
         Dim loTime As Label = Find(Of Label)(poMain, "lblTime")
@@ -178,5 +201,26 @@ Public Class TimerTests
         Assert.Contains("<NotificationVolume>250</NotificationVolume>", File.ReadAllText(Normeto.Registry.ConfigFile))
         Start("1")
         Assert.False(poMain.TopMost)
+    End Sub
+
+    <Fact>
+    Public Sub Options_ViewSettings_OpensTheFileWithXdgOpen()
+        Dim sBin As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), $"timer-{Guid.NewGuid()}")).FullName
+        File.WriteAllText(Path.Combine(sBin, "xdg-open"), $"#!/bin/sh{vbLf}echo ""$1"" >> '{sBin}/open.log'{vbLf}")
+        Process.Start("chmod", $"+x '{sBin}/xdg-open'").WaitForExit()
+        Dim sPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", sBin & ":" & sPath)
+        Try
+            Using oOptions As New frmOptions()
+                GetType(frmOptions).GetMethod("lnkViewSettings_LinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oOptions, {oOptions, Nothing})
+            End Using
+            Dim dEnd As Date = Date.Now.AddSeconds(10)
+            Do Until File.Exists($"{sBin}/open.log") OrElse Date.Now > dEnd
+                Threading.Thread.Sleep(100)
+            Loop
+            Assert.Equal(Normeto.Registry.ConfigFile.Replace("\"c, "/"c), File.ReadAllText($"{sBin}/open.log").Trim())
+        Finally
+            Environment.SetEnvironmentVariable("PATH", sPath)
+        End Try
     End Sub
 End Class

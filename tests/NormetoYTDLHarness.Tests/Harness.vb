@@ -22,7 +22,7 @@ Friend Module Harness
         Date.Today.ToString("MM/dd/yyyy") & "|hist0000001|https://www.youtube.com/watch?v=hist0000001|today clip [hist0000001].mp4",
         Date.Today.AddDays(-5).ToString("MM/dd/yyyy") & "|hist0000002|https://www.youtube.com/watch?v=hist0000002|older clip [hist0000002].mp4",
         Date.Today.AddDays(-100).ToString("MM/dd/yyyy") & "|hist0000003|https://www.youtube.com/watch?v=hist0000003|oldest clip [hist0000003].mp4",
-        Date.Today.ToString("MM/dd/yyyy") & "|hist0000004|https://www.youtube.com/watch?v=hist0000004|again [hist0000004].mp4"}
+        Date.Today.ToString("MM/dd/yyyy") & "|hist0000004|https://v.redd.it/hist0000004|again [hist0000004].mp4"}
     Public Main As frmMain
     Private poSite As HttpListener
 
@@ -32,7 +32,7 @@ Friend Module Harness
         For Each sFolder As String In {Media, Downloads, Watch, AppPath}
             Directory.CreateDirectory(sFolder)
         Next
-        For Each sID As String In {"addurlvid01", "addurlvid02", "playlistv01", "playlistv02", "83939194", "hist0000004", "droppedclip", "pastedvid01", "pastedvid02"}
+        For Each sID As String In {"addurlvid01", "addurlvid02", "playlistv01", "playlistv02", "83939194", "hist0000004", "droppedclip", "pastedvid01", "pastedvid02", "doubleclick"}
             File.WriteAllBytes(Path.Combine(Media, sID & ".mp4"), New Byte(200000) {})
         Next
         File.WriteAllBytes(Path.Combine(Media, "slowvideo01.mp4"), New Byte(16000000) {})

@@ -172,12 +172,28 @@ Public Class HarnessTests
     Public Sub HistoryRow_CopiesAndReDownloadsItsURL()
         SelectRow("hist0000004")
         UI(Sub() CallPrivate(Main, "lvHistory_KeyUp", Main.lvHistory, New KeyEventArgs(Keys.Control Or Keys.C)))
-        Assert.Equal("https://www.youtube.com/watch?v=hist0000004", UI(Function() Clipboard.GetText()).Trim())
+        Assert.Equal("https://v.redd.it/hist0000004", UI(Function() Clipboard.GetText()).Trim())
 
         UI(Sub() CallPrivate(Main, "ContextMenuItems_Redownload"))
         Assert.False(File.Exists(Downloads & "again [hist0000004].mp4"))
         Assert.True(WaitFor(Function() HasEnded("hist0000004", ctlDownload.States.Finished)))
+        Assert.Equal("https://v.redd.it/hist0000004", DownloadOf("hist0000004").URL)
         Assert.True(File.Exists(Downloads & "hist0000004 [hist0000004].mp4"))
+    End Sub
+
+    <Fact>
+    Public Sub FinishedDownload_PlaysOncePerDoubleClick()
+        UI(Sub() Main.AddControl(BuildControl(ParseURL("https://v.redd.it/doubleclick"))))
+        Assert.True(WaitFor(Function() HasEnded("doubleclick", ctlDownload.States.Finished)))
+        ' One double-click on the title raises DoubleClick, then MouseDoubleClick. The first play is
+        ' waited for, so that two players can't clash on the stand-in's log.
+        Dim oTitle As Object = GetType(ctlDownload).GetProperty("lblTitle", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(DownloadOf("doubleclick"))
+        Dim Plays = Function() File.ReadAllLines(Path.Combine(Root, "player.log")).Count(Function(s) s.StartsWith("play ") AndAlso s.Contains("doubleclick"))
+        UI(Sub() CallPrivate(oTitle, "OnDoubleClick", EventArgs.Empty))
+        Assert.True(WaitFor(Function() Plays() = 1, 15))
+        UI(Sub() CallPrivate(oTitle, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)))
+        Threading.Thread.Sleep(3000)
+        Assert.Equal(1, Plays())
     End Sub
 
     <Fact>
@@ -207,6 +223,23 @@ Public Class HarnessTests
                    Common.goOptions.DownloadLimit = 3
                End Using
            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub YouTubeButton_OpensTheSiteWithXdgOpen()
+        Dim sLog As String = Path.Combine(Root, "open.log")
+        File.WriteAllText(Path.Combine(Root, "xdg-open"), $"#!/bin/sh{vbLf}echo ""$1"" >> '{sLog}'{vbLf}")
+        Process.Start("chmod", $"+x '{Root}/xdg-open'").WaitForExit()
+        Dim sPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", Root & ":" & sPath)
+        Try
+            ' Not waited for: where the site can't be opened, the handler shows Options.
+            Main.BeginInvoke(Sub() CallPrivate(Main, "cmdYouTube_Click", Nothing, Nothing))
+            Assert.True(WaitFor(Function() File.Exists(sLog), 10))
+            Assert.Equal(Common.goOptions.YoutubeURL, File.ReadAllText(sLog).Trim())
+        Finally
+            Environment.SetEnvironmentVariable("PATH", sPath)
+        End Try
     End Sub
 
 End Class

@@ -1108,13 +1108,13 @@ Namespace Debugging
 		 ByVal oError As Exception
 		)
 			Try
-				' Console apps get one printed line. GUI apps get the dialog only when running
-				' interactively, so a non-interactive process shows nothing.
+				' Console apps get one printed line. GUI apps get the dialog when running interactively
+				' or from a running message loop (Mono reports no process as interactive).
 				If pbIsConsoleApp Then
 					Console.WriteLine("An error occurred in module " & _
 					 sProcedureName & Environment.NewLine & _
 					 "Error Line: " & ParseErrorLine(oError.ToString) & " - " & oError.Message)
-				ElseIf Environment.UserInteractive Then
+				ElseIf Environment.UserInteractive OrElse Application.MessageLoop Then
 					Using oDialog As New frmErrorDialog
 						oDialog.Text = oError.Source
 						oDialog.Procedure = sProcedureName

@@ -13,7 +13,14 @@ Namespace My
         Private Sub Main(sender As Object, oStartup As Microsoft.VisualBasic.ApplicationServices.StartupEventArgs) Handles Me.Startup
             Registry.ConfigFile = goOptions.AppPath & My.Application.Info.AssemblyName & ".settings"
             goOptions.CommandLineString(True) = Environment.CommandLine
-            If Registry.GetKeyB("ApplicationLog", True, "", BaseKeys.CurrentUser) Then goLog.StartLog("ApplicationEvents.Main()")
+            If Registry.GetKeyB("ApplicationLog", True, "", BaseKeys.CurrentUser) Then
+                Select Case Registry.GetKey("ApplicationLogStyle", "Compact", "", BaseKeys.CurrentUser).ToUpper
+                    Case "1", "HTML" : goLog.LogVerbosity = LogVerbosity.Verbose
+                    Case "2", "COMPACT" : goLog.LogVerbosity = LogVerbosity.Compact
+                    Case "3", "FLAT" : goLog.LogVerbosity = LogVerbosity.Flat
+                End Select
+                goLog.StartLog("ApplicationEvents.Main()")
+            End If
             goOptions.Load()
         End Sub
 

@@ -29,6 +29,8 @@ Public Class FormBase
 			Application.AddMessageFilter(Me)
 			' Only the application's main window takes the "Main" window options.
 			If Not Modal AndAlso Application.OpenForms.Count <= 1 Then LoadFormProperties()
+			' A title still the designer's "frm..." name becomes the product name; Load may set its own.
+			If Text.StartsWith("frm") Then SetFormTitle(True)
 		End If
 		MyBase.OnLoad(e)
 		pbFormLoading = False
