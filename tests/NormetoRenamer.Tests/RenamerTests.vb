@@ -54,6 +54,16 @@ Public Class RenamerTests
 	End Sub
 
 	<Fact>
+	Public Sub AddFiles_OneFile_BoxesStayInLineWithoutAnError()
+		Using frm As New frmMain()
+			frm.Show()
+			frm.AddFiles(MakeFiles("the.quick.fox.2001.avi"))
+			frm.txtNew.SyncBuddy()
+			Assert.Equal(0, Normeto.Controls.SyncTextBox.FirstVisibleLine(frm.txtOriginal))
+		End Using
+	End Sub
+
+	<Fact>
 	Public Sub Convert_RenamesOnDisk_AndCopiesNewNamesToOriginal()
 		goOptions.StripList = New List(Of String)
 		Using frm As New frmMain()

@@ -45,7 +45,8 @@ Public Class SyncTextBox
     ''' The index of the line shown at the top of a box.
     ''' </summary>
     Public Shared Function FirstVisibleLine(ByVal oBox As TextBox) As Integer
-        If oBox.GetLineFromCharIndex(oBox.TextLength) = 0 Then Return 0
+        ' Line 1's first character is -1 with one line (Mono counts wrapped lines in GetLineFromCharIndex only).
+        If oBox.GetFirstCharIndexFromLine(1) < 0 Then Return 0
         ' The first line moves by one line height per line scrolled. Windows reports it above the
         ' top (negative), Mono below it, so the distance is taken either way.
         Dim iTop As Integer = oBox.GetPositionFromCharIndex(0).Y
@@ -60,7 +61,7 @@ Public Class SyncTextBox
     Public Sub SyncBuddy()
         If poBuddy Is Nothing OrElse poBuddy.IsDisposed OrElse poBuddy.TextLength = 0 Then Return
         Dim iLine As Integer = Math.Min(FirstVisibleLine(Me), poBuddy.GetLineFromCharIndex(poBuddy.TextLength))
-        If iLine = FirstVisibleLine(poBuddy) Then Return
+        If iLine = FirstVisibleLine(poBuddy) OrElse poBuddy.GetFirstCharIndexFromLine(iLine) < 0 Then Return
         ' ScrollToCaret scrolls as little as it can, so going to the end first brings the wanted
         ' line to the top on the way back.
         poBuddy.Select(poBuddy.TextLength, 0)
