@@ -189,10 +189,10 @@ Partial Public Class frmMain
                 End If
 
                 iIndexOfSlash = sLine.LastIndexOf(Path.DirectorySeparatorChar)
-                ' The period is looked for in the file's name only, not in its folders.
-                iIndexOfPeriod = sLine.LastIndexOf("."c, sLine.Length - 1, sLine.Length - iIndexOfSlash - 1)
+                iIndexOfPeriod = sLine.LastIndexOf("."c)
 
-                If (iIndexOfPeriod = -1) Then
+                ' A file whose name has no period (one only in its folders, or none) is skipped.
+                If (iIndexOfPeriod <= iIndexOfSlash) Then
                     Continue For
                 End If
 
