@@ -240,8 +240,12 @@ Partial Public Class frmMain
 							End If
 
 						Case "ChangePassword"
-							' Unlock and Change Password go on only when the current password is given.
-							If InputBox("Current password:", loMenuItem.Text) = goOptions.CatalogPassword Then SaveCatalogPassword(InputBox("New password:", loMenuItem.Text))
+							' Unlock and Change Password go on only when the current password is given;
+							' an empty new password (Cancel) changes nothing.
+							If InputBox("Current password:", loMenuItem.Text) = goOptions.CatalogPassword Then
+								Dim lsNewPassword As String = InputBox("New password:", loMenuItem.Text)
+								If lsNewPassword <> "" Then SaveCatalogPassword(lsNewPassword)
+							End If
 						Case "UnlockCatalog"
 							If InputBox("Current password:", loMenuItem.Text) = goOptions.CatalogPassword Then SaveCatalogPassword("")
 						Case "LockCatalog"

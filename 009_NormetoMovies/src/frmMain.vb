@@ -2028,7 +2028,11 @@ Public Class frmMain
                             End If
 
                         Case "ChangePassword"
-                            If InputBox("Current password:", "Change Password") = goOptions.Catalog.Password Then SaveCatalogPassword(InputBox("New password:", "Change Password"))
+                            ' An empty new password (Cancel) changes nothing.
+                            If InputBox("Current password:", "Change Password") = goOptions.Catalog.Password Then
+                                Dim sNewPassword As String = InputBox("New password:", "Change Password")
+                                If sNewPassword <> "" Then SaveCatalogPassword(sNewPassword)
+                            End If
 
                         Case "UnlockCatalog"
                             If InputBox("Current password:", "Unlock Catalog") = goOptions.Catalog.Password Then SaveCatalogPassword("")

@@ -185,23 +185,27 @@ Public Class LibraryTests
 	End Sub
 
 	<Fact>
-	Public Sub ShowError_ShowsTheDialogFromAWindowsMessageLoop()
-		Dim bShown As Boolean = False
+	Public Sub ShowError_ShowsTheDialogForEveryErrorWhileAWindowIsOpen()
+		' Mono's message loop reads as ended once the first dialog has closed; the second error
+		' must show its dialog too.
+		Dim iShown As Integer = 0
 		Dim oThread As New Threading.Thread(
 			Sub()
 				Using oForm As New Form, oAsk As New Timer With {.Interval = 200}, oClose As New Timer With {.Interval = 200}
 					AddHandler oClose.Tick, Sub()
 												 Dim oDialog As frmErrorDialog = Application.OpenForms.OfType(Of frmErrorDialog)().FirstOrDefault()
-												 If oDialog IsNot Nothing Then bShown = True : oDialog.Close()
+												 If oDialog IsNot Nothing Then iShown += 1 : oDialog.Close()
 											 End Sub
 					AddHandler oAsk.Tick, Sub()
 											   oAsk.Stop()
 											   oClose.Start()
-											   Try
-												   Throw New Exception("Failed")
-											   Catch ex As Exception
-												   Call New LogFile(bLogToFile:=False).ShowError("Tests.Work()", ex)
-											   End Try
+											   For i As Integer = 1 To 2
+												   Try
+													   Throw New Exception("Failed")
+												   Catch ex As Exception
+													   Call New LogFile(bLogToFile:=False).ShowError("Tests.Work()", ex)
+												   End Try
+											   Next
 											   oForm.Close()
 										   End Sub
 					oAsk.Start()
@@ -211,7 +215,7 @@ Public Class LibraryTests
 		oThread.SetApartmentState(Threading.ApartmentState.STA)
 		oThread.Start()
 		Assert.True(oThread.Join(30000))
-		Assert.True(bShown)
+		Assert.Equal(2, iShown)
 	End Sub
 
 	<Fact>
@@ -232,6 +236,8 @@ Public Class LibraryTests
 		Dim oResources As New Resources.ResourceManager("Normeto.Resources", GetType(FormBase).Assembly)
 		For Each sName As String In {"TileGray_7x7", "TileBlue_8x8", "frmOptions_General_48x48"}
 			Assert.Equal(Imaging.PixelFormat.Format32bppArgb, CType(oResources.GetObject(sName), Bitmap).PixelFormat)
+			' Captions of both colours read on a tile only when it is opaque.
+			If sName.StartsWith("Tile") Then Assert.Equal(255, CType(oResources.GetObject(sName), Bitmap).GetPixel(0, 0).A)
 		Next
 	End Sub
 

@@ -230,6 +230,10 @@ Public Class MP3PlayerTests
 		AnswerInputBoxes("secret", "new")
 		Run(Main, "CatalogMenu_Click", New ToolStripMenuItem With {.Tag = "ChangePassword"}, EventArgs.Empty)
 		Assert.Equal(1, Scalar("SELECT COUNT(*) FROM Catalogs WHERE Password = 'new'"))
+		' Cancel at the new password (InputBox gives "") keeps the catalog locked as it was.
+		AnswerInputBoxes("new", "")
+		Run(Main, "CatalogMenu_Click", New ToolStripMenuItem With {.Tag = "ChangePassword"}, EventArgs.Empty)
+		Assert.Equal(1, Scalar("SELECT COUNT(*) FROM Catalogs WHERE Password = 'new'"))
 		' A wrong current password leaves the catalog locked.
 		AnswerInputBoxes("wrong")
 		Run(Main, "CatalogMenu_Click", New ToolStripMenuItem With {.Tag = "UnlockCatalog"}, EventArgs.Empty)

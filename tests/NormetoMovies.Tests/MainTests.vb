@@ -110,6 +110,9 @@ Public Class MainTests
             Assert.Equal("pw", Password())
             Choose("ChangePassword", {"pw", "new"})
             Assert.Equal("new", Password())
+            ' Cancel at the new password (InputBox gives "") keeps the catalog locked as it was.
+            Choose("ChangePassword", {"new", ""})
+            Assert.Equal("new", Password())
             Choose("UnlockCatalog", {"pw"})
             Assert.Equal("new", Password())
             Choose("UnlockCatalog", {"new"})

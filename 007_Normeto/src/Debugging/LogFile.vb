@@ -1109,12 +1109,13 @@ Namespace Debugging
 		)
 			Try
 				' Console apps get one printed line. GUI apps get the dialog when running interactively
-				' or from a running message loop (Mono reports no process as interactive).
+				' or while a window is open (Mono reports no process as interactive, and its message
+				' loop reads as ended once any dialog has closed).
 				If pbIsConsoleApp Then
 					Console.WriteLine("An error occurred in module " & _
 					 sProcedureName & Environment.NewLine & _
 					 "Error Line: " & ParseErrorLine(oError.ToString) & " - " & oError.Message)
-				ElseIf Environment.UserInteractive OrElse Application.MessageLoop Then
+				ElseIf Environment.UserInteractive OrElse Application.OpenForms.Count > 0 Then
 					Using oDialog As New frmErrorDialog
 						oDialog.Text = oError.Source
 						oDialog.Procedure = sProcedureName
