@@ -161,7 +161,7 @@ Module Common
                     ' directory.
                     .WorkingDirectory = Path.GetDirectoryName(goOptions.YTDLPath)
                     'https://stackoverflow.com/a/18861158
-                    .UseShellExecute = False
+                    .UseShellExecute = True
                     .Verb = "runas"
                 End With
                 oProc.Start()
