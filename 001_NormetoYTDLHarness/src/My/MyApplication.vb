@@ -42,13 +42,13 @@ Namespace My
                         ' before the next Start.
                         Using proc As New Process()
                             proc.StartInfo.FileName = "attrib.exe"
-                            proc.StartInfo.Arguments = String.Format("+h {0}*.dll", Common.goOptions.EXEPath)
+                            proc.StartInfo.Arguments = String.Format("+h ""{0}*.dll""", Common.goOptions.EXEPath)
                             proc.Start()
                             proc.WaitForExit()
-                            proc.StartInfo.Arguments = String.Format("+h {0}*.pdb", Common.goOptions.EXEPath)
+                            proc.StartInfo.Arguments = String.Format("+h ""{0}*.pdb""", Common.goOptions.EXEPath)
                             proc.Start()
                             proc.WaitForExit()
-                            proc.StartInfo.Arguments = String.Format("+h +s +r {0}desktop.*", Common.goOptions.EXEPath)
+                            proc.StartInfo.Arguments = String.Format("+h +s +r ""{0}desktop.*""", Common.goOptions.EXEPath)
                             proc.Start()
                             proc.WaitForExit()
                         End Using
