@@ -123,7 +123,7 @@ Partial Public Class frmMain
                 ' Skips ".exe" plus the separator: 5 characters for an unquoted path, 6 when a
                 ' closing quote follows. For example, "C:\b\x.exe" --new gives --new, and
                 ' C:\b\x.exe --new also gives --new.
-                Dim sArgs As String = sPath.Substring(sPath.IndexOf(".exe") + If(sPath.Contains("""") = True, 6, 5))
+                Dim sArgs As String = sPath.Substring(Math.Min(sPath.IndexOf(".exe") + If(sPath.Contains("""") = True, 6, 5), sPath.Length))
                 ' Keeps everything up to and including ".exe" and drops any leading quote.
                 sPath = sPath.Substring(0, sPath.IndexOf(".exe") + 4).TrimStart(""""c)
 
@@ -196,9 +196,9 @@ Partial Public Class frmMain
 
                         ' Reselects the last used view. Setting SelectedItem after the Clear
                         ' raises SelectedIndexChanged, which refills the history. If that view is
-                        ' now hidden, nothing is selected.
+                        ' now hidden, All is selected instead.
                         For Each Item As ListItem In lstView.Items
-                            If Item.Value = .HFMRU Then
+                            If Item.Value = iLVT Then
                                 lstView.SelectedItem = Item
                                 .HFMRU = Item.Value ' <-- save enum value
                             End If
