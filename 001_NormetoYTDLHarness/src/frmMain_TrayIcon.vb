@@ -71,7 +71,9 @@ Partial Public Class frmMain
                 .Add("Add URL", My.Resources.Add_24x24, AddressOf TrayIcon_ContextMenuClick).Tag = TrayIconMenuItems.AddURL
             End With
 
+            Dim poOldContextMenuStrip As ContextMenuStrip = poTray.ContextMenuStrip
             poTray.ContextMenuStrip = poContextMenuStrip
+            If poOldContextMenuStrip IsNot Nothing Then poOldContextMenuStrip.Dispose()
 
             goLog.StopProc()
         Catch ex As Exception
