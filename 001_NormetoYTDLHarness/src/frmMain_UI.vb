@@ -41,6 +41,7 @@ Partial Public Class frmMain
                 poContextMenuStrip.Items.Add("Copy URL", My.Resources.copy_24x24, AddressOf ContextMenu_Click).Tag = ContextMenuItems.CopyURL
                 poContextMenuStrip.Items.Add("Open URL", My.Resources.environment_24x24, AddressOf ContextMenu_Click).Tag = ContextMenuItems.OpenURL
                 poContextMenuStrip.Items.Add("Re-Download", My.Resources.import2_24x24, AddressOf ContextMenu_Click).Tag = ContextMenuItems.Redownload
+                AddHandler poContextMenuStrip.Closed, Sub(s As Object, a As ToolStripDropDownClosedEventArgs) BeginInvoke(New MethodInvoker(AddressOf poContextMenuStrip.Dispose))
                 ' The point is in lvHistory's client coordinates, taken from the mouse event.
                 poContextMenuStrip.Show(lvHistory, New System.Drawing.Point(e.X, e.Y))
             End If
@@ -349,7 +350,7 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Each non-empty line is Created|VideoID|URL|Title. A line with fewer than four fields, or a
-    ''' date that won't parse, throws and ends the load; lines read before it stay loaded.
+    ''' date that won't parse, is skipped and logged; the other lines still load.
     ''' </summary>
     <DebuggerStepThrough()> _
     Private Sub LoadHistory()
@@ -366,9 +367,13 @@ Partial Public Class frmMain
                         While Not .EndOfStream
                             sLine = .ReadLine
                             If sLine.Length > 0 Then
-                                sArray = sLine.Split("|"c)
-                                ' Convert.ToDateTime parses the date with the current culture.
-                                goHistory.Add(New History() With {.Created = Convert.ToDateTime(sArray(0)), .VideoID = sArray(1), .URL = sArray(2), .Title = sArray(3)})
+                                Try
+                                    sArray = sLine.Split(New Char() {"|"c}, 4)
+                                    ' Convert.ToDateTime parses the date with the current culture.
+                                    goHistory.Add(New History() With {.Created = Convert.ToDateTime(sArray(0)), .VideoID = sArray(1), .URL = sArray(2), .Title = sArray(3)})
+                                Catch
+                                    goLog.Post("Skipped history line: " & sLine)
+                                End Try
                             End If
                         End While
                     End With

@@ -21,7 +21,7 @@ Friend Module Harness
     Public ReadOnly HistoryLines As String() = {
         Date.Today.ToString("MM/dd/yyyy") & "|hist0000001|https://www.youtube.com/watch?v=hist0000001|today clip [hist0000001].mp4",
         Date.Today.AddDays(-5).ToString("MM/dd/yyyy") & "|hist0000002|https://www.youtube.com/watch?v=hist0000002|older clip [hist0000002].mp4",
-        Date.Today.AddDays(-100).ToString("MM/dd/yyyy") & "|hist0000003|https://www.youtube.com/watch?v=hist0000003|oldest clip [hist0000003].mp4",
+        Date.Today.AddDays(-100).ToString("MM/dd/yyyy") & "|hist0000003|https://www.youtube.com/watch?v=hist0000003|oldest | clip [hist0000003].mp4",
         Date.Today.ToString("MM/dd/yyyy") & "|hist0000004|https://v.redd.it/hist0000004|again [hist0000004].mp4"}
     Public Main As frmMain
     Private poSite As HttpListener
