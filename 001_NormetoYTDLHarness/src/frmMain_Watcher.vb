@@ -204,7 +204,7 @@ Partial Public Class frmMain
     ''' </summary>
     <DebuggerStepThrough()> _
     Private Overloads Sub OnCreated(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs)
-        If "url,mp4".Contains(e.Name.Substring(e.Name.Length - 3)) Then
+        If e.Name.Length >= 3 AndAlso "url,mp4".Contains(e.Name.Substring(e.Name.Length - 3)) Then
             Try
                 goLog.StartProc(String.Format("frmMain_Watcher.OnCreated(,{0})", e.FullPath))
 
