@@ -64,6 +64,9 @@ Public Class frmCatalogs
                     vCatalogIDList &= item.Tag.ToString & ","
                 Next
                 goDatabase.DeleteRow("Catalogs", "CatalogID", vCatalogIDList, "", False)
+                Do While lvCatalogs.SelectedItems.Count > 0
+                    lvCatalogs.SelectedItems(0).Remove()
+                Loop
 
             End If
 

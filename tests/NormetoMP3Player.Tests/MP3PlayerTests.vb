@@ -209,16 +209,20 @@ Public Class MP3PlayerTests
 		Assert.Equal(1, Scalar("SELECT COUNT(*) FROM Catalogs WHERE Label = 'Renamed'"))
 		Assert.StartsWith("Renamed", Main.Text)
 
-		' Delete removes the row and opens the picker on the catalogs left.
+		' Delete removes the row and opens the picker on the catalogs left, where the Delete key
+		' removes Spare from the database and the list.
+		CreateCatalogRow("Spare")
 		Dim sListed As String = ""
 		OnDialog(Of frmCatalogs)(Sub(f)
+									 f.lvCatalogs.Items.Cast(Of ListViewItem).ToList.ForEach(Sub(i) i.Selected = (i.Text = "Spare"))
+									 Run(f, "lvCatalogs_KeyUp", f.lvCatalogs, New KeyEventArgs(Keys.Delete))
 									 sListed = Titles(f.lvCatalogs)
 									 f.lvCatalogs.Items(0).Selected = True
 									 Run(f, "cmdOK_Click", Nothing, EventArgs.Empty)
 								 End Sub)
 		Run(Main, "CatalogMenu_Click", New ToolStripMenuItem With {.Tag = "DeleteCatalog"}, EventArgs.Empty)
 		Assert.Equal("Other", sListed)
-		Assert.Equal(0, Scalar("SELECT COUNT(*) FROM Catalogs WHERE Label = 'Renamed'"))
+		Assert.Equal(0, Scalar("SELECT COUNT(*) FROM Catalogs WHERE Label IN ('Renamed', 'Spare')"))
 		Assert.Equal("Other", Common.goOptions.CatalogName)
 	End Sub
 
