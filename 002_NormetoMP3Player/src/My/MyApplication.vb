@@ -120,7 +120,8 @@ Namespace My
                     If Not gbIsIDE AndAlso Not System.IO.File.Exists(String.Concat(goOptions.AppPath, "FlacOgg.reg")) Then
                         System.IO.File.WriteAllText(String.Concat(goOptions.AppPath, "FlacOgg.reg"),
                                                     "Windows Registry Editor Version 5.00" & vbNewLine & "[HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows NT\CurrentVersion\MCI Extensions]" & vbNewLine & """flac""=""MPEGVideo""" & vbNewLine & """ogg""=""MPEGVideo""" & vbNewLine)
-                        System.Diagnostics.Process.Start("regedit.exe", String.Format("/s ""{0}FlacOgg.reg""", goOptions.AppPath))
+                        Using oRegedit As Process = System.Diagnostics.Process.Start("regedit.exe", String.Format("/s ""{0}FlacOgg.reg""", goOptions.AppPath))
+                        End Using
 
                         End If
 
@@ -252,7 +253,7 @@ Namespace My
 
             Catch ex As System.Exception
 
-                goLog.StopProc("", ex, ErrorState.None, True)
+                goLog.StopProc("", ex, ErrorState.Failed, True)
 
                 If gbIsIDE Then
                     Stop
