@@ -236,9 +236,7 @@ Public Class frmAdd2Playlist
             ' Cancel and the No answer set -1, so settings are written only after a real choice.
             If piPlaylistID > -1 Then
                 'see if navigate to playlist check box is checked
-                If chkNavigate.Checked Then
-                    pbNavigate = True
-                End If
+                pbNavigate = chkNavigate.Checked
 
                 'save the option value to the registry
                 Registry.SetKeyI("Option", iOption, goOptions.CatalogKey & "\Add2Playlist", BaseKeys.CurrentUser)
@@ -256,7 +254,7 @@ Public Class frmAdd2Playlist
             ' requested.
             If Not bRetry Then
                 'release the datatable
-                pdtPlaylists.Dispose()
+                If pdtPlaylists IsNot Nothing Then pdtPlaylists.Dispose()
 
                 'clear the playlist controls
                 txtPlaylist.Text = ""
@@ -281,7 +279,7 @@ Public Class frmAdd2Playlist
         pbNavigate = False
 
         'release the datatable
-        pdtPlaylists.Dispose()
+        If pdtPlaylists IsNot Nothing Then pdtPlaylists.Dispose()
 
         'clear the playlist controls
         txtPlaylist.Text = ""
