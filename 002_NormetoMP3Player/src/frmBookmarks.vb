@@ -11,6 +11,8 @@ Imports Normeto.Graphics
 Public Class frmBookmarks
 
 #Region "Class variables"
+    Private moContextMenu As ContextMenuStrip
+
     ''' <summary>
     ''' These values are stored in each menu item's Tag to identify the action.
     ''' </summary>
@@ -150,11 +152,13 @@ Public Class frmBookmarks
                 ' No menu is shown when nothing is selected, so the click handler always has at
                 ' least one selected track.
                 If iCount > 0 Then
+                    If moContextMenu IsNot Nothing Then moContextMenu.Dispose()
                     Dim oContextMenu As New ContextMenuStrip With {
                         .ImageScalingSize = New Size(24, 24),
                         .RenderMode = ToolStripRenderMode.Professional,
                         .Renderer = New ToolStripDropDownRenderer()
                     }
+                    moContextMenu = oContextMenu
 
                     ' Opening a folder needs exactly one track, so that item and its separator
                     ' appear only for a single selection.
@@ -216,7 +220,9 @@ Public Class frmBookmarks
                         End If
                     Next
 
-                    If lvTracks.SelectedItems.Count = 1 Then
+                    If sList.Length = 0 Then
+                        ' There is no text to copy.
+                    ElseIf lvTracks.SelectedItems.Count = 1 Then
                         ' With one selected track the trailing two-character line break is
                         ' trimmed. Several tracks keep one line break after every line.
                         Clipboard.SetText(sList.Remove(sList.Length - 2))
@@ -252,7 +258,9 @@ Public Class frmBookmarks
                         End If
                     Next
 
-                    If lvTracks.SelectedItems.Count = 1 Then
+                    If sList.Length = 0 Then
+                        ' There is no text to copy.
+                    ElseIf lvTracks.SelectedItems.Count = 1 Then
                         Clipboard.SetText(sList.Remove(sList.Length - 2))
                     Else
                         Clipboard.SetText(sList)
@@ -384,6 +392,11 @@ Public Class frmBookmarks
     Private Sub frmBookmarks_Closing(sender As Object, e As CancelEventArgs) Handles MyBase.Closing
         Try
             goLog.StartProc("frmBookmarks.frmBookmarks_Closing()")
+
+            If moContextMenu IsNot Nothing Then
+                moContextMenu.Dispose()
+                moContextMenu = Nothing
+            End If
 
             ' This undoes the registration made in Form_Load.
             frmMain.Bookmarks_TrackDeletedHandler = Nothing
