@@ -30,6 +30,8 @@ Public Class frmHistory
     ''' </summary>
     Private peView As ViewStates = ViewStates.Today
 
+    Private poTracksMenu As ContextMenuStrip
+
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) _
@@ -455,7 +457,9 @@ Public Class frmHistory
                     Case Is > 0
                         ' A new menu is built on each right-click, so the items always reflect the
                         ' current selection count.
-                        With New ContextMenuStrip
+                        If Me.poTracksMenu IsNot Nothing Then Me.poTracksMenu.Dispose()
+                        Me.poTracksMenu = New ContextMenuStrip
+                        With Me.poTracksMenu
                             .ImageScalingSize = New Size(24, 24)
                             .RenderMode = ToolStripRenderMode.Professional
                             .Renderer = New Graphics.ToolStripDropDownRenderer
@@ -715,6 +719,11 @@ Public Class frmHistory
             frmMain.History_TrackPlayedHandler = Nothing
             frmMain.History_TrackDeletedHandler = Nothing
             frmMain.History_CatalogChangedHandler = Nothing
+
+            If Me.poTracksMenu IsNot Nothing Then
+                Me.poTracksMenu.Dispose()
+                Me.poTracksMenu = Nothing
+            End If
 
             goLog.StopProc()
         Catch ex As Exception
