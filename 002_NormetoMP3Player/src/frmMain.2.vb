@@ -70,13 +70,13 @@ Partial Public Class frmMain
 
                 ' The first selected row decides the new state for the whole selection. For
                 ' example, if the first row is unplayed and three rows are selected, all three
-                ' become played and UnplayedCount drops by 3.
+                ' become played and UnplayedCount drops by one for each row that was unplayed.
                 bPlayed = Not goTracks(lvTracks.SelectedItems(0).sID).Played
                 sTracks = ""
 
                 For Each Item As TrackListViewItem In lvTracks.SelectedItems
+                    If goTracks(Item.sID).Played <> bPlayed Then goTracks.UnplayedCount += If(bPlayed, -1, 1)
                     goTracks(Item.sID).Played = bPlayed
-                    goTracks.UnplayedCount += If(bPlayed, -1, 1)
                     ColorListviewItem(Item.Index, GetTrackColor(Item.ID), False, False)
                     ' This builds one comma list so a single UPDATE covers the selection. For
                     ' example, "12,15,20," is trimmed to "12,15,20".
@@ -303,12 +303,12 @@ Partial Public Class frmMain
                 Using oProcess As New Process()
                     oTrack = goTracks.CurrentTrack
 
-                    ' Only spaces become '+'; other characters go in as they are. Tags are matched
+                    ' Spaces become '+' and other reserved characters are percent-escaped. Tags are matched
                     ' case-sensitively. For example, "[ARTIST]" with "Pink Floyd" becomes
                     ' "Pink+Floyd".
-                    sSearchURL = sSearchURL.Replace(sTAG_ARTIST, oTrack.Artist.Replace(" "c, "+"c))
-                    sSearchURL = sSearchURL.Replace(sTAG_ALBUM, oTrack.Album.Replace(" "c, "+"c))
-                    sSearchURL = sSearchURL.Replace(sTAG_TITLE, oTrack.Title.Replace(" "c, "+"c))
+                    sSearchURL = sSearchURL.Replace(sTAG_ARTIST, Uri.EscapeDataString(oTrack.Artist).Replace("%20", "+"))
+                    sSearchURL = sSearchURL.Replace(sTAG_ALBUM, Uri.EscapeDataString(oTrack.Album).Replace("%20", "+"))
+                    sSearchURL = sSearchURL.Replace(sTAG_TITLE, Uri.EscapeDataString(oTrack.Title).Replace("%20", "+"))
 
                     oTrack = Nothing
 
@@ -358,9 +358,9 @@ Partial Public Class frmMain
                     oTrack = goTracks.CurrentTrack
 
                     With oTrack
-                        sSearchURL = sSearchURL.Replace(sTAG_ARTIST, .Artist.Replace(" "c, "+"c))
-                        sSearchURL = sSearchURL.Replace(sTAG_ALBUM, .Album.Replace(" "c, "+"c))
-                        sSearchURL = sSearchURL.Replace(sTAG_TITLE, .Title.Replace(" "c, "+"c))
+                        sSearchURL = sSearchURL.Replace(sTAG_ARTIST, Uri.EscapeDataString(.Artist).Replace("%20", "+"))
+                        sSearchURL = sSearchURL.Replace(sTAG_ALBUM, Uri.EscapeDataString(.Album).Replace("%20", "+"))
+                        sSearchURL = sSearchURL.Replace(sTAG_TITLE, Uri.EscapeDataString(.Title).Replace("%20", "+"))
                     End With
 
                     oTrack = Nothing
@@ -463,13 +463,13 @@ Partial Public Class frmMain
             If lvTracks.SelectedItems.Count > 0 Then
 
                 ' Same toggle rule as marking played: the first selected row decides, and
-                ' BookmarkCount moves by one per selected row.
+                ' BookmarkCount moves by one per selected row whose state changes.
                 bBookmarked = Not goTracks(lvTracks.SelectedItems(0).sID).Bookmarked
                 sTracks = ""
 
                 For Each Item As TrackListViewItem In lvTracks.SelectedItems
+                    If goTracks(Item.sID).Bookmarked <> bBookmarked Then goTracks.BookmarkCount += If(bBookmarked, 1, -1)
                     goTracks(Item.sID).Bookmarked = bBookmarked
-                    goTracks.BookmarkCount += If(bBookmarked, 1, -1)
                     ColorListviewItem(Item.Index, GetTrackColor(Item.ID), False, False)
                     sTracks &= Item.sID & ","
                 Next
@@ -493,7 +493,7 @@ Partial Public Class frmMain
 
     Private Sub LVTracksMenuItemsBookmarkAdd2Playlist()
 
-        Dim oForm As frmAdd2Playlist
+        Dim oForm As frmAdd2Playlist = Nothing
         Dim oPlaylist As StringBuilder
 
         Try
@@ -558,6 +558,8 @@ Partial Public Class frmMain
         Catch oEX As Exception
             goLog.StopProc("", oEX, ErrorState.None, True)
             If gbIsIDE Then System.Diagnostics.Debugger.Break()
+        Finally
+            If oForm IsNot Nothing Then oForm.Dispose()
         End Try
 
     End Sub
