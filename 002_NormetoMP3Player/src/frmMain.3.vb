@@ -161,7 +161,13 @@ Partial Public Class frmMain
 			End If
 
 			' The menu is rebuilt on each call and replaces the previous drop-down as a whole.
+			Dim loOldMenu As ToolStripDropDown = btnCatalogs.DropDown
 			btnCatalogs.DropDown = loContextMenu
+			' The old drop-down is disposed after the current click has finished, because this can
+			' run from one of its own items.
+			If loOldMenu IsNot Nothing AndAlso loOldMenu IsNot loContextMenu Then
+				If Me.IsHandleCreated Then Me.BeginInvoke(New MethodInvoker(AddressOf loOldMenu.Dispose)) Else loOldMenu.Dispose()
+			End If
 
 			goLog.StopProc("", Nothing, ErrorState.None, True)
 		Catch ex As Exception
