@@ -236,7 +236,7 @@ Partial Public Class frmMain
                 End If
 
                 'Save properties specific to the current playgroup AND playlist so we can restore it later
-                Registry.SetKeyI(String.Format("PlayGroup{0}", ePlayGroupID), pnlSplit.SplitterDistance, String.Format("{0}\SplitterWidths", goOptions.CatalogKey), CType(1, BaseKeys))
+                Registry.SetKeyI(String.Format("PlayGroup{0}", goTracks.PlayGroupID), pnlSplit.SplitterDistance, String.Format("{0}\SplitterWidths", goOptions.CatalogKey), CType(1, BaseKeys))
 
                 'Turn off storage
                 goTracks.PlayGroupID = PlayGroups.None
