@@ -319,7 +319,7 @@ Partial Public Class frmMain
 
                         ' Try 5 times to find a random unplayed track
                         For x = 1 To 5
-                            iNextIndex = poRandom.Next(iCnt - 1)            ' Get Next random track from total number of tracks in list
+                            iNextIndex = poRandom.Next(iCnt)            ' Get Next random track from total number of tracks in list
 
                             ' The playing track is excluded here so a random pick never
                             ' repeats it. The linear scans below do not exclude it.
@@ -365,7 +365,7 @@ Partial Public Class frmMain
                                     ' A False result means every track is missing, so there is
                                     ' nothing left to shuffle and the search ends with -1.
                                     If ResetPlayedFlag() = True Then
-                                        iNextIndex = poRandom.Next(iCnt - 1)
+                                        iNextIndex = poRandom.Next(iCnt)
                                         bFound = True
                                     Else
                                         iNextIndex = -1
