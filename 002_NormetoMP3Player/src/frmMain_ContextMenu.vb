@@ -148,9 +148,9 @@ Partial Public Class frmMain
 
                         ' The submenu lists at most 10 titles. After the tenth, a disabled row
                         ' shows how many remain: 14 queued shows 10 titles plus "4 more...".
-                        ' With exactly 10 queued, that row reads "0 more...".
+                        ' With exactly 10 queued, no such row is added.
                         iCount += 1
-                        If iCount = 10 Then
+                        If iCount = 10 AndAlso goTracks.QuickQueue.Count > 10 Then
                             With tsdiQuickQueue.DropDownItems
                                 .Add((goTracks.QuickQueue.Count - 10).ToString & " more...").Enabled = False
                             End With
@@ -367,6 +367,7 @@ Partial Public Class frmMain
             End If
 
             'Show the context menu to the user.
+            AddHandler cmList.Closed, AddressOf lvTracksMenu_Closed
             cmList.Show(lvTracks, New System.Drawing.Point(e.X, e.Y))
             ' ContextMenuStrip.Show returns without waiting for a selection, so this logs the
             ' end of building the menu, not the user's choice.
@@ -393,6 +394,15 @@ Partial Public Class frmMain
             tsdiQuickQueue = Nothing
         End Try
 
+    End Sub
+
+    Private Sub lvTracksMenu_Closed(sender As Object, e As ToolStripDropDownClosedEventArgs)
+        Dim cmMenu As ContextMenuStrip = CType(sender, ContextMenuStrip)
+        BeginInvoke(New MethodInvoker(Sub()
+                                          Dim oMenuFont As Font = cmMenu.Font
+                                          cmMenu.Dispose()
+                                          oMenuFont.Dispose()
+                                      End Sub))
     End Sub
 
     ''' <summary>
