@@ -135,9 +135,9 @@ Public Class frmProgress
             If btnExpand.BackColor = Drawing.Color.Transparent Then
                 'We make the dialog bigger
                 Me.SetBounds(0, 0, 0, piExpandedSize, BoundsSpecified.Height)
-                ' Leaves a 12 pixel gap below the list, e.g. form height 400 and list top 150 give
+                ' Leaves a 12 pixel gap below the list, e.g. client height 400 and list top 150 give
                 ' 238; anchoring afterwards keeps that gap when the user resizes.
-                lvItems.Height = Me.Height - lvItems.Top - 12
+                lvItems.Height = Me.ClientSize.Height - lvItems.Top - 12
                 lvItems.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
                 btnExpand.BackColor = Drawing.Color.Azure
                 lvItems.Focus()
