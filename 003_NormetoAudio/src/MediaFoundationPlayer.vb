@@ -21,6 +21,18 @@ Partial Public Class MediaFoundationPlayer
     Private Shared Function MFShutdown() As Integer
     End Function
 
+    <DllImport("mf.dll")>
+    Private Shared Function MFCreateMediaSession(configuration As IntPtr, <Out> ByRef session As Normeto.Audio.MediaFoundationPlayer.IMFMediaSession) As Integer
+    End Function
+
+    <DllImport("mf.dll")>
+    Private Shared Function MFCreateTopology(<Out> ByRef topology As Normeto.Audio.MediaFoundationPlayer.IMFTopology) As Integer
+    End Function
+
+    <DllImport("mf.dll")>
+    Private Shared Function MFCreateAudioRendererActivate(<Out> ByRef activate As Normeto.Audio.MediaFoundationPlayer.IMFActivate) As Integer
+    End Function
+
     #Region "Class CallBack"
     Private Class SessionCallback
         Implements Normeto.Audio.MediaFoundationPlayer.IMFAsyncCallback
@@ -60,17 +72,18 @@ Partial Public Class MediaFoundationPlayer
                 ' readers on other threads.
                 SyncLock _owner._stateLock
                     Select Case eventType
-                        Case &H101
+                        Case 103
                             _owner.pePlayState = MediaFoundationPlayer.PlayStates.Playing
-                        Case &H102
+                            _owner.ObtainVolumeControl()
+                        Case 104
                             _owner.pePlayState = MediaFoundationPlayer.PlayStates.Paused
-                        Case &H103
+                        Case 105
                             _owner.pePlayState = MediaFoundationPlayer.PlayStates.Stopped
                         ' Several different session events all leave the player Stopped, but only
                         ' the one below also signals that playback finished.
-                        Case &H104
+                        Case 106
                             _owner.pePlayState = MediaFoundationPlayer.PlayStates.Stopped
-                        Case &H105
+                        Case 107
                             _owner.pePlayState = MediaFoundationPlayer.PlayStates.Stopped
                             ' The event is raised while _stateLock is held, on the callback
                             ' thread. Handlers that update a UI must marshal to it themselves.
@@ -81,12 +94,18 @@ Partial Public Class MediaFoundationPlayer
                 End SyncLock
 
                 ' Each BeginGetEvent delivers a single event, so the request is renewed here. If
-                ' an exception is thrown before this line, the catch below swallows it and no
-                ' further state changes or finish signals arrive.
+                ' an exception is thrown before this line, the catch below renews the request
+                ' unless the player has been disposed.
                 _owner._session.BeginGetEvent(Me, System.IntPtr.Zero)
 
             Catch
                 ' ignore async callback errors during teardown
+                If Not _owner._disposed Then
+                    Try
+                        _owner._session.BeginGetEvent(Me, System.IntPtr.Zero)
+                    Catch
+                    End Try
+                End If
             End Try
 
             Return 0
@@ -123,23 +142,27 @@ Partial Public Class MediaFoundationPlayer
 
     <ComImport(), Guid("2CD2D921-C447-44A7-A13C-4ADABFC247E3"), InterfaceType(ComInterfaceType.InterfaceIsIUnknown)>
     Private Interface IMFMediaEventGenerator
+        Function GetEvent(flags As Integer, <Out> ByRef ppEvent As Normeto.Audio.MediaFoundationPlayer.IMFMediaEvent) As Integer
         Function BeginGetEvent(callback As Normeto.Audio.MediaFoundationPlayer.IMFAsyncCallback, state As IntPtr) As Integer
         Function EndGetEvent(result As IntPtr, <Out> ByRef ppEvent As Normeto.Audio.MediaFoundationPlayer.IMFMediaEvent) As Integer
-        Function GetEvent(flags As Integer, <Out> ByRef ppEvent As Normeto.Audio.MediaFoundationPlayer.IMFMediaEvent) As Integer
         Function QueueEvent(met As Integer, guidExtendedType As Guid, hrStatus As Integer, ByRef pvValue As Normeto.Audio.MediaFoundationPlayer.PropVariant) As Integer
     End Interface
 
-    <ComImport(), Guid("DF598932-F10C-4E39-BBA2-C308F101DAA3"), InterfaceType(ComInterfaceType.InterfaceIsIUnknown)>
+    <ComImport(), Guid("90377834-21D0-4DEE-8214-BA2E3E6C1127"), InterfaceType(ComInterfaceType.InterfaceIsIUnknown)>
     Private Interface IMFMediaSession
 
+        Function GetEvent(flags As Integer, <Out> ByRef ppEvent As Normeto.Audio.MediaFoundationPlayer.IMFMediaEvent) As Integer
+        Function BeginGetEvent(callback As Normeto.Audio.MediaFoundationPlayer.IMFAsyncCallback, state As IntPtr) As Integer
+        Function EndGetEvent(result As IntPtr, <Out> ByRef ppEvent As Normeto.Audio.MediaFoundationPlayer.IMFMediaEvent) As Integer
+        Function QueueEvent(met As Integer, ByRef guidExtendedType As Guid, hrStatus As Integer, ByRef pvValue As Normeto.Audio.MediaFoundationPlayer.PropVariant) As Integer
+
         Function SetTopology(flags As Integer, topology As Normeto.Audio.MediaFoundationPlayer.IMFTopology) As Integer
-        Function Start(timeFormat As Guid, startPosition As Normeto.Audio.MediaFoundationPlayer.PropVariant) As Integer
+        Function ClearTopologies() As Integer
+        Function Start(ByRef timeFormat As Guid, ByRef startPosition As Normeto.Audio.MediaFoundationPlayer.PropVariant) As Integer
         Function Pause() As Integer
         Function [Stop]() As Integer
         Function [Close]() As Integer
         Function Shutdown() As Integer
-
-        Function BeginGetEvent(callback As Normeto.Audio.MediaFoundationPlayer.IMFAsyncCallback, state As IntPtr) As Integer
 
         Function GetClock(ByRef clock As Normeto.Audio.MediaFoundationPlayer.IMFClock) As Integer
 
@@ -147,7 +170,16 @@ Partial Public Class MediaFoundationPlayer
 
     <ComImport(), Guid("279A808D-AEC7-40C8-9C6B-A6B492C78A66"), InterfaceType(ComInterfaceType.InterfaceIsIUnknown)>
     Private Interface IMFMediaSource
+        Function GetEvent(flags As Integer, <Out> ByRef ppEvent As Normeto.Audio.MediaFoundationPlayer.IMFMediaEvent) As Integer
+        Function BeginGetEvent(callback As Normeto.Audio.MediaFoundationPlayer.IMFAsyncCallback, state As IntPtr) As Integer
+        Function EndGetEvent(result As IntPtr, <Out> ByRef ppEvent As Normeto.Audio.MediaFoundationPlayer.IMFMediaEvent) As Integer
+        Function QueueEvent(met As Integer, ByRef guidExtendedType As Guid, hrStatus As Integer, ByRef pvValue As Normeto.Audio.MediaFoundationPlayer.PropVariant) As Integer
+        Function GetCharacteristics(ByRef characteristics As Integer) As Integer
         Function CreatePresentationDescriptor(ByRef descriptor As Normeto.Audio.MediaFoundationPlayer.IMFPresentationDescriptor) As Integer
+        Function Start(descriptor As Normeto.Audio.MediaFoundationPlayer.IMFPresentationDescriptor, ByRef timeFormat As Guid, ByRef startPosition As Normeto.Audio.MediaFoundationPlayer.PropVariant) As Integer
+        Function [Stop]() As Integer
+        Function Pause() As Integer
+        Function Shutdown() As Integer
     End Interface
 
     <ComImport(), Guid("E93DCF6C-4B07-4E1E-8123-AA16ED6EADF5"), InterfaceType(ComInterfaceType.InterfaceIsIUnknown)>
@@ -194,13 +226,14 @@ Partial Public Class MediaFoundationPlayer
     End Interface
     #End Region
 
+    <StructLayout(LayoutKind.Explicit, Size:=24)>
     Private Structure PropVariant
-        Public vt As Short
-        Public wReserved1 As Short
-        Public wReserved2 As Short
-        Public wReserved3 As Short
-        Public p As IntPtr
-        Public lVal As Long
+        <FieldOffset(0)> Public vt As Short
+        <FieldOffset(2)> Public wReserved1 As Short
+        <FieldOffset(4)> Public wReserved2 As Short
+        <FieldOffset(6)> Public wReserved3 As Short
+        <FieldOffset(8)> Public p As IntPtr
+        <FieldOffset(8)> Public lVal As Long
     End Structure
 
     Private Shared ReadOnly CLSID_MediaSession As Guid = New Guid("CFA5F8A1-6E0E-11D2-AFA7-00C04F8EEB0F")
@@ -211,8 +244,8 @@ Partial Public Class MediaFoundationPlayer
     Private Shared ReadOnly MFMediaType_Audio As Guid = New Guid("73647561-0000-0010-8000-00AA00389B71")
     Private Shared ReadOnly GUID_NULL As Guid = Guid.Empty
     Private Shared ReadOnly MF_TOPONODE_SOURCE As Guid = New Guid("7BE19E73-C9BF-468A-AC5A-A5E8653BEC87")
-    Private Shared ReadOnly MF_TOPONODE_PRESENTATION_DESCRIPTOR As Guid = New Guid("56C03D9C-9DBB-45F5-AB4B-D80F47C05938")
-    Private Shared ReadOnly MF_TOPONODE_STREAM_DESCRIPTOR As Guid = New Guid("E93DCF6C-4B07-4E1E-8123-AA16ED6EADF5")
+    Private Shared ReadOnly MF_TOPONODE_PRESENTATION_DESCRIPTOR As Guid = New Guid("835C58ED-E075-4BC7-BCBA-4DE000DF9AE6")
+    Private Shared ReadOnly MF_TOPONODE_STREAM_DESCRIPTOR As Guid = New Guid("835C58EE-E075-4BC7-BCBA-4DE000DF9AE6")
     Private Shared ReadOnly MF_PD_DURATION As Guid = New Guid("6C990D31-BB8E-477A-8597-0D5D96FCD88A")
     Private Shared ReadOnly MF_SESSION_VOLUME As Guid = New Guid("5FAEEAE7-0290-4C31-BC64-0A88A6A8A16B")
     Private Shared ReadOnly MF_SERVICE_AUDIO_RENDERER As Guid = New Guid("87D976C8-85B2-4C6E-AD3F-84EDCFAE90B3")
@@ -223,7 +256,8 @@ Partial Public Class MediaFoundationPlayer
     Private _disposed As Boolean
     Private _currentPD As Normeto.Audio.MediaFoundationPlayer.IMFPresentationDescriptor
     Private _volumeControl As Normeto.Audio.MediaFoundationPlayer.IMFSimpleAudioVolume
-    Private piVolume As Single = 0.0F
+    Private _mediaSource As Normeto.Audio.MediaFoundationPlayer.IMFMediaSource
+    Private piVolume As Single = 1.0F
 
 
     ''' <summary>
@@ -234,7 +268,7 @@ Partial Public Class MediaFoundationPlayer
         Try
             CheckHR(MFStartup(MF_VERSION, 0), "MFStartup")
 
-            _session = DirectCast(Activator.CreateInstance(Type.GetTypeFromCLSID(CLSID_MediaSession)), Normeto.Audio.MediaFoundationPlayer.IMFMediaSession)
+            CheckHR(MFCreateMediaSession(IntPtr.Zero, _session), "MFCreateMediaSession")
             _resolver = DirectCast(Activator.CreateInstance(Type.GetTypeFromCLSID(CLSID_SourceResolver)), Normeto.Audio.MediaFoundationPlayer.IMFSourceResolver)
             _callback = New SessionCallback(Me)
 
@@ -278,6 +312,10 @@ Partial Public Class MediaFoundationPlayer
         Try
             ' Ends any current playback before the new source and topology replace it.
             Me.[Stop]()
+            If _mediaSource IsNot Nothing Then
+                _mediaSource.Shutdown()
+                _mediaSource = Nothing
+            End If
 
             Dim contentType As Integer = 0
             Dim source As Object = Nothing
@@ -285,7 +323,9 @@ Partial Public Class MediaFoundationPlayer
             CheckHR(_resolver.CreateObjectFromURL(filename, 1, IntPtr.Zero, contentType, source), "CreateObjectFromURL")
 
             Dim mediaSource As IMFMediaSource = DirectCast(source, Normeto.Audio.MediaFoundationPlayer.IMFMediaSource)
-            Dim topology As IMFTopology = DirectCast(Activator.CreateInstance(Type.GetTypeFromCLSID(CLSID_Topology)), Normeto.Audio.MediaFoundationPlayer.IMFTopology)
+            _mediaSource = mediaSource
+            Dim topology As IMFTopology = Nothing
+            MFCreateTopology(topology)
 
             Dim pd As IMFPresentationDescriptor = Nothing
             mediaSource.CreatePresentationDescriptor(pd)
@@ -320,7 +360,8 @@ Partial Public Class MediaFoundationPlayer
 
                     Dim outputNode As IMFTopologyNode = DirectCast(Activator.CreateInstance(Type.GetTypeFromCLSID(CLSID_TopologyNode)), Normeto.Audio.MediaFoundationPlayer.IMFTopologyNode)
 
-                    Dim activate As IMFActivate = DirectCast(Activator.CreateInstance(Type.GetTypeFromCLSID(CLSID_AudioRendererActivate)), Normeto.Audio.MediaFoundationPlayer.IMFActivate)
+                    Dim activate As IMFActivate = Nothing
+                    MFCreateAudioRendererActivate(activate)
                     outputNode.SetObject(activate)
                     topology.AddNode(outputNode)
 
@@ -328,21 +369,10 @@ Partial Public Class MediaFoundationPlayer
                 End If
             Next
 
-            ' The volume service is requested after the topology is set, and it is only kept when
-            ' the call succeeds and returns an object.
+            ' The renderer of the new topology does not exist yet, so the volume service is
+            ' requested when the session reports that it has started.
+            _volumeControl = Nothing
             _session.SetTopology(0, topology)
-
-            ' obtain audio volume control
-            Dim gs As IMFGetService = TryCast(_session, IMFGetService)
-            If gs IsNot Nothing Then
-                Dim obj As Object = Nothing
-                Dim hr As Integer = gs.GetService(MF_SERVICE_AUDIO_RENDERER, GetType(Normeto.Audio.MediaFoundationPlayer.IMFSimpleAudioVolume).GUID, obj)
-                If hr = 0 AndAlso obj IsNot Nothing Then
-                    _volumeControl = DirectCast(obj, Normeto.Audio.MediaFoundationPlayer.IMFSimpleAudioVolume)
-                    ' apply pending volume value
-                    _volumeControl.SetMasterVolume(piVolume)
-                End If
-            End If
 
             Dim startTime As PropVariant = New PropVariant()
             ' An empty start position starts from the beginning after a new topology, and resumes
@@ -472,6 +502,24 @@ Partial Public Class MediaFoundationPlayer
     End Sub
 
     ''' <summary>
+    ''' Runs on the callback thread once the session has started and the renderer exists. The
+    ''' control is only kept when the call succeeds and returns an object.
+    ''' </summary>
+    Private Sub ObtainVolumeControl()
+        ' obtain audio volume control
+        Dim gs As IMFGetService = TryCast(_session, IMFGetService)
+        If gs IsNot Nothing Then
+            Dim obj As Object = Nothing
+            Dim hr As Integer = gs.GetService(MF_SERVICE_AUDIO_RENDERER, GetType(Normeto.Audio.MediaFoundationPlayer.IMFSimpleAudioVolume).GUID, obj)
+            If hr = 0 AndAlso obj IsNot Nothing Then
+                _volumeControl = DirectCast(obj, Normeto.Audio.MediaFoundationPlayer.IMFSimpleAudioVolume)
+                ' apply pending volume value
+                _volumeControl.SetMasterVolume(piVolume)
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Any nonzero HRESULT throws, including positive success codes.
     ''' </summary>
     Private Shared Sub CheckHR(hr As Integer, name As String)
@@ -491,6 +539,7 @@ Partial Public Class MediaFoundationPlayer
 
         If _session IsNot Nothing Then
             _session.Close()
+            If _mediaSource IsNot Nothing Then _mediaSource.Shutdown()
             _session.Shutdown()
         End If
 
