@@ -58,6 +58,7 @@ Public Class JobRunner
 
                 ' Cleared so that a Cancel from an earlier run does not stop this one.
                 pbCancel = False
+                pbRunning = True
 
                 Dim oThread As New Thread(Sub() ProcessJobs(oJobs, eAction))
                 With oThread
