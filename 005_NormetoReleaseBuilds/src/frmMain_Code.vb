@@ -599,6 +599,8 @@ Partial Public Class frmMain
                     ' them is shown.
                     ToolbarCheckIsOutOfDate()
                     tsSep2.Visible = True
+                Else
+                    tsSep2.Visible = False
                 End If
 
                 cmdBuildSelected.Visible = .BuildSelected
