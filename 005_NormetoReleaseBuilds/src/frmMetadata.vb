@@ -59,8 +59,8 @@ Public Class frmMetadata
 				' The counter starts at 10 and counts down, so at most ten files are listed and
 				' each label name stays unique.
 				lnPromptListViewItemTop -= 1
-				If lnPromptListViewItemTop = 0 Then Exit For
 				lnPromptTop += lblFile.Height + 2
+				If lnPromptListViewItemTop = 0 Then Exit For
 			Next
 		End If
 
