@@ -344,9 +344,9 @@ Public Class frmOptions
         b = False
       End If
 
-      ' The 7-Zip path is required even when source archiving is unchecked and its field is
-      ' disabled.
-      If (txtZipExe.Text.Length = 0) OrElse Not File.Exists(txtZipExe.Text) Then
+      ' The 7-Zip path is only required when source archiving is checked and its field is
+      ' enabled.
+      If chkArchiveCode.Checked AndAlso ((txtZipExe.Text.Length = 0) OrElse Not File.Exists(txtZipExe.Text)) Then
         txtZipExe.BackColor = Color.DarkRed
         b = False
       End If

@@ -168,7 +168,8 @@ Public Class ReleaseBuildsTests
 		Using frm As New frmMain()
 			frm.Show()
 			Assert.False(frm.cmdBuildOutOfDate.Enabled)
-			' Runs inside the modal dialog's loop: a save with a wrong devenv path, then a good one.
+			' Runs inside the modal dialog's loop: a save with a wrong devenv path, then a good one, which
+			' needs no 7-Zip path while source archiving is off.
 			frm.BeginInvoke(Sub()
 								Dim frmOpt As frmOptions = Application.OpenForms.OfType(Of frmOptions)().First()
 								Dim cmdSave As Button = CType(GetType(frmOptions).GetProperty("cmdSave", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frmOpt), Button)
@@ -178,7 +179,10 @@ Public Class ReleaseBuildsTests
 								' A modal dialog closes once its DialogResult is set.
 								bStayedOpen = frmOpt.DialogResult = DialogResult.None
 								frmOpt.txtDevEnvExe.Text = goOptions.DevEnvExe
+								frmOpt.txtZipExe.Text = ""
 								cmdSave.PerformClick()
+								' A dialog that refused the good save is closed, so the asserts below report it.
+								If frmOpt.DialogResult = DialogResult.None Then frmOpt.Close()
 							End Sub)
 			Click(frm, "cmdOptions_Click")
 			Assert.True(bStayedOpen)
