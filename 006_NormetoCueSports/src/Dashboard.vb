@@ -49,8 +49,8 @@ Public Class Dashboard
                 .ScratchOnGameBall = ToInt("0" & dr.Item("ScratchOnGameBall").ToString)
                 .GameBallEarly = ToInt("0" & dr.Item("GameBallEarly").ToString)
                 ' Rank is the win percentage, truncated. 7 wins and 3 losses give 70, and 2 of 3
-                ' give 66. With no wins or losses this is 0/0, so Rank is NaN.
-                .Rank = Math.Truncate(.Wins / (.Wins + .Losses) * 100)
+                ' give 66. With no wins or losses, Rank is 0.
+                .Rank = If(.Wins + .Losses > 0, Math.Truncate(.Wins / (.Wins + .Losses) * 100), 0)
               End With
               Exit Select
             Case GameTypes.NineBall
@@ -64,7 +64,7 @@ Public Class Dashboard
                 .OneShot = ToInt("0" & dr.Item("OneShot").ToString)
                 .ScratchOnGameBall = ToInt("0" & dr.Item("ScratchOnGameBall").ToString)
                 .GameBallEarly = ToInt("0" & dr.Item("GameBallEarly").ToString)
-                .Rank = Math.Truncate(.Wins / (.Wins + .Losses) * 100)
+                .Rank = If(.Wins + .Losses > 0, Math.Truncate(.Wins / (.Wins + .Losses) * 100), 0)
               End With
               Exit Select
           End Select
