@@ -5,6 +5,7 @@ Public Class DashboardPanel
     Public Event GetPlayerDetails(ByVal iPlayerID As Integer)
 
     Dim poPlayer As Player
+    Dim poToolTip As ToolTip
 
     Public Sub New()
 
@@ -44,7 +45,8 @@ Public Class DashboardPanel
     ''' </summary>
     Public Sub LoadPlayer()
 
-        Dim oToolTip As New ToolTip()
+        If poToolTip Is Nothing Then poToolTip = New ToolTip()
+        Dim oToolTip As ToolTip = poToolTip
         oToolTip.AutoPopDelay = 5000
         oToolTip.InitialDelay = 1000
         oToolTip.ReshowDelay = 500
@@ -55,6 +57,7 @@ Public Class DashboardPanel
 
             If .ImagePath.Length > 0 Then
                 ' A missing or unreadable file falls back to the unknown-player picture.
+                Dim oOldImage As Image = imgPlayer.Image
                 Try
                     If System.IO.File.Exists(.ImagePath) Then
                         ' Image.FromFile keeps the file open while the image is in use.
@@ -65,6 +68,7 @@ Public Class DashboardPanel
                 Catch ex As Exception
                     imgPlayer.Image = My.Resources.PlayerUnknown_76x100
                 End Try
+                If oOldImage IsNot Nothing AndAlso oOldImage IsNot imgPlayer.Image Then oOldImage.Dispose()
             End If
 
             ' When gbIsIDE is set, both stats panels keep the hidden state the designer gives
@@ -141,5 +145,9 @@ Public Class DashboardPanel
         ' Gray matches the underlay's designer colour.
         Me.imgPlayer.BackColor = Color.Gray
         Me.pnlUnderlay.BackColor = Color.Gray
+    End Sub
+
+    Private Sub DashboardPanel_Disposed(sender As Object, e As System.EventArgs) Handles Me.Disposed
+        If poToolTip IsNot Nothing Then poToolTip.Dispose()
     End Sub
 End Class
