@@ -161,9 +161,9 @@ Public Class Game
       ' as new.
       If iGameID > 0 Then
         goDatabase.Parameters.Add("@SessionID", iGameID)
-        goDatabase.Parameters.Add("@Games", "<spGetGames><G><ID>{0}</ID></G></spGetGames>")
+        goDatabase.Parameters.Add("@Games", String.Format("<spGetGames><G><ID>{0}</ID></G></spGetGames>", iGameID))
         Using dtGame As DataTable = goDatabase.GetDataTable("spGetGames", "Game")
-          If dtGame IsNot Nothing And dtGame.Rows.Count > 0 Then
+          If dtGame IsNot Nothing AndAlso dtGame.Rows.Count > 0 Then
             Load(dtGame)
           End If
         End Using
