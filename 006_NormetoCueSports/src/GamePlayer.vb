@@ -55,7 +55,7 @@ Public Class GamePlayer
     ' Only the per-game values are reset; Wins, Losses and Rank stay.
     Win = 0
     Score = 0
-    peAwardID = Awards.None
+    AwardID = Awards.None
   End Sub
 #End Region
 
