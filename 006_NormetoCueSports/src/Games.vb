@@ -27,7 +27,7 @@ Public Class Games
             ' gives 02:05.
             Dim ts As TimeSpan = TimeSpan.FromSeconds(Me.Time)
             If ts.TotalHours >= 1 Then
-                Return String.Format("{0:D2}:{1:D2}:{2:D2}", ts.Hours, ts.Minutes, ts.Seconds)
+                Return String.Format("{0:D2}:{1:D2}:{2:D2}", ts.Days * 24 + ts.Hours, ts.Minutes, ts.Seconds)
             Else
                 Return String.Format("{0:D2}:{1:D2}", ts.Minutes, ts.Seconds)
             End If
@@ -142,7 +142,7 @@ Public Class Games
     End Function
     Public Function Add(ByVal iID As Integer, ByVal oGame As Game) As Boolean
         Try
-            piTime += oGame.Time
+            If piTime <> 0 Then piTime += oGame.Time
             ' An ID below 1 marks an unsaved game, which gets a unique negative key; with 3 games
             ' it tries -4, then -5 if that is taken.
             If iID < 1 Then
@@ -166,7 +166,7 @@ Public Class Games
     ''' </summary>
     Public Shadows Function Remove(ByVal iID As Integer) As Boolean
         If Me.ContainsKey(iID) Then
-            piTime -= Me.Item(iID).Time
+            If piTime <> 0 Then piTime -= Me.Item(iID).Time
             Return MyBase.Remove(iID)
         Else
             Return False
