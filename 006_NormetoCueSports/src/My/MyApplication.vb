@@ -69,13 +69,13 @@ Namespace My
                         ' before the next Start.
                         Using oProc As New System.Diagnostics.Process
                             oProc.StartInfo.FileName = "attrib.exe"
-                            oProc.StartInfo.Arguments = String.Format("+h {0}*.dll", goOptions.EXEPath)
+                            oProc.StartInfo.Arguments = String.Format("+h ""{0}*.dll""", goOptions.EXEPath)
                             oProc.Start()
                             oProc.WaitForExit()
-                            oProc.StartInfo.Arguments = String.Format("+h {0}*.pdb", goOptions.EXEPath)
+                            oProc.StartInfo.Arguments = String.Format("+h ""{0}*.pdb""", goOptions.EXEPath)
                             oProc.Start()
                             oProc.WaitForExit()
-                            oProc.StartInfo.Arguments = String.Format("+h +s +r {0}desktop.*", goOptions.EXEPath)
+                            oProc.StartInfo.Arguments = String.Format("+h +s +r ""{0}desktop.*""", goOptions.EXEPath)
                             oProc.Start()
                             oProc.WaitForExit()
                         End Using
@@ -146,6 +146,7 @@ Namespace My
 
                     If goOptions.SQL.Server.Length > 0 Then
 
+                        goDatabase?.Dispose()
                         goDatabase = New Normeto.Database.SQLServer(goOptions.SQL)
 
                         If goDatabase.Open() Then
