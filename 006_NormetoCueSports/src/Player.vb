@@ -120,7 +120,7 @@ Public Class Player
       If iPlayerID > 0 Then
         goDatabase.Parameters.Add("@PlayerID", iPlayerID)
         Using dtPlayer As DataTable = goDatabase.GetDataTable("spGetPlayer", "Player")
-          If dtPlayer IsNot Nothing And dtPlayer.Rows.Count > 0 Then
+          If dtPlayer IsNot Nothing AndAlso dtPlayer.Rows.Count > 0 Then
             Load(dtPlayer.Rows(0))
           End If
         End Using
