@@ -83,6 +83,8 @@ Public Class PlayerPanel
                     Using oBrush As New SolidBrush(oColor)
                         oG.FillRectangle(oBrush, 0, 0, lOffset, Me.Height)
                     End Using
+                    oPath.Dispose()
+                    oG.Dispose()
                     imgPlayerRank.Image = oBMP
                 End If
                 ' Updated on every call, even for the same player.
