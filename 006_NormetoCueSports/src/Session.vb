@@ -161,11 +161,12 @@ Public Class Sessions : Inherits Dictionary(Of Integer, Session)
     Public Function Save() As Boolean
         Try
             Dim bIdsChanged As Boolean = False
+            Dim bSaved As Boolean = True
             For Each oSession As Session In Values
                 ' Checked before Save, since Session.Save replaces a temporary negative ID with
                 ' the one returned by the database.
                 If oSession.ID < 1 Then bIdsChanged = True
-                oSession.Save()
+                If Not oSession.Save() Then bSaved = False
             Next
             If bIdsChanged Then
                 ' The dictionary is still keyed by the old temporary IDs, so the values are copied
@@ -180,7 +181,7 @@ Public Class Sessions : Inherits Dictionary(Of Integer, Session)
                     Me.Add(oSession)
                 Next
             End If
-            Return True
+            Return bSaved
         Catch oException As Exception
             goLog.StartProc("Sessions.Save()")
             goLog.StopProc(, oException)
@@ -407,6 +408,7 @@ Public Class Session : Inherits CollectionItem
         <DebuggerStepThrough()> _
         Set(ByVal Value As Games)
             poGames = Value
+            poPlayers.Clear()
         End Set
     End Property
     ''' <summary>
