@@ -28,9 +28,15 @@ Public Class frmEditGame
         End With
     End Sub
     Private Sub chkP1Win_CheckedChanged(sender As Object, e As EventArgs) Handles chkP1Win.CheckedChanged
-        ' Unchecking player two first runs its handler, which also writes scores. The lines below
-        ' run after it returns, so player one's scores are the ones kept.
+        ' Unchecking player two first runs its handler, which clears both scores. The lines below
+        ' run after it returns, so player one's scores are the ones kept. Unchecking a winner
+        ' leaves both scores empty.
         If Me.chkP1Win.Checked Then Me.chkP2Win.Checked = False
+        If Not Me.chkP1Win.Checked Then
+            Me.txtP1Score.Text = ""
+            Me.txtP2Score.Text = ""
+            Exit Sub
+        End If
 
         Select Case peGameType
             Case GameTypes.EightBall
@@ -43,9 +49,13 @@ Public Class frmEditGame
     End Sub
 
     Private Sub chkP2Win_CheckedChanged(sender As Object, e As EventArgs) Handles chkP2Win.CheckedChanged
-        ' Same order as for player one: the scores written by the other handler are overwritten
-        ' below.
+        ' Same order as for player one: the scores cleared by the other handler are written below.
         If Me.chkP2Win.Checked Then Me.chkP1Win.Checked = False
+        If Not Me.chkP2Win.Checked Then
+            Me.txtP1Score.Text = ""
+            Me.txtP2Score.Text = ""
+            Exit Sub
+        End If
 
         Select Case peGameType
             Case GameTypes.EightBall
