@@ -32,6 +32,10 @@ Public Class frmMain
             Dim loSize As Size = pnlPlayers.ClientSize
             Dim liWidth As Integer = loSize.Width
             ' Clear both together so the dictionary always matches the panels on screen.
+            For Each loOld As DashboardPanel In poPanels.Values
+                RemoveHandler loOld.GetPlayerDetails, AddressOf PanelDoubleClick
+                loOld.Dispose()
+            Next
             pnlPlayers.Controls.Clear()
             poPanels.Clear()
 
