@@ -142,8 +142,10 @@ Public Class frmPlayer : Inherits Normeto.Inherits.Forms.FormBase
             Dim sImagePath As String = New Utility().SelectFileDialog("PlayerImageMRU", "Player", "Images|*.png;*.jpg", "", "", False)
             ' An empty path means nothing was chosen; the image and Tag stay unchanged.
             If sImagePath.Length > 0 Then
-                imgPlayer.Tag = sImagePath
+                Dim oOldImage As Image = imgPlayer.Image
                 imgPlayer.Image = Image.FromFile(sImagePath)
+                imgPlayer.Tag = sImagePath
+                If oOldImage IsNot Nothing Then oOldImage.Dispose()
             End If
 
             goLog.StopProc(sImagePath)
