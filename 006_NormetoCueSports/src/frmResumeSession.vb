@@ -39,8 +39,8 @@ Public Class frmResumeSession
 
                 For Each dr As DataRow In dt.Rows
                     ts = System.TimeSpan.FromSeconds(ToInt(dr("Time").ToString()))
-                    ' Hours wraps at a day, so 90061 seconds (1 day, 1:01:01) shows as 01:01:01.
-                    t = String.Format("{0:D2}:{1:D2}:{2:D2}", ts.Hours, ts.Minutes, ts.Seconds)
+                    ' Hours include whole days, so 90061 seconds (1 day, 1:01:01) shows as 25:01:01.
+                    t = String.Format("{0:D2}:{1:D2}:{2:D2}", ts.Days * 24 + ts.Hours, ts.Minutes, ts.Seconds)
                     ' The SessionID goes in with the item; the selection handler and Resume build
                     ' from SelectedItems(0).ID.
                     lvi = lvSessions.Items.Add(ToInt(dr("SessionID").ToString()), Convert.ToDateTime(dr("Created")).ToString("MM/dd/yyyy hh:mm tt"))
