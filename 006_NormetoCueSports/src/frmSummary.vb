@@ -447,6 +447,8 @@ Public Class frmSummary
             Using oBrush As New SolidBrush(oColor)
                 oDrawing.FillRectangle(oBrush, 0, 0, x, Me.Height)
             End Using
+            oGraphic.Dispose()
+            oDrawing.Dispose()
 
             imgRank.Image = oBitmap
             lblRank.Text = $"Rank: { Math.Truncate(iPercent / 10)}"
