@@ -199,6 +199,7 @@ Public Class frmSummaryAward
             If oGames IsNot Nothing AndAlso oGames.Count > 0 Then
                 'Populate list with games in detail.
                 lvDetails.BeginUpdate()
+                Try
                 For Each oGame In oGames.Values
                     ' Players(1) and (3) fill the Winner column and Players(2) and (4) fill the
                     ' Defeated column, for example "Ann and Bo". The score shows Players(1) before
@@ -209,7 +210,7 @@ Public Class frmSummaryAward
                                            " and " & oGame.Players(3).Name, "").ToString)
                     'Defeated player(s).
                     oListItem.SubItems.Add(
-                        oGame.Players(2).Name & If((oGame.Players.ContainsKey(3) AndAlso oGame.Players(4).Name.Length > 0),
+                        oGame.Players(2).Name & If((oGame.Players.ContainsKey(4) AndAlso oGame.Players(4).Name.Length > 0),
                                            " and " & oGame.Players(4).Name, "").ToString)
                     'Game Name
                     oListItem.SubItems.Add(" " & oGame.GameType)
@@ -220,9 +221,11 @@ Public Class frmSummaryAward
                     'Get award name.
                     oListItem.SubItems.Add(oGame.Players(1).Award)
                 Next
+                Finally
                 ' EndUpdate pairs with the BeginUpdate above, and both sit inside the same If so
                 ' that they stay balanced.
                 lvDetails.EndUpdate()
+                End Try
             End If
             goLog.StopProc()
         Catch oEx As Exception
