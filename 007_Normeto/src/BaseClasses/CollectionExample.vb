@@ -32,9 +32,8 @@ Namespace BaseClasses
 
             Try
 
-                ' This inner handler swallows query and load errors after the debugger break. The
-                ' outer logging catch never sees them, and the collection keeps whatever rows were
-                ' added before the failure.
+                ' This inner handler passes query and load errors on to the outer logging catch,
+                ' and the collection keeps whatever rows were added before the failure.
                 Try
 
                     Dim sSQL As String
@@ -51,7 +50,7 @@ Namespace BaseClasses
                     End Using
 
                 Catch ex As Exception
-                    Debugger.Break()
+                    Throw
                 End Try
 
             Catch ex As Exception
@@ -90,10 +89,11 @@ Namespace BaseClasses
         Public Function Save() As Boolean
             Try
                 Dim aItems As ExampleCollectionItem()
+                Dim bResult As Boolean = True
 
                 For Each oItem As ExampleCollectionItem In Me.Values()
-                    ' An item's Save returning False does not stop the loop or change the result.
-                    oItem.Save()
+                    ' An item's Save returning False does not stop the loop, but makes the result False.
+                    If Not oItem.Save() Then bResult = False
                 Next
 
                 ' Keys cannot change in place, so the values are copied out before Clear empties
@@ -111,7 +111,7 @@ Namespace BaseClasses
                     Me.Add(oItem.ID, oItem)
                 Next
 
-                Return True
+                Return bResult
             Catch ex As Exception
                 goLog.StartStopProc("Normeto.BaseClasses.ExampleCollectionExtension.Save()", "", ex, Debugging.ErrorState.Notification, True)
                 If gbIsIDE Then Debugger.Break()
