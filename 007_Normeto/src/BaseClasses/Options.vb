@@ -294,10 +294,12 @@ Namespace BaseClasses
                     Registry.SetKey("User", "", "Database", BaseKeys.System)
                     Registry.SetKey("Password", "", "Database", BaseKeys.System)
 
+                    Return False
+
                 End Try
 
-                ' This still returns True after the clearing. Only an exception during the
-                ' clearing itself reaches the outer handler and returns False.
+                ' A failed save returns False after the clearing. An exception during the clearing
+                ' itself reaches the outer handler and also returns False.
                 Return True
             Catch ex As Exception
                 goLog.StartStopProc("OptionsBase.Save()", "", ex, Debugging.ErrorState.Notification, True)
@@ -327,7 +329,8 @@ Namespace BaseClasses
                 If sCommandLine.Length > 0 Then
 
                     ' Strip the filename
-                    sCommandLine = sCommandLine.Substring(sCommandLine.IndexOf(".exe") + 5).Trim
+                    Dim iExe As Integer = sCommandLine.IndexOf(".exe", StringComparison.OrdinalIgnoreCase)
+                    If iExe >= 0 Then sCommandLine = sCommandLine.Substring(iExe + 5).Trim
 
                     Dim bIsQuoted As Boolean = False
                     Dim oCMD As New System.Text.StringBuilder
