@@ -82,7 +82,7 @@ Public Class ListView
 							' The -1 drops the space that precedes the bar. For example, "Name
 							' |(80)" has the bar at index 5, so Substring(0, 4) gives "Name", and
 							' then " |(120)" is appended.
-							col.Text = col.Text.Substring(0, col.Text.IndexOf("|") - 1) & String.Format(" |({0})", col.Width)
+							col.Text = col.Text.Substring(0, Math.Max(0, col.Text.IndexOf("|") - 1)) & String.Format(" |({0})", col.Width)
 						Else
 							col.Text &= String.Format(" |({0})", col.Width)
 						End If
@@ -90,13 +90,14 @@ Public Class ListView
 						If col.Text.Contains("|") Then
 							' Strips the appended " |(width)" suffix, restoring the plain header
 							' text.
-							col.Text = col.Text.Substring(0, col.Text.IndexOf("|") - 1)
+							col.Text = col.Text.Substring(0, Math.Max(0, col.Text.IndexOf("|") - 1))
 						End If
 					End If
 				Next
 				pbEnter = True
 			End If
 		Catch ex As Exception
+			pbEnter = True
 			goLog.StartStopProc("Normeto.Core.Controls.Listview.ListView_ColumnWidthChanged()", "", ex, ErrorState.Notification, False)
 			If gbIsIDE Then
 				Stop
@@ -158,7 +159,7 @@ Public Class ListView
 				' If the iIndex item below the top row displayed
 				If iTopRowIndx >= iIndex Then
 					' Scroll up so required iIndex item is shown at (iTopOffset) from the top of the list view
-					If iIndex > 3 Then
+					If iIndex > 3 AndAlso iIndex >= iTopOffset Then
 						' Makes the row iTopOffset above the target visible, so the target lands a
 						' few rows below the top. For example, index 20 with offset 3 brings row
 						' 17 into view.
@@ -298,7 +299,9 @@ Public Class ListView
 		Using br As New SolidBrush(ColumnForeground)
 			Dim r As Rectangle = e.Bounds
 			r.X += 4
-			e.Graphics.DrawString(e.Header.Text, e.Font, br, r, GetStringFormat(e.Header.TextAlign))
+			Using sf As StringFormat = GetStringFormat(e.Header.TextAlign)
+				e.Graphics.DrawString(e.Header.Text, e.Font, br, r, sf)
+			End Using
 		End Using
 
 		' Draw separator
@@ -603,6 +606,7 @@ Public Class PKListViewDnD
 		Dim iDropIndex As Integer
 
 		iDropIndex = Me.InsertionMark.Index
+		Me.InsertionMark.Index = -1
 
 		'If the insertion mark is no visible
 		If iDropIndex <> -1 Then
@@ -616,6 +620,9 @@ Public Class PKListViewDnD
 
 			' The dragged item is the PKListViewItem passed to DoDragDrop in ItemDrag.
 			oSelectedItem = e.Data.GetData(GetType(PKListViewItem))
+			If oSelectedItem Is Nothing Then
+				Exit Sub
+			End If
 			oClonedItem = oSelectedItem.Clone
 			oClonedItem.ID = oSelectedItem.ID
 			' The clone is inserted before the original is removed, so iDropIndex refers to
