@@ -1,5 +1,6 @@
 Imports System.Data
 Imports System.Data.SqlClient
+Imports System.Globalization
 Imports Normeto.Generics
 Imports Normeto.Debugging
 
@@ -70,8 +71,8 @@ Namespace Database
           If dtDate = Date.MinValue Then
             Return "NULL"
           Else
-            ' The date text uses the current culture's default format.
-            Return "'" & dtDate.ToString & "'"
+            ' The date text uses an invariant ISO 8601 format.
+            Return "'" & dtDate.Value.ToString("yyyy-MM-ddTHH:mm:ss.fff", CultureInfo.InvariantCulture) & "'"
           End If
         Else
           Return "NULL"
