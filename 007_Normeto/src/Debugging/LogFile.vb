@@ -256,7 +256,7 @@ Namespace Debugging
 				If sLogPath.Length = 0 Then
 					psLogPath = (New OptionsBase).AppPath
 				Else
-					psLogPath = sLogPath
+					psLogPath = sLogPath & (If(sLogPath.EndsWith("\"), "", "\"))
 				End If
 				psLogUNC = psLogPath & psLogFile
 			End If
@@ -338,7 +338,7 @@ Namespace Debugging
 					Try
 						Dim sb As New StringBuilder
 						'-- Check for path override
-						psLogPath = Registry.GetKey("LogPathOverride", psLogPath, String.Empty, BaseKeys.System)
+						LogPath = Registry.GetKey("LogPathOverride", psLogPath, String.Empty, BaseKeys.System)
 						If Not Directory.Exists(psLogPath) Then
 							Directory.CreateDirectory(psLogPath)
 						End If
@@ -375,7 +375,7 @@ Namespace Debugging
 
 								'add html header code if the log file is empty (being created)
 								If New FileInfo(psLogUNC).Length = 0 Then
-									sb.AppendFormat("<html><head><meta http-equiv='content-type' content='text/html; charset=windows-1251'><title>{0} - Logfile</title>", psLogName)
+									sb.AppendFormat("<html><head><meta http-equiv='content-type' content='text/html; charset=utf-8'><title>{0} - Logfile</title>", psLogName)
 									sb.Append("<style type='text/css'>")
 									'-- general
 									sb.Append("body{padding:0px; margin:10px 0 0; background:#101010; color:#CD7A7A;font-family:'Trebuchet MS', Helvetica, sans-serif;}")
@@ -460,7 +460,7 @@ Namespace Debugging
 								Debugger.Break()
 							End If
 							pbLogToFile = False
-							poWriter.Dispose()
+							If poWriter IsNot Nothing Then poWriter.Dispose()
 						Else
 							Using dlgFolder As New FolderBrowserDialog
 								dlgFolder.Description = "Unable to create target folder """ & psLogPath & """ due to access restrictions. Please choose another location to create the log file."
@@ -469,18 +469,18 @@ Namespace Debugging
 								End If
 								dlgFolder.ShowNewFolderButton = True
 								' Cancelling writes "0" to the Logging key and drops file logging
-								' for this run. Choosing a folder retries StartLog with it and
-								' only then stores it as LogPathOverride.
+								' for this run. Choosing a folder stores it as LogPathOverride and
+								' then retries StartLog with it.
 								If dlgFolder.ShowDialog() = DialogResult.Cancel Then
 									Registry.SetKey("Logging", "0", String.Empty, BaseKeys.Application)
 									pbLogToFile = False
-									poWriter.Dispose()
+									If poWriter IsNot Nothing Then poWriter.Dispose()
 								Else
-									psLogPath = dlgFolder.SelectedPath
+									LogPath = dlgFolder.SelectedPath
 									psLogUNC = psLogPath & psLogFile
-									poWriter.Close()
-									StartLog(sMainSubName)
+									If poWriter IsNot Nothing Then poWriter.Close()
 									Registry.SetKey("LogPathOverride", psLogPath, String.Empty, BaseKeys.System)
+									StartLog(sMainSubName)
 								End If
 							End Using
 						End If
@@ -491,7 +491,7 @@ Namespace Debugging
 							Debugger.Break()
 						End If
 						pbLogToFile = False
-						poWriter.Dispose()
+						If poWriter IsNot Nothing Then poWriter.Dispose()
 					Finally
 					End Try
 
@@ -522,7 +522,7 @@ Namespace Debugging
 				pbLogToDatabase = False
 				pbLogToFile = False
 				peLogState = LogState.Stopped
-				poWriter.Dispose()
+				If poWriter IsNot Nothing Then poWriter.Dispose()
 				Return False
 			Finally
 			End Try
@@ -666,7 +666,7 @@ Namespace Debugging
 								' same indent.
 								Dim sFill As String = New String(" "c, piRecursion * 4)
 								If sDescription.LastIndexOf(Environment.NewLine) > 0 Then
-									sDescription = sDescription.Replace(Environment.NewLine, Environment.NewLine & sFill).Substring(0, sDescription.LastIndexOf(Environment.NewLine) - 1)
+									sDescription = sDescription.Replace(Environment.NewLine, Environment.NewLine & sFill)
 								End If
 
 								poWriter.WriteLine(String.Format("{0}{1}{2}", sFill, sDescription, sValue))
@@ -861,13 +861,6 @@ Namespace Debugging
 							Case Debugging.LogVerbosity.Flat
 						End Select
 
-						' Depth and the name stack advance only after the entry line is written,
-						' so a failed write leaves them unchanged.
-						piRecursion += 1
-						piProcIndex += 1
-						ReDim Preserve psaProcName(piProcIndex)
-						psaProcName(piProcIndex) = sProcName
-
 					Catch oEx As Exception
 						ShowError(String.Format("Normeto.Logging.StartProc({0})", sProcName), oEx)
 						If gbIsIDE Then
@@ -878,6 +871,13 @@ Namespace Debugging
 					End Try
 
 				End If
+
+				' Depth and the name stack advance after the entry lines are written, for every
+				' output, so StopProc always has a name to pop.
+				piRecursion += 1
+				piProcIndex += 1
+				ReDim Preserve psaProcName(piProcIndex)
+				psaProcName(piProcIndex) = sProcName
 
 			Catch oEx As Exception
 				ShowError(String.Format("Normeto.Logging.StartProc({0})", sProcName), oEx)
