@@ -60,7 +60,9 @@ Namespace Graphics
       ' becomes one line along the bottom row of pixels.
       If TypeOf e.ToolStrip Is ToolStrip Then
 
-        e.Graphics.DrawLine(New Pen(pcToolstripBorderColor), 0, e.ToolStrip.Height - 1, e.ToolStrip.Width, e.ToolStrip.Height - 1)
+        Using oPen As New Pen(pcToolstripBorderColor)
+          e.Graphics.DrawLine(oPen, 0, e.ToolStrip.Height - 1, e.ToolStrip.Width, e.ToolStrip.Height - 1)
+        End Using
 
       Else
         MyBase.OnRenderToolStripBorder(e)
@@ -139,19 +141,29 @@ Namespace Graphics
 
         ' Background for Icon
         If e.Item.OwnerItem Is Nothing OrElse e.Item.OwnerItem.Name.Length > 0 Then
-          e.Graphics.FillRectangle(New SolidBrush(pcIconBackColor), 0, 0, iIconWidth, e.Item.Height)
+          Using oBrush As New SolidBrush(pcIconBackColor)
+            e.Graphics.FillRectangle(oBrush, 0, 0, iIconWidth, e.Item.Height)
+          End Using
         Else
-          e.Graphics.FillRectangle(New SolidBrush(pcDisabledIconSubMenuBackColor), 0, 0, iIconWidth, e.Item.Height)
+          Using oBrush As New SolidBrush(pcDisabledIconSubMenuBackColor)
+            e.Graphics.FillRectangle(oBrush, 0, 0, iIconWidth, e.Item.Height)
+          End Using
         End If
 
         ' Background for Separator
-        e.Graphics.FillRectangle(New SolidBrush(pcPanelColor), iIconWidth, 0, e.Item.Width - iIconWidth, e.Item.Height)
+        Using oBrush As New SolidBrush(pcPanelColor)
+          e.Graphics.FillRectangle(oBrush, iIconWidth, 0, e.Item.Width - iIconWidth, e.Item.Height)
+        End Using
 
         ' Top Line
-        e.Graphics.FillRectangle(New SolidBrush(pcSeparatorTopColor), iIconWidth + 2, 2, e.Item.Width - iIconWidth - 4, 1)
+        Using oBrush As New SolidBrush(pcSeparatorTopColor)
+          e.Graphics.FillRectangle(oBrush, iIconWidth + 2, 2, e.Item.Width - iIconWidth - 4, 1)
+        End Using
 
         ' Bottom Line
-        e.Graphics.FillRectangle(New SolidBrush(pcSeparatorBottomColor), iIconWidth + 2, 3, e.Item.Width - iIconWidth - 4, 1)
+        Using oBrush As New SolidBrush(pcSeparatorBottomColor)
+          e.Graphics.FillRectangle(oBrush, iIconWidth + 2, 3, e.Item.Width - iIconWidth - 4, 1)
+        End Using
 
       Else
         MyBase.OnRenderSeparator(e)
