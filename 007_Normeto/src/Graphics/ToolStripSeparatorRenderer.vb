@@ -39,11 +39,17 @@ Namespace Graphics
       Dim iWidth As Integer = oSeparator.Width,
         iHeight As Integer = oSeparator.Height
       ' Background
-      e.Graphics.FillRectangle(New SolidBrush(pcPanelColor), 0, 0, Width, Height)
+      Using oBrush As New SolidBrush(pcPanelColor)
+        e.Graphics.FillRectangle(oBrush, 0, 0, Width, Height)
+      End Using
       ' Top Line
-      e.Graphics.DrawLine(New Pen(pcSeparatorTopColor), 34, iHeight \ 2, iWidth - 3, Height \ 2)
+      Using oTopPen As New Pen(pcSeparatorTopColor)
+        e.Graphics.DrawLine(oTopPen, 34, iHeight \ 2, iWidth - 3, Height \ 2)
+      End Using
       ' Bottom Line
-      e.Graphics.DrawLine(New Pen(pcSeparatorBottomColor), 34, iHeight \ 2 + 1, iWidth - 3, Height \ 2 + 1)
+      Using oBottomPen As New Pen(pcSeparatorBottomColor)
+        e.Graphics.DrawLine(oBottomPen, 34, iHeight \ 2 + 1, iWidth - 3, Height \ 2 + 1)
+      End Using
 
     End Sub
 
