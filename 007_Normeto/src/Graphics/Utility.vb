@@ -37,6 +37,8 @@ Namespace Graphics
         Next
       End If
 
+      If oTempGraphics IsNot Nothing Then oTempGraphics.Dispose()
+      oBitMap.Dispose()
       Return iWidth
 
     End Function
@@ -46,8 +48,9 @@ Namespace Graphics
       ' Nothing in gives Nothing out.
       If oImage Is Nothing Then Return Nothing
       ' Copying into a Bitmap routes the call to the Bitmap overload.
-      Dim bmpImage As New Bitmap(oImage)
-      Return ResizeImage(bmpImage, iWidth, iHeight)
+      Using bmpImage As New Bitmap(oImage)
+        Return ResizeImage(bmpImage, iWidth, iHeight)
+      End Using
     End Function
 
     <DebuggerStepThrough>
