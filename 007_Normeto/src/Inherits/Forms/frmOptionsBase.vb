@@ -440,7 +440,7 @@ Public Class frmOptionsBase
 		Try
 			goLog.StartProc($"frmOptionsBase.AddToolbarItem({sLabel})")
 			' A Nothing image throws here. The catch logs it and no button is added.
-			If oImage.Height < 48 OrElse oImage.Width > 48 Then oImage = New Graphics.Utility().ResizeImage(oImage, 48, 48)
+			If oImage.Height > 48 OrElse oImage.Width > 48 Then oImage = New Graphics.Utility().ResizeImage(oImage, 48, 48)
 			poToolbars.Add(New ToolbarButton With {.Label = sLabel, .Panel = oPanel, .Image = oImage, .PanelColor = cBackColor})
 			goLog.StopProc("", Nothing, ErrorState.Notification)
 		Catch ex As Exception
