@@ -5,7 +5,7 @@ Public Class ObjectCloner(Of T)
       Common.goLog.StartProc("Normeto.ObjectCloner.Clone()")
 
       ' The check runs before the Nothing test, so a non-serializable T fails even for Nothing
-      ' input. The exception is caught below and Nothing is returned.
+      ' input. The exception is logged below and rethrown to the caller.
       If Not GetType(T).IsSerializable Then
         Throw New ArgumentException("The type must be serializable", "oObject")
       End If
@@ -25,7 +25,7 @@ Public Class ObjectCloner(Of T)
     Catch ex As System.Exception
       Common.goLog.StopProc("", ex, Debugging.ErrorState.Notification, True)
       If Common.gbIsIDE Then Stop
-      Return Nothing
+      Throw
     End Try
   End Function
 #End Region
