@@ -160,8 +160,11 @@ Public Class Registry
                     Return Convert.ToDateTime(sdtDefault)
                 End If
             Else
-                ' Parsing uses the current culture, the same culture SetKeyDT formats with, so a
-                ' value written under one culture may not parse under another.
+                ' The date-only form written by SetKeyDT is read back with the same month-first
+                ' pattern. Other text is parsed in the current culture, so a value written under
+                ' one culture may not parse under another.
+                Dim ldtValue As DateTime
+                If DateTime.TryParseExact(lsStyle, "MM/dd/yyyy", System.Globalization.CultureInfo.CurrentCulture, System.Globalization.DateTimeStyles.None, ldtValue) Then Return ldtValue
                 Return Convert.ToDateTime(lsStyle)
             End If
 
@@ -274,7 +277,7 @@ Public Class Registry
     Public Shared Function DeleteKey(ByVal sProperty As String, Optional ByVal sSubKey As String = "", _
                                      Optional ByVal eBaseKey As BaseKeys = BaseKeys.Application) As Boolean
         If piConfigType = ConfigTypes.Registry Then
-            Return DeleteKeyReg(sSubKey, eBaseKey)
+            Return DeletePropertyReg(sProperty, sSubKey, eBaseKey)
         Else
             Return DeleteKeyXML(sProperty, sSubKey, eBaseKey)
         End If
@@ -597,6 +600,24 @@ Public Class Registry
             Return False
         End Try
     End Function
+    ' Removes the value or the subkey tree named sProperty under sSubKey, as DeleteKeyXML removes
+    ' the element of that name.
+    Private Shared Function DeletePropertyReg(ByVal sProperty As String, ByVal sSubKey As String, ByVal eBaseKey As BaseKeys) As Boolean
+        Try
+            sSubKey = BuildSubKey(eBaseKey, sSubKey)
+            Using loKey As RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sSubKey, True)
+                If loKey IsNot Nothing Then
+                    loKey.DeleteValue(sProperty, False)
+                    loKey.DeleteSubKeyTree(sProperty, False)
+                End If
+            End Using
+            Return True
+        Catch ex As Exception
+            goLog.StartStopProc("Registry.DeletePropertyReg()", "", ex, ErrorState.Medium, False)
+            If gbIsIDE Then Debugger.Break()
+            Return False
+        End Try
+    End Function
     <DebuggerStepThrough()> _
     Private Shared Function BuildSubKey(ByVal eBasekey As BaseKeys, ByVal sSubkey As String) As String
         Try
@@ -747,6 +768,7 @@ Public Class Registry
                     ' A missing value gives sDefault. Non-string kinds are turned to text by
                     ' ToString, so a DWORD comes back as a decimal string.
                     sKeyValue = oActualKey.GetValue(sProperty, sDefault).ToString
+                    oActualKey.Close()
                 End If
 
             End If
@@ -837,6 +859,7 @@ Public Class Registry
                 Else
                     loActualKey.SetValue(sProperty, sValue, eDataType)
                 End If
+                If loActualKey IsNot Nothing Then loActualKey.Close()
 
             End If
             Return True
