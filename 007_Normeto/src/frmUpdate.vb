@@ -76,6 +76,7 @@ Public Class frmUpdate
     End Sub
 
     Private Sub cmdDownload_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdDownload.Click
+        Dim oDLInstallColor As Color = cmdDLInstall.BackColor
         Try
             goLog.StartProc("frmUpdate.cmdDownload_Click()")
 
@@ -106,6 +107,11 @@ Public Class frmUpdate
         Catch ex As Exception
             goLog.StopProc("", ex, Debugging.ErrorState.Notification, False)
             If gbIsIDE Then Debugger.Break()
+            If cmdDownload.Text <> "Open Location" Then
+                cmdDLInstall.Enabled = True
+                cmdDLInstall.BackColor = oDLInstallColor
+                cmdSkip.Enabled = True
+            End If
         Finally
             ' Runs even if the download throws, so the wait cursor is always cleared.
             Me.Cursor = Cursors.Default
