@@ -23,9 +23,9 @@ Public Class Utility
             Dim sColumnName As String
             Dim sPropertyType As String
             sColumnName = dc.ColumnName
-            ' The exclusion is a substring test on the whole list, so any column whose name
-            ' appears inside it, e.g. "Lock" or "Mod", is also left out.
-            If dc.AutoIncrement = False And ",Locked,Deleted,Created,Modified".Contains(sColumnName) = False Then
+            ' The exclusion matches whole names in the list only, so a column such as "Lock" or
+            ' "Mod" is kept.
+            If dc.AutoIncrement = False And ",Locked,Deleted,Created,Modified,".Contains("," & sColumnName & ",") = False Then
                 'define sPrefix and sPropertyType
                 Select Case dc.DataType.ToString
                     Case "System.Int32", "System.Int16"
@@ -61,7 +61,7 @@ Public Class Utility
                 sbProperties.Append("End Get" & Environment.NewLine)
                 sbProperties.Append("<DebuggerStepThrough()> _" & Environment.NewLine)
                 sbProperties.AppendFormat("Set( Value As {0})" & Environment.NewLine, sPropertyType)
-                sbProperties.AppendFormat("{0} = Value" & Environment.NewLine, sColumnName)
+                sbProperties.AppendFormat("p{0}{1} = Value" & Environment.NewLine, sPrefix, sColumnName)
                 sbProperties.Append("End Set" & Environment.NewLine)
                 sbProperties.Append("End Property" & Environment.NewLine & Environment.NewLine)
             End If
@@ -569,9 +569,8 @@ Public Class Utility
     ''' <remarks>This function also operates as a cast for primitive types</remarks>
     Public Shared Function NullSafe(ByVal Item As Object, Optional ByVal DefaultIfNull As Object = Nothing) As Object
         'nullsafe : if the object is null, return the default null return item
-        If Item Is DBNull.Value Then
-            ' Only DBNull.Value takes the default. A Nothing Item is not caught here and fails at
-            ' Item.GetType below.
+        If Item Is Nothing OrElse Item Is DBNull.Value Then
+            ' Both Nothing and DBNull.Value take the default.
             Return DefaultIfNull
         End If
 
@@ -921,7 +920,7 @@ Public Class Utility
 
         ' Values are grouped 16 to an inner table, with four groups per outer row. At i = 16 the
         ' previous group closes and a new one opens with the headers "16-31" and "10-1F".
-        For i As Integer = 0 To 256
+        For i As Integer = 0 To 255
             If i Mod 16 = 0 Then  'starting new line
                 If i <> 0 Then sb.Append("</table cellpadding=4 cellspacing=0></td>")
                 If i Mod 64 = 0 Then
