@@ -53,6 +53,7 @@ Public Class JobRunner
 
             'Do work in the background inside a thread
             If (Not pbRunning) Then
+                pbRunning = True
                 pbCancel = False
                 ' The worker enumerates the caller's list. Changing that list during the run
                 ' makes For Each throw.
