@@ -146,8 +146,8 @@ Public Class Profile
   Public Sub New()
   End Sub
   ''' <summary>
-  ''' Fields are set directly, bypassing the EncoderPath setter, so Encoder keeps its initial Other
-  ''' here. Key comes from the root element's name.
+  ''' Fields are set directly, except EncoderPath, which goes through its setter so Encoder is
+  ''' derived. Key comes from the root element's name.
   ''' </summary>
   <DebuggerStepThrough()>
   Public Sub New(ByVal sProfileXML As String)
@@ -157,17 +157,16 @@ Public Class Profile
       Dim oRoot As System.Xml.Linq.XElement = System.Xml.Linq.XElement.Parse(sProfileXML)
 
       Me.psKey = oRoot.Name.ToString
-      ' A missing element gives Nothing. Convert then turns that into False for the Boolean and 0
+      ' A missing element keeps the field's default: empty text, True for the Boolean and 0
       ' for the integers.
-      Me.psEncoderPath = oRoot.Elements("EncoderPath").Value
-      Me.psCommandLine = oRoot.Elements("CommandLine").Value
-      Me.psName = oRoot.Elements("Name").Value
-      Me.psOutputPath = oRoot.Elements("OutputPath").Value
-      Me.psSourceExt = oRoot.Elements("SourceExt").Value
-      Me.psTargetExt = oRoot.Elements("TargetExt").Value
-      ' Text other than True or False throws. The fields already assigned stay set, and the rest
-      ' keep their defaults.
-      Me.pbOutputToSourcePath = Convert.ToBoolean(oRoot.Elements("OutputToSourcePath").Value)
+      Me.EncoderPath = If(oRoot.Elements("EncoderPath").Value, "")
+      Me.psCommandLine = If(oRoot.Elements("CommandLine").Value, "")
+      Me.psName = If(oRoot.Elements("Name").Value, "")
+      Me.psOutputPath = If(oRoot.Elements("OutputPath").Value, "")
+      Me.psSourceExt = If(oRoot.Elements("SourceExt").Value, "")
+      Me.psTargetExt = If(oRoot.Elements("TargetExt").Value, "")
+      ' Text other than True or False throws, and the exception is passed on to the caller.
+      Me.pbOutputToSourcePath = Convert.ToBoolean(If(oRoot.Elements("OutputToSourcePath").Value, "True"))
       ' The window style is stored as its integer value.
       Me.peEncoderWindowStyle = CType(Convert.ToInt32(oRoot.Elements("EncoderWindowStyle").Value), System.Diagnostics.ProcessWindowStyle)
       Me.piImageIndex = Convert.ToInt32(oRoot.Elements("ImageIndex").Value)
@@ -176,6 +175,7 @@ Public Class Profile
     Catch ex As Exception
       goLog.StopProc("", ex, ErrorState.None, True)
       If gbIsIDE Then Stop
+      Throw
     End Try
   End Sub
 
@@ -228,7 +228,9 @@ Public Class Profile
     Try
       goLog.StartProc(String.Format("Profile.ToXML([{0}])", Me.psName))
       Using oSer As New Serializer(Nothing)
-        Return oSer.ToXML(Of Profile)(Me, bTerse)
+        Dim sXML As String = oSer.ToXML(Of Profile)(Me, bTerse)
+        goLog.StopProc("", Nothing, ErrorState.None, True)
+        Return sXML
       End Using
     Catch ex As Exception
       goLog.StopProc("", ex, ErrorState.None, True)
@@ -242,7 +244,9 @@ Public Class Profile
     Try
       goLog.StartProc(String.Format("Profile.ToJSON([{0}])", Me.psName))
       Using oSer As New Serializer(Nothing)
-        Return oSer.ToJSON(Of Profile)(Me)
+        Dim sJSON As String = oSer.ToJSON(Of Profile)(Me)
+        goLog.StopProc("", Nothing, ErrorState.None, True)
+        Return sJSON
       End Using
     Catch ex As Exception
       goLog.StopProc("", ex, ErrorState.None, True)
