@@ -91,6 +91,7 @@ Partial Public Class frmMain
 			For Each ooItem As PKListViewItem In lvItems.SelectedItems
 				ooItem.Remove()
 			Next
+			lblCount.Text = lvItems.Items.Count & " Items"
 			Call SetToolbarButtonStatus()
 			' The elapsed time belongs to the last run, so it is hidden once the list changes.
 			lblElapsedTime.Visible = False
@@ -201,6 +202,8 @@ Partial Public Class frmMain
 				' The items were filtered by the previous profile's source extension, so the
 				' list is cleared when the profile changes.
 				lvItems.Items.Clear()
+				lblCount.Text = "0 Items"
+				Call SetToolbarButtonStatus()
 			End If
 			goLog.StopProc()
 		Catch ex As Exception
