@@ -196,10 +196,10 @@ Public Class frmProfile
             Dim bIsValid As Boolean = True
             Dim sMessage As String = ""
 
-            ' Only the raw text is compared here, before Save trims and lowercases it. With both
+            ' The text is compared trimmed and lowercased, as Save stores it. With both
             ' extensions equal and output going to the source folder, the target path would equal
             ' the source path.
-            If txtSourceExtension.Text = txtTargetExtension.Text AndAlso chkOutputToSourcePath.Checked Then
+            If txtSourceExtension.Text.ToLower.Trim() = txtTargetExtension.Text.ToLower.Trim() AndAlso chkOutputToSourcePath.Checked Then
                 txtSourceExtension.BackColor = Color.DarkRed
                 txtTargetExtension.BackColor = Color.DarkRed
                 bIsValid = False
@@ -225,6 +225,15 @@ Public Class frmProfile
             Dim bSuccess As Boolean = True
             ' Nothing is written to poProfile unless validation passes.
             If ValidateUI() = True Then
+                Dim oSplitChars As Char() = {" ", "!", "@", "#", "$", "%", "^", "&", "*", "(", ")", "-", "_", "=", "+",
+                                            "[", "{", "]", "}", "\", "|", ";", ":", "'", """", ",", "<", ".", ">", "/", "?"}
+                ' Builds the key by removing every separator from the untrimmed name. For
+                ' example, "My Profile-2" becomes "MyProfile2".
+                Dim sKey As String = String.Join("", txtName.Text.Split(oSplitChars))
+                ' If the key is empty (the name is empty or only separators), Substring
+                ' throws. The handler then returns False and the dialog stays open, with
+                ' nothing written to poProfile.
+                Dim sFirst As String = sKey.Substring(0, 1)
 
                 With poProfile
                     .Name = txtName.Text.Trim()
@@ -251,15 +260,7 @@ Public Class frmProfile
                         .OutputPath += IO.Path.DirectorySeparatorChar
                     End If
                     .OutputToSourcePath = chkOutputToSourcePath.Checked
-                    Dim oSplitChars As Char() = {" ", "!", "@", "#", "$", "%", "^", "&", "*", "(", ")", "-", "_", "=", "+",
-                                                "[", "{", "]", "}", "\", "|", ";", ":", "'", """", ",", "<", ".", ">", "/", "?"}
-                    ' Builds the key by removing every separator from the untrimmed name. For
-                    ' example, "My Profile-2" becomes "MyProfile2".
-                    .Key = String.Join("", txtName.Text.Split(oSplitChars))
-                    ' If the key is empty (the name is empty or only separators), Substring
-                    ' throws. The handler then returns False and the dialog stays open, with the
-                    ' fields above already written to poProfile.
-                    Dim sFirst As String = .Key.Substring(0, 1)
+                    .Key = sKey
                     Dim iTest As Integer = 0
                     ' A key starting with a digit gets an "X" prefix. For example, "2 Pass"
                     ' becomes "2Pass" and then "X2Pass".
