@@ -49,6 +49,7 @@ Public Class frmProfilePort
         lblDragDrop.Visible = False
         cmdExportSaveToDesktop.Visible = True
         cmdSwitch.Visible = True
+        FormatProfiles()
       Case ProfilePortMode.Import
         Me.Icon = My.Resources.Import2
         Me.AllowDrop = True
@@ -163,6 +164,14 @@ Public Class frmProfilePort
   End Sub
 
   Private Sub cmdImportSave_Click(sender As Object, e As EventArgs) Handles cmdImportSave.Click
+    Dim sText As String = Me.txtData.Text.TrimStart
+    If sText.Length > 0 Then
+      If "{,[".Contains(sText.Substring(0, 1)) Then
+        peFormat = ProfilePortFormat.JSON
+      Else
+        peFormat = ProfilePortFormat.XML
+      End If
+    End If
     Select Case peFormat
       Case ProfilePortFormat.XML
         ' Parses the whole text as one list and replaces poProfiles entirely.
