@@ -157,12 +157,12 @@ Public Class TMDB
             ' stored under their URL path are moved to the id-based name, and only what is still
             ' missing is downloaded. A moved file no longer exists under its URL path.
             If bDownloadBackdrop OrElse bDownloadPoster Then
-                If IO.File.Exists(psDataPath & oMovie.BackdropURL) Then
+                If bDownloadBackdrop AndAlso Not IO.File.Exists(sBackdropPath) AndAlso IO.File.Exists(psDataPath & oMovie.BackdropURL) Then
                     IO.File.Move(psDataPath & oMovie.BackdropURL, sBackdropPath)
                     oMovie.BackdropPath = sBackdropPath
                     bDownloadBackdrop = False
                 End If
-                If IO.File.Exists(psDataPath & oMovie.PosterURL) Then
+                If bDownloadPoster AndAlso Not IO.File.Exists(sPosterPath) AndAlso IO.File.Exists(psDataPath & oMovie.PosterURL) Then
                     IO.File.Move(psDataPath & oMovie.PosterURL, sPosterPath)
                     oMovie.PosterPath = sPosterPath
                     bDownloadPoster = False
