@@ -261,7 +261,7 @@ Public Class frmCatalog
 
     Private Sub lstTypes_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstTypes.SelectedIndexChanged
         Select Case lstTypes.SelectedIndex
-            Case CInt(CatalogTypes.Series), CInt(CatalogTypes.RestrictedSeries)
+            Case CInt(CatalogTypes.Series) - 1, CInt(CatalogTypes.RestrictedSeries) - 1
                 chkSubfolders.Visible = True
             Case Else
                 chkSubfolders.Visible = False
