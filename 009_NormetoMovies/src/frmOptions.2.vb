@@ -222,20 +222,21 @@ Partial Public Class frmOptions
       pItems.UseItemStyleForSubItems = True
       pItems.ForeColor = Color.CornflowerBlue
 
-      ' The file is read even when watched sync is unchecked. If it cannot be opened, the Catch
-      ' logs the error. Since this is the last step, only the sync rows are lost.
+      ' When a path is set, the file is read even when watched sync is unchecked. If it cannot be
+      ' opened, the Catch logs the error. Since this is the last step, only the sync rows are lost.
+      If Not String.IsNullOrEmpty(goOptions.WatchedSyncFile) Then
       Using oSR As New IO.StreamReader(goOptions.WatchedSyncFile)
         While Not oSR.EndOfStream
           Dim sLine As String = oSR.ReadLine()
-          ' Lines starting with "[" become blue heading rows. All other lines are parsed like
-          ' goWatched entries, so an empty line throws at Substring and stops the listing.
+          ' Lines starting with "[" become blue heading rows. Other lines of at least 13 characters
+          ' are parsed like goWatched entries; shorter lines are skipped.
           If sLine.StartsWith("[") Then
             pItems = lvgoWatched.Items.Add("")
             pItems.SubItems.Add("")
             pItems.SubItems.Add(sLine)
             pItems.UseItemStyleForSubItems = True
             pItems.ForeColor = Color.CornflowerBlue
-          Else
+          ElseIf sLine.Length >= 13 Then
             Dim sType As String = sLine.Substring(0, 1)
             Select Case sType
               Case "1"
@@ -251,6 +252,7 @@ Partial Public Class frmOptions
           End If
         End While
       End Using
+      End If
 
       goLog.StopProc()
     Catch ex As Exception
