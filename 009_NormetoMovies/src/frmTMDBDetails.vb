@@ -36,7 +36,7 @@ Public Class frmTMDBDetails
                         ' exactly one image and one item, so the two lists stay aligned.
                         Dim X As Integer = 0
                         For Each oCast As MovieCast In poMovie.Cast
-                            ilMovieCast.Images.Add(GetCopyImage(oCast.PicturePath))
+                            ilMovieCast.Images.Add(If(GetCopyImage(oCast.PicturePath), New Bitmap(ilMovieCast.ImageSize.Width, ilMovieCast.ImageSize.Height)))
                             ' A character "Neo" is shown as "Neo" in quotes, with the actor's name
                             ' as the second column.
                             Me.lvCast.Items.Add(String.Format("""{0}""", oCast.Character), X).SubItems.Add(oCast.Name)
