@@ -199,12 +199,17 @@ Public Class frmTMDBSearch : Inherits Normeto.Inherits.Forms.FormBase
         End Try
     End Function
 
-    Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
+    Private Async Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
         Try
             goLog.StartProc("frmTMDBSearch.cmdSave_Click()")
             ' With no result selected, nothing is saved and the form just closes.
             If lvResults.SelectedItems.Count > 0 Then
                 Dim oTMDB As New TMDB
+
+                If poMovie Is Nothing OrElse poMovie.TMDBID.ToString <> lvResults.SelectedItems(0).Text Then
+                    poMovie = Await oTMDB.GetMovieDetails(CInt(lvResults.SelectedItems(0).Text))
+                    poImages.Add(oTMDB.DownloadImage(poMovie.PosterURL))
+                End If
 
                 ' The library entry ID set on this form goes onto the details, because goMovies is
                 ' keyed by that ID and not by the TMDB ID.
@@ -238,15 +243,16 @@ Public Class frmTMDBSearch : Inherits Normeto.Inherits.Forms.FormBase
     Private Sub frmTMDBSearch_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Try
             goLog.StartProc("frmTMDBSearch.frmTMDBSearch_FormClosed()")
-            Try
-                For Each sImageFile As String In poImages
+            For Each sImageFile As String In poImages
+                Try
                     If File.Exists(sImageFile) Then
                         File.Delete(sImageFile)
                     End If
-                Next
-            Catch oErr As Exception
-                Stop
-            End Try
+                Catch oErr As Exception
+                    goLog.StartStopProc("frmTMDBSearch.frmTMDBSearch_FormClosed()", oError:=oErr)
+                    If gbIsIDE Then Stop
+                End Try
+            Next
 
             goLog.StopProc()
         Catch oErr As Exception
