@@ -20,6 +20,8 @@ Module Utilities
                     Dim sValidCatalog As New StringBuilder
                     Dim iFiles As Integer = 0
                     Dim errors As String = ""
+                    ' Throws when the folder is offline or unreadable, so no movie row is deleted below.
+                    Directory.EnumerateFileSystemEntries(goOptions.Catalog.URI).Any()
                     Dim aFiles As List(Of String) = SearchFolder(goOptions.Catalog.URI, SearchOption.TopDirectoryOnly)
                     For Each sMovieName As String In aFiles
                         sMovieName = StripUnicode(sMovieName)
@@ -113,6 +115,7 @@ Module Utilities
         Try
             goLog.StartProc("Utilities.ImportSeries()")
             My.Forms.frmMain.Cursor = Cursors.WaitCursor
+            Dim aSeries As IEnumerable(Of String) = Directory.EnumerateDirectories(goOptions.Catalog.URI).ToList
             ' Outside the IDE, metadata is backed up before the purge, and the backup procedure
             ' runs again with other arguments at the end.
             If Not gbIsIDE Then goDatabase.Execute("Utility.spMetadataBackup")
@@ -124,7 +127,6 @@ Module Utilities
             Dim iSeriesID As Integer = 0
             Dim iSeason As Integer = 0
             Dim sSeasonID As String = "0"
-            Dim aSeries As IEnumerable(Of String) = Directory.EnumerateDirectories(goOptions.Catalog.URI).ToList
             aFolders.AddRange(aSeries)
             ' Subfolders one level down become series of their own. Any folder whose name ends in
             ' "Extras" (case-sensitive) is skipped here and read only as extras of its parent.
@@ -159,9 +161,10 @@ Module Utilities
                             ' Expects " - " separators. "Show - S01E02 - Pilot" gives code
                             ' "S01E02", and "Show - 05 - Pilot" gives "05". With one dash the rest
                             ' must be exactly six characters, so "Show - 05" has no code.
-                            iDash1 = sFileName.IndexOf("-"c)
-                            iDash2 = sFileName.IndexOf("-"c, iDash1 + 1)
-                            ' The sum is -2 only when the name has no dash.
+                            iDash1 = sFileName.IndexOf(" - ", StringComparison.Ordinal)
+                            If iDash1 > -1 Then iDash1 += 1
+                            iDash2 = If(iDash1 = -1, -1, sFileName.IndexOf("-"c, iDash1 + 1))
+                            ' The sum is -2 only when the name has no " - " separator.
                             If iDash1 + iDash2 <> -2 Then
                                 If iDash2 = -1 Then
                                     sCode = sFileName.Substring(iDash1 + 2)
@@ -264,7 +267,7 @@ Module Utilities
                             For Each sExtraURI As String In aExtras
                                 sExtraURI = StripUnicode(sExtraURI)
                                 Dim sExtraTitle As String = sExtraURI.Remove(sExtraURI.Length - 4).Substring(sExtraURI.LastIndexOf(Path.DirectorySeparatorChar) + 1)
-                                If sExtraTitle.Contains("-") Then sExtraTitle = sExtraTitle.Substring(sExtraTitle.IndexOf("-"c) + 2)
+                                If sExtraTitle.Contains(" - ") Then sExtraTitle = sExtraTitle.Substring(sExtraTitle.IndexOf(" - ", StringComparison.Ordinal) + 3)
                                 Try
                                     oSeries.Extras.Add(sExtraTitle, New Title With {.Name = sExtraTitle, .URI = sExtraURI})
                                 Catch ex As Exception
@@ -443,10 +446,10 @@ Module Utilities
     ''' </summary>
     <DebuggerStepThrough()> Public Sub ExportWatchedList(Optional bFullList As Boolean = False)
         If goOptions.WatchedSync Then
+            Dim aSaved As List(Of String) = Nothing
             Try
                 goLog.StartProc("Utilities.ExportWatchedList()")
                 Dim aLines As New List(Of String)
-                Dim aSaved As New List(Of String)
                 Dim sLine As String = ""
                 Dim sComputer As String = My.Computer.Name.ToUpper
                 ' A full export swaps in every watched item from the database and restores the
@@ -514,6 +517,7 @@ Module Utilities
                 If bFullList Then goWatched = aSaved.ToList
                 goLog.StopProc(String.Format("Items: {0}", goWatched.Count))
             Catch ex As Exception
+                If aSaved IsNot Nothing Then goWatched = aSaved.ToList
                 goLog.StopProc("", ex)
                 If gbIsIDE Then Stop
             End Try

@@ -32,6 +32,13 @@ Public Class MainTests
             Run(oMain, "btnRescan_MouseUp", Nothing, RightClick)
             Assert.Equal(2, Rows("SELECT count(*) FROM movies WHERE catalogid = " & iID))
             Assert.Equal(2, goMovies.Count)
+
+            ' With the folder offline the rescan ends in the error dialog and deletes no row.
+            Directory.Move(sFolder, sFolder & "-offline")
+            Using OnDialog(Of Normeto.frmErrorDialog)(Sub(d) d.Tag = Nothing)
+                Run(oMain, "btnRescan_MouseUp", Nothing, RightClick)
+            End Using
+            Assert.Equal(2, Rows("SELECT count(*) FROM movies WHERE catalogid = " & iID))
         End Using
     End Sub
 
