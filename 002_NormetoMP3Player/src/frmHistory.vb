@@ -533,7 +533,9 @@ Public Class frmHistory
                             sCopy &= sTemp & Environment.NewLine
                         End If
                     Next
-                    If Me.lvTracks.SelectedItems.Count = 1 Then
+                    If sCopy.Length = 0 Then
+                        ' There is no text to copy.
+                    ElseIf Me.lvTracks.SelectedItems.Count = 1 Then
                         ' Environment.NewLine is two characters here, so Remove(Length - 2) drops
                         ' the trailing line break when one item is copied. Several items keep it
                         ' after the last line.
@@ -567,7 +569,9 @@ Public Class frmHistory
                             sCopy &= sTemp & Environment.NewLine
                         End If
                     Next
-                    If Me.lvTracks.SelectedItems.Count = 1 Then
+                    If sCopy.Length = 0 Then
+                        ' There is no text to copy.
+                    ElseIf Me.lvTracks.SelectedItems.Count = 1 Then
                         Clipboard.SetText(sCopy.Remove(sCopy.Length - 2))
                     Else
                         Clipboard.SetText(sCopy)
