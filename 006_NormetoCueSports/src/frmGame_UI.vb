@@ -245,7 +245,7 @@ Partial Public Class frmGame
         If ts.TotalHours < 1 Then
             lblSessionTime.Text = String.Format("Session Time: {0:D2}:{1:D2}", ts.Minutes, ts.Seconds)
         Else
-            lblSessionTime.Text = String.Format("Session Time: {0:D2}:{1:D2}:{2:D2}", ts.Hours, ts.Minutes, ts.Seconds)
+            lblSessionTime.Text = String.Format("Session Time: {0:D2}:{1:D2}:{2:D2}", ts.Days * 24 + ts.Hours, ts.Minutes, ts.Seconds)
         End If
     End Sub
 

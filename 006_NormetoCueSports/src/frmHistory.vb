@@ -35,9 +35,9 @@ Public Class frmHistory
                 For Each row As DataRow In dt.Rows
 
                     Dim sDuration As String
-                    ' ts.Hours drops whole days. For example, 90061 seconds shows as 01:01:01.
+                    ' Hours include whole days, so 90061 seconds (1 day, 1:01:01) shows as 25:01:01.
                     Dim ts As TimeSpan : ts = TimeSpan.FromSeconds(ToInt(row("Time").ToString))
-                    sDuration = String.Format("{0:D2}:{1:D2}:{2:D2}", ts.Hours, ts.Minutes, ts.Seconds)
+                    sDuration = String.Format("{0:D2}:{1:D2}:{2:D2}", ts.Days * 24 + ts.Hours, ts.Minutes, ts.Seconds)
 
                     ' Inserting each row at index 0 reverses the returned order, so the last row
                     ' from spGetSessionList ends up at the top.
