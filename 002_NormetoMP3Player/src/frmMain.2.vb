@@ -84,7 +84,7 @@ Partial Public Class frmMain
                 Next
 
                 ' Convert.ToByte turns True into 1 and False into 0 for the Played column.
-                goDatabase.Execute(String.Format("UPDATE Tracks SET Played={0}, Modified={1} WHERE TrackID IN ({2});", Convert.ToByte(bPlayed).ToString, goDatabase.SQLDate(Date.Now.ToString), sTracks.TrimEnd(","c)))
+                goDatabase.Execute(String.Format("UPDATE Tracks SET Played={0}, Modified={1} WHERE TrackID IN ({2});", Convert.ToByte(bPlayed).ToString, goDatabase.SQLDate(Date.Now), sTracks.TrimEnd(","c)))
             End If
 
             ' This runs even with nothing selected, so the status text is refreshed either way.
@@ -474,7 +474,7 @@ Partial Public Class frmMain
                     sTracks &= Item.sID & ","
                 Next
 
-                goDatabase.Execute(String.Format("UPDATE Tracks SET Bookmarked={0}, Modified={1} WHERE TrackID IN ({2});", Convert.ToByte(bBookmarked).ToString, goDatabase.SQLDate(Date.Now.ToString), sTracks.TrimEnd(","c)))
+                goDatabase.Execute(String.Format("UPDATE Tracks SET Bookmarked={0}, Modified={1} WHERE TrackID IN ({2});", Convert.ToByte(bBookmarked).ToString, goDatabase.SQLDate(Date.Now), sTracks.TrimEnd(","c)))
             End If
 
             ' Listeners are notified even when nothing was selected.
@@ -589,7 +589,7 @@ Partial Public Class frmMain
             ' are cleared too.
             goDatabase.Execute(String.Format( _
                 "UPDATE Tracks SET Bookmarked = 0, Modified = {0} WHERE CatalogID = {1} AND Bookmarked = 1", _
-                goDatabase.SQLDate(Date.Now.ToString), _
+                goDatabase.SQLDate(Date.Now), _
                 goOptions.CatalogID.ToString _
             ))
 

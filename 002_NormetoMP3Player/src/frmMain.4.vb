@@ -224,7 +224,7 @@ Partial Public Class frmMain
 
                     ' The artist comes from the playing track at click time, not from when the
                     ' menu was opened.
-                    goDatabase.Execute("UPDATE Tracks SET Volume=" & slVolume.Value.ToString & ", Modified=" & goDatabase.SQLDate(Date.Now.ToString) & " WHERE CatalogID = " & goOptions.CatalogID.ToString & " AND ArtistID=" & goTracks.PlayingTrack.ArtistID.ToString)
+                    goDatabase.Execute("UPDATE Tracks SET Volume=" & slVolume.Value.ToString & ", Modified=" & goDatabase.SQLDate(Date.Now) & " WHERE CatalogID = " & goOptions.CatalogID.ToString & " AND ArtistID=" & goTracks.PlayingTrack.ArtistID.ToString)
                 Case slVolumeMenuItems.CopyAlbum
                     Dim iAlbum As Integer = goTracks.PlayingTrack.AlbumID
 
@@ -234,7 +234,7 @@ Partial Public Class frmMain
                         End If
                     Next
 
-                    goDatabase.Execute("UPDATE Tracks SET Volume=" & slVolume.Value.ToString & ", Modified=" & goDatabase.SQLDate(Date.Now.ToString) & " WHERE CatalogID = " & goOptions.CatalogID.ToString & " AND AlbumID=" & goTracks.PlayingTrack.AlbumID.ToString)
+                    goDatabase.Execute("UPDATE Tracks SET Volume=" & slVolume.Value.ToString & ", Modified=" & goDatabase.SQLDate(Date.Now) & " WHERE CatalogID = " & goOptions.CatalogID.ToString & " AND AlbumID=" & goTracks.PlayingTrack.AlbumID.ToString)
 
             End Select
 
@@ -471,11 +471,11 @@ Partial Public Class frmMain
                         ' Removing a bookmark restores the track's normal colour. Adding one
                         ' paints it in the bookmark colour.
                         ColorListviewItem(goTracks.PlayingTrack.Index, GetTrackColor(goTracks.PlayingTrack.ID), False, False)
-                        goDatabase.Execute("UPDATE Tracks SET Bookmarked=0, Modified=" & goDatabase.SQLDate(Date.Now.ToString) & " WHERE TrackID=" & goTracks.PlayingTrack.sID)
+                        goDatabase.Execute("UPDATE Tracks SET Bookmarked=0, Modified=" & goDatabase.SQLDate(Date.Now) & " WHERE TrackID=" & goTracks.PlayingTrack.sID)
                     Else
                         goTracks.PlayingTrack.Bookmarked = True
                         ColorListviewItem(goTracks.PlayingTrack.Index, goOptions.BookmarkColor, False, False)
-                        goDatabase.Execute("UPDATE Tracks SET Bookmarked=1, Modified=" & goDatabase.SQLDate(Date.Now.ToString) & " WHERE TrackID=" & goTracks.PlayingTrack.sID)
+                        goDatabase.Execute("UPDATE Tracks SET Bookmarked=1, Modified=" & goDatabase.SQLDate(Date.Now) & " WHERE TrackID=" & goTracks.PlayingTrack.sID)
                     End If
                 Case TrayIconMenuItems.SkipArtist
                     For Each oTrack As Track In goTracks
@@ -486,7 +486,7 @@ Partial Public Class frmMain
                     Next
 
                     ' Artists are shared by all catalogs, so the UPDATE is limited to this catalog too.
-                    goDatabase.Execute("UPDATE Tracks SET Played=1, Modified=" & goDatabase.SQLDate(Date.Now.ToString) & " WHERE CatalogID=" & goOptions.CatalogID.ToString & " AND ArtistID=" & goTracks.PlayingTrack.ArtistID.ToString())
+                    goDatabase.Execute("UPDATE Tracks SET Played=1, Modified=" & goDatabase.SQLDate(Date.Now) & " WHERE CatalogID=" & goOptions.CatalogID.ToString & " AND ArtistID=" & goTracks.PlayingTrack.ArtistID.ToString())
                     ' Next runs only after the artist's tracks are flagged as played in memory and
                     ' in the database.
                     ControlButtonsClick(ToolbuttonIndexes.Next)
@@ -498,7 +498,7 @@ Partial Public Class frmMain
                         End If
                     Next
 
-                    goDatabase.Execute("UPDATE Tracks SET Played=1, Modified=" & goDatabase.SQLDate(Date.Now.ToString) & " WHERE CatalogID=" & goOptions.CatalogID.ToString & " AND AlbumID=" & goTracks.PlayingTrack.AlbumID.ToString())
+                    goDatabase.Execute("UPDATE Tracks SET Played=1, Modified=" & goDatabase.SQLDate(Date.Now) & " WHERE CatalogID=" & goOptions.CatalogID.ToString & " AND AlbumID=" & goTracks.PlayingTrack.AlbumID.ToString())
                     ' Next runs only after the album's tracks are flagged as played in memory and
                     ' in the database.
                     ControlButtonsClick(ToolbuttonIndexes.Next)

@@ -664,7 +664,7 @@ Partial Public Class frmMain
                             ' 5-digit IDs each entry takes 6 characters, so about 42 IDs go
                             ' per UPDATE, and the remainder is sent after the loop.
                             If oBuilder.Length > 250 Then
-                                goDatabase.Execute(String.Format("UPDATE Tracks SET Played=0, Modified={0} WHERE TrackID IN ({1})", goDatabase.SQLDate(Date.Now.ToString), oBuilder.ToString.TrimEnd(","c)))
+                                goDatabase.Execute(String.Format("UPDATE Tracks SET Played=0, Modified={0} WHERE TrackID IN ({1})", goDatabase.SQLDate(Date.Now), oBuilder.ToString.TrimEnd(","c)))
                                 oBuilder.Clear()
                             End If
                         End If
@@ -677,7 +677,7 @@ Partial Public Class frmMain
             End With
 
             If oBuilder.Length > 0 Then
-                goDatabase.Execute(String.Format("UPDATE Tracks SET Played=0, Modified={0} WHERE TrackID IN ({1})", goDatabase.SQLDate(Date.Now.ToString), oBuilder.ToString.TrimEnd(","c)))
+                goDatabase.Execute(String.Format("UPDATE Tracks SET Played=0, Modified={0} WHERE TrackID IN ({1})", goDatabase.SQLDate(Date.Now), oBuilder.ToString.TrimEnd(","c)))
             End If
 
             ' Every track except the still-missing ones counts as unplayed afterwards,

@@ -54,7 +54,7 @@ Partial Public Class frmMain : Inherits Normeto.Inherits.Forms.FormBase
 				Else
 					goTracks.PlayingTrack.Volume = CInt(slVolume.Value)
 					slVolume.TrackerColor = System.Drawing.Color.Green
-					goDatabase.Execute("UPDATE Tracks SET Volume=" & slVolume.Value.ToString & ", Modified=" & goDatabase.SQLDate(Date.Now.ToString) & " WHERE TrackID=" & goTracks.PlayingTrack.sID)
+					goDatabase.Execute("UPDATE Tracks SET Volume=" & slVolume.Value.ToString & ", Modified=" & goDatabase.SQLDate(Date.Now) & " WHERE TrackID=" & goTracks.PlayingTrack.sID)
                     ' A volume of zero is still stored for the track, but the slider goes back to
                     ' the value kept in Tag. Through ValueChanged this also resets the player
                     ' volume.

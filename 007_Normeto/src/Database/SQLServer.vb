@@ -672,7 +672,7 @@ Partial Public Class SQLServer : Inherits IDatabase : Implements IDisposable
     Public Overrides Sub DeleteRow(sTable As String, sPKField As String, ByVal sID As String, Optional sExtraWhereClause As String = "", Optional bSoftDelete As Boolean = True)
         Try ' -----------------------------------
             If sID.Length > 0 Then
-                If bSoftDelete Then Execute("UPDATE " & sTable & " SET Deleted=1, Modified=" & SQLDate(DateTime.Now.ToString) & " WHERE " & sPKField & " IN (" & sID.TrimEnd(","c) & ") " & sExtraWhereClause) _
+                If bSoftDelete Then Execute("UPDATE " & sTable & " SET Deleted=1, Modified=" & SQLDate(DateTime.Now) & " WHERE " & sPKField & " IN (" & sID.TrimEnd(","c) & ") " & sExtraWhereClause) _
                 Else Execute("DELETE " & sTable & " WHERE " & sPKField & " IN (" & sID.TrimEnd(","c) & ") " & sExtraWhereClause)
             End If
             ' -----------------------------------
@@ -686,7 +686,7 @@ Partial Public Class SQLServer : Inherits IDatabase : Implements IDisposable
         Try ' -----------------------------------
             If sID.Length > 0 Then
                 If sID.LastIndexOf(","c) = sID.Length - 1 Then sID = sID.Remove(sID.Length - 1, 1)
-                Execute("UPDATE " & sTable & " SET Locked = 1, Modified = " & SQLDate(DateTime.Now.ToString) & " WHERE " & sPKField & " IN (" & sID & ")")
+                Execute("UPDATE " & sTable & " SET Locked = 1, Modified = " & SQLDate(DateTime.Now) & " WHERE " & sPKField & " IN (" & sID & ")")
             End If
             ' -----------------------------------
         Catch oError As Exception : goLog.StartStopProc(String.Format("Normeto.Database.SQLServer.LockRow({0},{1},{2})", sTable, sPKField, sID), "", oError, Debugging.ErrorState.Notification, True) : If gbIsIDE Then Stop
@@ -699,7 +699,7 @@ Partial Public Class SQLServer : Inherits IDatabase : Implements IDisposable
         Try ' -----------------------------------
             If sID.Length > 0 Then
                 If sID.LastIndexOf(","c) = sID.Length - 1 Then sID = sID.Remove(sID.Length - 1, 1)
-                Execute("UPDATE " & sTable & " SET Deleted=0, Modified=" & SQLDate(DateTime.Now.ToString) & " WHERE " & sPKField & " IN (" & sID & ")")
+                Execute("UPDATE " & sTable & " SET Deleted=0, Modified=" & SQLDate(DateTime.Now) & " WHERE " & sPKField & " IN (" & sID & ")")
             End If
             ' -----------------------------------
         Catch oError As Exception : goLog.StartStopProc(String.Format("Normeto.Database.UnDeleteRow({0},{1},{2})", sTable, sPKField, sID), "", oError, Debugging.ErrorState.Notification, True) : If gbIsIDE Then Stop
@@ -712,7 +712,7 @@ Partial Public Class SQLServer : Inherits IDatabase : Implements IDisposable
         Try ' -----------------------------------
             If sID.Length > 0 Then
                 If sID.LastIndexOf(","c) = sID.Length - 1 Then sID = sID.Remove(sID.Length - 1, 1)
-                Execute("UPDATE " & sTable & " SET Locked = 0, Modified = " & SQLDate(DateTime.Now.ToString) & " WHERE " & sPKField & " IN (" & sID & ")")
+                Execute("UPDATE " & sTable & " SET Locked = 0, Modified = " & SQLDate(DateTime.Now) & " WHERE " & sPKField & " IN (" & sID & ")")
             End If
             ' -----------------------------------
         Catch oError As Exception : goLog.StartStopProc(String.Format("Database.UnLockRow({0},{1},{2})", sTable, sPKField, sID), "", oError, Debugging.ErrorState.Notification, True) : If gbIsIDE Then Stop
