@@ -80,13 +80,13 @@ Namespace My
                         ' never overlap.
                         Using oProcess As New Process()
                             oProcess.StartInfo.FileName = "attrib.exe"
-                            oProcess.StartInfo.Arguments = String.Format("+h {0}*.dll", goOptions.EXEPath)
+                            oProcess.StartInfo.Arguments = String.Format("+h ""{0}*.dll""", goOptions.EXEPath)
                             oProcess.Start()
                             oProcess.WaitForExit()
-                            oProcess.StartInfo.Arguments = String.Format("+h {0}*.pdb", goOptions.EXEPath)
+                            oProcess.StartInfo.Arguments = String.Format("+h ""{0}*.pdb""", goOptions.EXEPath)
                             oProcess.Start()
                             oProcess.WaitForExit()
-                            oProcess.StartInfo.Arguments = String.Format("+h +s +r {0}desktop.*", goOptions.EXEPath)
+                            oProcess.StartInfo.Arguments = String.Format("+h +s +r ""{0}desktop.*""", goOptions.EXEPath)
                             oProcess.Start()
                             oProcess.WaitForExit()
                         End Using
