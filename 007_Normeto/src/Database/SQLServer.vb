@@ -528,7 +528,7 @@ Partial Public Class SQLServer : Inherits IDatabase : Implements IDisposable
                         .AppendLine("If iItemPrimaryKey > 0 Then")
                         .AppendLine("Dim sSQL As String = String.Format(""SELECT * FROM " & sClassName & " WHERE " & sPK & " = {0}"", iItemPrimaryKey.ToString)")
                         .AppendLine("Using dtItems As DataTable = oDatabase.GetDataTable(sSQL, ""Item"")")
-                        .AppendLine("If dtItems IsNot Nothing And dtItems.Rows.Count > 0 Then Load(dtItems.Rows(0))")
+                        .AppendLine("If dtItems IsNot Nothing AndAlso dtItems.Rows.Count > 0 Then Load(dtItems.Rows(0))")
                         .AppendLine("End Using")
                         .AppendLine("End If")
                         .AppendLine("' --------------------------------------------------")
