@@ -47,10 +47,10 @@ Partial Public Class frmMain
                 End If
             End If
 
-            goLog.StopProc(String.Format("New Catalog ID/Name: {0}, {1}", iCatalogID, sName), Nothing, CType(0, ErrorState), True)
+            goLog.StopProc(String.Format("New Catalog ID/Name: {0}, {1}", iCatalogID, sName), Nothing, ErrorState.None, True)
             Return iCatalogID
         Catch Ex As Exception
-            goLog.StopProc("", Ex, CType(0, ErrorState), True)
+            goLog.StopProc("", Ex, ErrorState.None, True)
             If gbIsIDE Then Debugger.Break()
             Return -1
         Finally
@@ -92,10 +92,10 @@ Partial Public Class frmMain
                     goLog.Post(String.Format("Set PlayGroup{0}, {1}, {2}\SplitterWidths", goTracks.PlayGroupID, pnlSplit.SplitterDistance, goOptions.CatalogKey), "", Nothing)
                     goLog.Post(String.Format("Set Playlist{0}{1}, ""{2},{3}"",{4}, {5}\ColumnWidths", goTracks.PlayGroupID, goTracks.PlayListID, lvTracks.Columns(0).Width, lvTracks.Columns(1).Width, lvTracks.Columns(2).Width, goOptions.CatalogKey), "", Nothing)
 
-                    Registry.SetKeyI("LastPlayGroup", goTracks.PlayGroupID, goOptions.CatalogKey, CType(1, BaseKeys))
-                    Registry.SetKeyI(String.Format("LastPlaylist{0}", goTracks.PlayGroupID), goTracks.PlayListID, goOptions.CatalogKey, CType(1, BaseKeys))
-                    Registry.SetKeyI(String.Format("PlayGroup{0}", goTracks.PlayGroupID), pnlSplit.SplitterDistance, String.Format("{0}\SplitterWidths", goOptions.CatalogKey), CType(1, BaseKeys))
-                    Registry.SetKey(String.Format("Playlist{0}{1}", goTracks.PlayGroupID, goTracks.PlayListID), String.Format("{0},{1},{2}", lvTracks.Columns(0).Width, lvTracks.Columns(1).Width, lvTracks.Columns(2).Width), String.Format("{0}\ColumnWidths", goOptions.CatalogKey), CType(1, BaseKeys))
+                    Registry.SetKeyI("LastPlayGroup", goTracks.PlayGroupID, goOptions.CatalogKey, BaseKeys.Application)
+                    Registry.SetKeyI(String.Format("LastPlaylist{0}", goTracks.PlayGroupID), goTracks.PlayListID, goOptions.CatalogKey, BaseKeys.Application)
+                    Registry.SetKeyI(String.Format("PlayGroup{0}", goTracks.PlayGroupID), pnlSplit.SplitterDistance, String.Format("{0}\SplitterWidths", goOptions.CatalogKey), BaseKeys.Application)
+                    Registry.SetKey(String.Format("Playlist{0}{1}", goTracks.PlayGroupID, goTracks.PlayListID), String.Format("{0},{1},{2}", lvTracks.Columns(0).Width, lvTracks.Columns(1).Width, lvTracks.Columns(2).Width), String.Format("{0}\ColumnWidths", goOptions.CatalogKey), BaseKeys.Application)
 
                     'Turn off storage
                     goTracks.PlayGroupID = PlayGroups.None
@@ -187,10 +187,10 @@ Partial Public Class frmMain
                 End Using
             Loop Until iCatalogID = 0
 
-            goLog.StopProc("CatalogID: " & iCatalogID.ToString, Nothing, CType(0, ErrorState), True)
+            goLog.StopProc("CatalogID: " & iCatalogID.ToString, Nothing, ErrorState.None, True)
             Return True
         Catch Ex As Exception
-            goLog.StopProc("", Ex, CType(0, ErrorState), False)
+            goLog.StopProc("", Ex, ErrorState.None, False)
             If gbIsIDE Then Debugger.Break()
             Return False
         Finally
@@ -223,20 +223,20 @@ Partial Public Class frmMain
                 goLog.Post(String.Format("Set PlayGroup{0}, {1}, {2}\SplitterWidths", goTracks.PlayGroupID, pnlSplit.SplitterDistance, goOptions.CatalogKey), "", Nothing)
                 goLog.Post(String.Format("Set Playlist{0}|{1}, ""{2},{3},{4}"", {5}\ColumnWidths", goTracks.PlayGroupID, goTracks.PlayListID, lvTracks.Columns(0).Width, lvTracks.Columns(1).Width, lvTracks.Columns(2).Width, goOptions.CatalogKey), "", Nothing)
 
-                Registry.SetKeyI("LastPlayGroup", goTracks.PlayGroupID, goOptions.CatalogKey, CType(1, BaseKeys))
+                Registry.SetKeyI("LastPlayGroup", goTracks.PlayGroupID, goOptions.CatalogKey, BaseKeys.Application)
 
                 'Save last properties specific to the current playgroup AND playlist
-                Registry.SetKeyI(String.Format("PlayGroup{0}", goTracks.PlayGroupID), pnlSplit.SplitterDistance, String.Format("{0}\SplitterWidths", goOptions.CatalogKey), CType(1, BaseKeys))
+                Registry.SetKeyI(String.Format("PlayGroup{0}", goTracks.PlayGroupID), pnlSplit.SplitterDistance, String.Format("{0}\SplitterWidths", goOptions.CatalogKey), BaseKeys.Application)
 
                 If goTracks.PlayListID <> -1 Then
-                    Registry.SetKeyI(String.Format("LastPlaylist{0}", goTracks.PlayGroupID), goTracks.PlayListID, goOptions.CatalogKey, CType(1, BaseKeys))
-                    Registry.SetKey("Playlist" & goTracks.PlayGroupID.ToString & goTracks.PlayListID.ToString, String.Format("{0},{1},{2}", lvTracks.Columns(0).Width, lvTracks.Columns(1).Width, lvTracks.Columns(2).Width), goOptions.CatalogKey & "\ColumnWidths", CType(1, BaseKeys))
+                    Registry.SetKeyI(String.Format("LastPlaylist{0}", goTracks.PlayGroupID), goTracks.PlayListID, goOptions.CatalogKey, BaseKeys.Application)
+                    Registry.SetKey("Playlist" & goTracks.PlayGroupID.ToString & goTracks.PlayListID.ToString, String.Format("{0},{1},{2}", lvTracks.Columns(0).Width, lvTracks.Columns(1).Width, lvTracks.Columns(2).Width), goOptions.CatalogKey & "\ColumnWidths", BaseKeys.Application)
                     ' The ID is cleared only after its column widths have been saved under it.
                     goTracks.PlayListID = -1
                 End If
 
                 'Save properties specific to the current playgroup AND playlist so we can restore it later
-                Registry.SetKeyI(String.Format("PlayGroup{0}", goTracks.PlayGroupID), pnlSplit.SplitterDistance, String.Format("{0}\SplitterWidths", goOptions.CatalogKey), CType(1, BaseKeys))
+                Registry.SetKeyI(String.Format("PlayGroup{0}", goTracks.PlayGroupID), pnlSplit.SplitterDistance, String.Format("{0}\SplitterWidths", goOptions.CatalogKey), BaseKeys.Application)
 
                 'Turn off storage
                 goTracks.PlayGroupID = PlayGroups.None
@@ -244,7 +244,7 @@ Partial Public Class frmMain
 
             If ePlayGroupID = PlayGroups.None Then
                 'Yes, Set to last playgroup used)
-                ePlayGroupID = Registry.GetKeyE(Of PlayGroups)("LastPlayGroup", PlayGroups.Tracks, goOptions.CatalogKey, CType(1, BaseKeys))
+                ePlayGroupID = Registry.GetKeyE(Of PlayGroups)("LastPlayGroup", PlayGroups.Tracks, goOptions.CatalogKey, BaseKeys.Application)
                 ' A stored value of None falls back to Tracks, as does a missing key.
                 If ePlayGroupID = PlayGroups.None Then ePlayGroupID = PlayGroups.Tracks
                 ' SelectedIndex is set from the enum's numeric value, so the combo items must stay
@@ -262,11 +262,11 @@ Partial Public Class frmMain
             End If
 
             'Load the playlists
-            pnlSplit.SplitterDistance = Registry.GetKeyI(String.Format("PlayGroup{0}", ePlayGroupID), pnlSplit.SplitterDistance, String.Format("{0}\SplitterWidths", goOptions.CatalogKey), CType(1, BaseKeys))
+            pnlSplit.SplitterDistance = Registry.GetKeyI(String.Format("PlayGroup{0}", ePlayGroupID), pnlSplit.SplitterDistance, String.Format("{0}\SplitterWidths", goOptions.CatalogKey), BaseKeys.Application)
 
             If iPlayListID = -1 Then
                 'We didn't get one so load the last one used for THIS playgroup
-                iPlayListID = Registry.GetKeyI("LastPlaylist" & ePlayGroupID.ToString, 0, goOptions.CatalogKey, CType(1, BaseKeys))
+                iPlayListID = Registry.GetKeyI("LastPlaylist" & ePlayGroupID.ToString, 0, goOptions.CatalogKey, BaseKeys.Application)
                 ' 0 is the key of the "All Tracks" item, which is always added below.
                 If iPlayListID = -1 Then iPlayListID = 0    'There is no such list. Set to 0.
             End If
@@ -308,7 +308,7 @@ Partial Public Class frmMain
             End With
 
             'Now load the list data
-            sKey = Registry.GetKey("Playlist" & ePlayGroupID.ToString & iPlayListID.ToString, "0,0,0", goOptions.CatalogKey & "\ColumnWidths", CType(1, BaseKeys))
+            sKey = Registry.GetKey("Playlist" & ePlayGroupID.ToString & iPlayListID.ToString, "0,0,0", goOptions.CatalogKey & "\ColumnWidths", BaseKeys.Application)
             ' "0,0,0" is the default for a missing key and means no widths are stored. The columns
             ' then split the client width 60/20/20. For example, 500 pixels gives 300, 100 and
             ' 100.
@@ -337,10 +337,10 @@ Partial Public Class frmMain
             If Not lvPlaylists.Items.ContainsKey(iPlayListID.ToString) Then iPlayListID = 0
             lvPlaylists.SetItemFocus(lvPlaylists.Items(iPlayListID.ToString), 3, False)
 
-            goLog.StopProc("", Nothing, CType(0, ErrorState), True)
+            goLog.StopProc("", Nothing, ErrorState.None, True)
             Return True
         Catch Ex As Exception
-            goLog.StopProc("", Ex, CType(0, ErrorState), True)
+            goLog.StopProc("", Ex, ErrorState.None, True)
             If gbIsIDE Then Debugger.Break()
             Return False
         Finally

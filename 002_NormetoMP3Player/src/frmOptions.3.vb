@@ -225,7 +225,7 @@ Partial Public Class frmOptions
     ''' Playlist widths fall back to the 60/20/20 split once their stored values are gone.
     ''' </summary>
     Private Sub cmdResetPlaylistWidths_Click(sender As Object, e As EventArgs) Handles cmdResetPlaylistWidths.Click
-        Registry.DeleteKey("ColumnWidths", goOptions.CatalogKey, CType(1, BaseKeys))
+        Registry.DeleteKey("ColumnWidths", goOptions.CatalogKey, BaseKeys.Application)
     End Sub
 
     ''' <summary>
