@@ -12,7 +12,7 @@ Public Enum MetadataRetention
   TwelveMonths = 3
 End Enum
 
-' HighlightNew setting as frmOptions.3 saves it: the age in which an item counts as new.
+' HighlightNew setting as frmOptions.Panels saves it: the age in which an item counts as new.
 Public Enum HighlightNew
   None = 0
   Day = 1
@@ -20,7 +20,7 @@ Public Enum HighlightNew
   Month = 3
 End Enum
 
-' The same HighlightNew setting as frmOptions.2 reads it; 3 and 4 both mean a month.
+' The same HighlightNew setting as frmOptions.Load reads it; 3 and 4 both mean a month.
 Public Enum HighLightNewTypes
   None = 0
   Year = 1
@@ -29,7 +29,7 @@ Public Enum HighLightNewTypes
   RecentCheck = 4
 End Enum
 
-' MetadataRetention under the names frmOptions.2 lists them.
+' MetadataRetention under the names frmOptions.Load lists them.
 Public Enum MetadataRetentionTypes
   Three = MetadataRetention.ThreeMonths
   Six = MetadataRetention.SixMonths
