@@ -11,8 +11,6 @@ Imports Normeto.Graphics
 Public Class frmBookmarks
 
 #Region "Class variables"
-    Private moContextMenu As ContextMenuStrip
-
     ''' <summary>
     ''' These values are stored in each menu item's Tag to identify the action.
     ''' </summary>
@@ -152,13 +150,12 @@ Public Class frmBookmarks
                 ' No menu is shown when nothing is selected, so the click handler always has at
                 ' least one selected track.
                 If iCount > 0 Then
-                    If moContextMenu IsNot Nothing Then moContextMenu.Dispose()
                     Dim oContextMenu As New ContextMenuStrip With {
                         .ImageScalingSize = New Size(24, 24),
                         .RenderMode = ToolStripRenderMode.Professional,
                         .Renderer = New ToolStripDropDownRenderer()
                     }
-                    moContextMenu = oContextMenu
+                    AddHandler oContextMenu.Closed, Sub(s As Object, a As ToolStripDropDownClosedEventArgs) BeginInvoke(New MethodInvoker(AddressOf oContextMenu.Dispose))
 
                     ' Opening a folder needs exactly one track, so that item and its separator
                     ' appear only for a single selection.
@@ -392,11 +389,6 @@ Public Class frmBookmarks
     Private Sub frmBookmarks_Closing(sender As Object, e As CancelEventArgs) Handles MyBase.Closing
         Try
             goLog.StartProc("frmBookmarks.frmBookmarks_Closing()")
-
-            If moContextMenu IsNot Nothing Then
-                moContextMenu.Dispose()
-                moContextMenu = Nothing
-            End If
 
             ' This undoes the registration made in Form_Load.
             frmMain.Bookmarks_TrackDeletedHandler = Nothing

@@ -30,8 +30,6 @@ Public Class frmHistory
     ''' </summary>
     Private peView As ViewStates = ViewStates.Today
 
-    Private poTracksMenu As ContextMenuStrip
-
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) _
@@ -457,9 +455,8 @@ Public Class frmHistory
                     Case Is > 0
                         ' A new menu is built on each right-click, so the items always reflect the
                         ' current selection count.
-                        If Me.poTracksMenu IsNot Nothing Then Me.poTracksMenu.Dispose()
-                        Me.poTracksMenu = New ContextMenuStrip
-                        With Me.poTracksMenu
+                        With New ContextMenuStrip
+                            AddHandler .Closed, Sub(s As Object, a As ToolStripDropDownClosedEventArgs) BeginInvoke(New MethodInvoker(AddressOf CType(s, ContextMenuStrip).Dispose))
                             .ImageScalingSize = New Size(24, 24)
                             .RenderMode = ToolStripRenderMode.Professional
                             .Renderer = New Graphics.ToolStripDropDownRenderer
@@ -723,11 +720,6 @@ Public Class frmHistory
             frmMain.History_TrackPlayedHandler = Nothing
             frmMain.History_TrackDeletedHandler = Nothing
             frmMain.History_CatalogChangedHandler = Nothing
-
-            If Me.poTracksMenu IsNot Nothing Then
-                Me.poTracksMenu.Dispose()
-                Me.poTracksMenu = Nothing
-            End If
 
             goLog.StopProc()
         Catch ex As Exception

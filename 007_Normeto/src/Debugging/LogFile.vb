@@ -256,7 +256,7 @@ Namespace Debugging
 				If sLogPath.Length = 0 Then
 					psLogPath = (New OptionsBase).AppPath
 				Else
-					psLogPath = sLogPath & (If(sLogPath.EndsWith("\"), "", "\"))
+					LogPath = sLogPath
 				End If
 				psLogUNC = psLogPath & psLogFile
 			End If
