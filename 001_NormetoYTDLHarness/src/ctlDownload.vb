@@ -569,6 +569,8 @@ Public Class ctlDownload
                         Else
                             peState = States.Failed
                             lblStats.Text = "Failed to access console"
+                            ' The child runs on, so its exit must not finish this entry a second time.
+                            RemoveHandler poProcess.Exited, AddressOf Me.YTDLClosed
                             Finish()
                         End If
                     End If
