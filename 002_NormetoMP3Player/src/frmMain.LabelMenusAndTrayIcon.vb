@@ -42,6 +42,9 @@ Partial Public Class frmMain
                 End With
 
                 oP.StartInfo = oPSI
+                oP.Start()
+                ' With /o the tool writes a header line before the track's line.
+                oP.StandardOutput.ReadLine()
 
                 oPSI.WindowStyle = ProcessWindowStyle.Minimized
 
