@@ -22,6 +22,7 @@ Public Class frmEditGame
         End If
     End Sub
     Private Sub LoadData()
+        peGameType = poGame.GameTypeID
         With poGame.Players(0)
             ' Checking this box raises chkP1Win_CheckedChanged, which resets both scores.
             Me.chkP1Win.Checked = (.Win = 1)
