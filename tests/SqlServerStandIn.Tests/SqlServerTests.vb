@@ -159,6 +159,7 @@ Public Class SqlServerTests
 		Using oDB As SQLServer = Connect()
 			Assert.False(oDB.Execute("UPDATE NoSuchTable SET X = 1"))
 			Assert.Null(oDB.GetDataTable("spNoSuchProcedure"))
+			Assert.True(oDB.GetBoolean("SELECT Flag FROM Items WHERE ItemID = -1", True))
 		End Using
 		Dim sLog As String = File.ReadAllText(psLog)
 		Assert.Contains("nosuchtable", sLog)
@@ -166,8 +167,19 @@ Public Class SqlServerTests
 	End Sub
 
 	<Fact>
+	Public Sub ClassFromProcedure_TypesBigintDecimalAndBitColumns()
+		Using oDB As SQLServer = Connect()
+			Dim sClass As String = oDB.CreateNETClassFromSproc("SELECT 1 AS itemid, CAST(2 AS bigint) AS big, CAST(1.5 AS numeric(5,2)) AS price, true AS ok", "Item", "itemid")
+			Assert.Contains("Public Property big() As Long", sClass)
+			Assert.Contains("Public Property price() As Decimal", sClass)
+			Assert.Contains("Public Property ok() As Boolean", sClass)
+		End Using
+	End Sub
+
+	<Fact>
 	Public Sub Open_WrongDatabaseOrPassword_Fails()
 		Assert.False(Connect("NoSuchDatabase").Open())
+		Assert.False(Connect("NoSuchDatabase").Execute("UPDATE Items SET Flag = 0"))
 		Assert.False(New SQLServer("127.0.0.1," & If(Environment.GetEnvironmentVariable("NORMETO_SQLPORT"), "1433"), "StandInTests", False, "normeto", "wrong").Open())
 		Assert.True(Connect().Open())
 	End Sub

@@ -179,6 +179,7 @@ Namespace BaseClasses
                 ' "42" becomes "042", which is 42. A negative key like "-5" becomes "0-5", which
                 ' fails to convert, so Load returns False.
                 piID = Convert.ToInt32("0" & drItem("PrimaryKey").ToString)
+                psID = piID.ToString
                 psValue = If(drItem("Value").ToString, "")
 
                 ' Fields are written directly, so the ID setter's rule does not apply, and a

@@ -139,7 +139,7 @@ Partial Public Class SQLServer : Inherits IDatabase : Implements IDisposable
         Try ' -----------------------------------
             peProvider = Providers.LocalDB
             If bWinAuth Then psConnectionString = String.Format("Data Source=(localdb)\MSSQLLocalDB;AttachDBFileName={0};Integrated Security=true;", sDatabase) _
-            Else psConnectionString = String.Format("Data Source=(localdb)\MSSQLLocalDB;AttachDbFileName={0};UserID={1};Password={2};", sDatabase, sUser, sPassword)
+            Else psConnectionString = String.Format("Data Source=(localdb)\MSSQLLocalDB;AttachDbFileName={0};User ID={1};Password={2};", sDatabase, sUser, sPassword)
             pbKeepAlive = True
             ' -----------------------------------
         Catch oError As Exception : goLog.StartStopProc("Normeto.Database.SQLServer.New()", "", oError, Debugging.ErrorState.Notification, True) : If gbIsIDE Then Stop
@@ -205,6 +205,8 @@ Partial Public Class SQLServer : Inherits IDatabase : Implements IDisposable
                             End If
                             ' Only if the SQL all succeeds will the Complete() function be called
                             oScope.Complete()
+                        Else
+                            Return False
                         End If
                     End Using
                     Me.Close(True)
@@ -225,6 +227,8 @@ Partial Public Class SQLServer : Inherits IDatabase : Implements IDisposable
                         Using oCmd As SqlCommand = BuildCommand(sSQL) : oCmd.ExecuteNonQuery() : End Using
                     End If
                     Me.Close(False)
+                Else
+                    Return False
                 End If
             End If
             Return True
@@ -338,7 +342,7 @@ Partial Public Class SQLServer : Inherits IDatabase : Implements IDisposable
                         Me.Parameters.Add("@Return", iReturn, ParameterDirection.ReturnValue, SqlDbType.Int) ' Odd code. What connection will the parameter be added to?
                         Using oCmd As SqlCommand = BuildCommand(sSQL)
                             oCmd.ExecuteScalar() ' Replacing this line in order to return a null value on a SELECT query that returns NO value breaks the return
-                            iReturn = Convert.ToInt32("0" & oCmd.Parameters("@Return").Value.ToString)
+                            iReturn = CInt(Val(oCmd.Parameters("@Return").Value.ToString))
                         End Using
                         oScope.Complete()
                     End If
@@ -348,7 +352,7 @@ Partial Public Class SQLServer : Inherits IDatabase : Implements IDisposable
                 Me.Parameters.Add("@Return", iReturn, ParameterDirection.ReturnValue, SqlDbType.Int)
                 Using oCmd As SqlCommand = BuildCommand(sSQL)
                     oCmd.ExecuteScalar() ' See above
-                    iReturn = Convert.ToInt32("0" & oCmd.Parameters("@Return").Value.ToString)
+                    iReturn = CInt(Val(oCmd.Parameters("@Return").Value.ToString))
                 End Using
                 Me.Close(False)
             End If
@@ -378,7 +382,7 @@ Partial Public Class SQLServer : Inherits IDatabase : Implements IDisposable
     <DebuggerStepThrough()> _
     Public Function GetBoolean(sSQL As String, Optional bDefault As Boolean = False) As Boolean
         Try ' -----------------------------------
-            Dim bResult As Boolean = False
+            Dim bResult As Boolean = bDefault
             Using dtTemp As DataTable = GetDataTable(sSQL)
                 If dtTemp IsNot Nothing AndAlso dtTemp.Rows.Count > 0 Then
                     Dim sResult As String = If(dtTemp.Rows(0)(0).ToString, "")
@@ -468,18 +472,24 @@ Partial Public Class SQLServer : Inherits IDatabase : Implements IDisposable
                     Dim sType As String = dcItem.DataType.ToString
                     Dim sProp As String = ""
                     Select Case sType
-                        Case "System.Int32", "System.Int16" : sProp = "pi" & dcItem.ColumnName : sType = "Integer" ' BIT, TINYINT, SMALLINT, INT 
+                        Case "System.Int32", "System.Int16", "System.Byte" : sProp = "pi" & dcItem.ColumnName : sType = "Integer" ' TINYINT, SMALLINT, INT 
                             osbDeclares.AppendLine("Private " & sProp & " As " & sType & " = 0")
-                            osbLoad.AppendLine(sProp & " = Convert.ToInt32(""0"" & drItem(""" & dcItem.ColumnName & """).ToString)")
+                            osbLoad.AppendLine(sProp & " = CInt(Val(drItem(""" & dcItem.ColumnName & """).ToString))")
+                        Case "System.Int64" : sProp = "pl" & dcItem.ColumnName : sType = "Long" ' BIGINT
+                            osbDeclares.AppendLine("Private " & sProp & " As " & sType & " = 0")
+                            osbLoad.AppendLine(sProp & " = CLng(Val(drItem(""" & dcItem.ColumnName & """).ToString))")
+                        Case "System.Decimal" : sProp = "pd" & dcItem.ColumnName : sType = "Decimal" ' DECIMAL, NUMERIC, MONEY
+                            osbDeclares.AppendLine("Private " & sProp & " As " & sType & " = 0")
+                            osbLoad.AppendLine(sProp & " = If(IsDBNull(drItem(""" & dcItem.ColumnName & """)), 0D, Convert.ToDecimal(drItem(""" & dcItem.ColumnName & """)))")
                         Case "System.String" : sProp = "ps" & dcItem.ColumnName : sType = "String" ' NCHAR, NVARCHAR, VARCHAR
                             osbDeclares.AppendLine("Private " & sProp & " As " & sType & " = """"")
                             osbLoad.AppendLine(sProp & " = """" & drItem(""" & dcItem.ColumnName & """).ToString")
                         Case "System.DateTime" : sProp = "pdt" & dcItem.ColumnName : sType = "Date" ' SMALLDATETIME, DATETIME
                             osbDeclares.AppendLine("Private " & sProp & " As " & sType & " = DateTime.MinValue")
-                            osbLoad.AppendLine(sProp & " = Convert.ToDateTime(""0"" & drItem(""" & dcItem.ColumnName & """).ToString)")
-                        Case "System.Byte" : sProp = "pb" & dcItem.ColumnName : sType = "Boolean" ' BIT
+                            osbLoad.AppendLine(sProp & " = If(IsDBNull(drItem(""" & dcItem.ColumnName & """)), DateTime.MinValue, Convert.ToDateTime(drItem(""" & dcItem.ColumnName & """)))")
+                        Case "System.Boolean" : sProp = "pb" & dcItem.ColumnName : sType = "Boolean" ' BIT
                             osbDeclares.AppendLine("Private " & sProp & " As " & sType & " = False")
-                            osbLoad.AppendLine(sProp & " = Convert.ToBoolean(Convert.ToInt32(""0"" & drItem(""" & dcItem.ColumnName & """).ToString))")
+                            osbLoad.AppendLine(sProp & " = drItem(""" & dcItem.ColumnName & """).Equals(True)")
                     End Select
                     With osbProperties
                         .AppendLine("Public Property " & dcItem.ColumnName & "() As " & sType)
