@@ -68,10 +68,9 @@ Partial Public Class frmOptions
                     oOptions.HighlightNew = HighlightNew.None
                 End If
                 oOptions.MarkAsWatched = chkMarkAsWatched.Checked
-                ' This converts even when Mark As Watched is unchecked, which ValidateUI does not
-                ' check. Empty or non-numeric text throws here, and Save returns False through the
-                ' catch after the earlier fields are already assigned.
-                oOptions.MarkAsWatchedDuration = Convert.ToInt32(txtMarkAsWatchedDuration.Text)
+                ' ValidateUI checks the duration only when Mark As Watched is checked; otherwise the
+                ' stored duration is kept.
+                If chkMarkAsWatched.Checked Then oOptions.MarkAsWatchedDuration = Convert.ToInt32(txtMarkAsWatchedDuration.Text)
 
                 If rdoSeriesQueue.Checked = True Then
                     ' Zero means no series queue. The text is not checked by ValidateUI, so a
@@ -159,8 +158,8 @@ Partial Public Class frmOptions
                 brReturn = False
             End If
 
-            ' The sync file must exist for Save to proceed, whether or not sync is turned on.
-            If File.Exists(txtWatchedSyncFile.Text) = False Then
+            ' The sync file must exist for Save to proceed when sync is turned on.
+            If chkWatchedSync.Checked AndAlso File.Exists(txtWatchedSyncFile.Text) = False Then
                 txtWatchedSyncFile.BackColor = Color.DarkRed
                 brReturn = False
             End If

@@ -44,7 +44,7 @@ Public Class OptionsTests
 
     <Fact>
     Public Sub SaveButton_ClosesOnlyAfterASave_SearchURLIsReadBack()
-        Dim sURL As String = goOptions.MovieSearchURL
+        Dim sURL As String = goOptions.MovieSearchURL, sSyncFile As String = goOptions.WatchedSyncFile, bMarkAsWatched As Boolean = goOptions.MarkAsWatched
         Using oForm As New frmOptions
             oForm.Show()
             Dim txtMediaPlayer = Ctl(Of System.Windows.Forms.TextBox)(oForm, "txtMediaPlayer")
@@ -53,6 +53,11 @@ Public Class OptionsTests
             cmdSave.PerformClick()
             Assert.False(oForm.IsDisposed)
             txtMediaPlayer.Text = goOptions.MediaPlayer
+            ' With sync and Mark As Watched off, neither a sync file nor a duration is needed.
+            Ctl(Of CheckBox)(oForm, "chkWatchedSync").Checked = False
+            Ctl(Of System.Windows.Forms.TextBox)(oForm, "txtWatchedSyncFile").Text = ""
+            Ctl(Of CheckBox)(oForm, "chkMarkAsWatched").Checked = False
+            Ctl(Of System.Windows.Forms.TextBox)(oForm, "txtMarkAsWatchedDuration").Text = ""
             Ctl(Of System.Windows.Forms.TextBox)(oForm, "txtSearchURL").Text = "https://find.example/?q=[MOVIE]"
             cmdSave.PerformClick()
             Assert.Equal(DialogResult.OK, oForm.DialogResult)
@@ -61,7 +66,9 @@ Public Class OptionsTests
         Dim oRead As New Options
         oRead.Load()
         Assert.Equal("https://find.example/?q=[MOVIE]", oRead.MovieSearchURL)
+        Assert.False(oRead.WatchedSync)
         goOptions.MovieSearchURL = sURL
+        goOptions.WatchedSync = True : goOptions.WatchedSyncFile = sSyncFile : goOptions.MarkAsWatched = bMarkAsWatched
     End Sub
 
     <Fact>
