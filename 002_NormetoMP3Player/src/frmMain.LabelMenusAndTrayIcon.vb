@@ -50,9 +50,9 @@ Partial Public Class frmMain
 
                 sLine = oP.StandardOutput.ReadLine()
 
-                ' Lines starting with "Can't" carry no gain, so that track is left unchanged and
-                ' gets no UPDATE.
-                If Not sLine.StartsWith("Can't") Then
+                ' No line (the tool's "Can't" message goes to its error output) or a line starting
+                ' with "Can't" carries no gain, so that track is left unchanged and gets no UPDATE.
+                If sLine IsNot Nothing AndAlso Not sLine.StartsWith("Can't") Then
                     ' The output line is tab separated. Field 0 is the file name and field 1 is
                     ' the gain.
                     cFiles = sLine.Split(Convert.ToChar(9))
